@@ -1,0 +1,4 @@
+Public Class ClassOfRol
+	Public intRolID As Integer
+	Public strRolName As String
+End Class

@@ -1,0 +1,55 @@
+Partial Class Frm_203
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents lblEigenSchijfDatum As Label
+    Friend WithEvents chkSingleVersie As CheckBox
+    Friend WithEvents chkOngemasterd As CheckBox
+    Friend WithEvents chkGeremasterd As CheckBox
+    Friend WithEvents chkNummer1 As CheckBox
+    Friend WithEvents gbIntroEinde As GroupBox
+    Friend WithEvents txtEinde As TextBox
+    Friend WithEvents txtIntro As TextBox
+    Friend WithEvents lblEinde As Label
+    Friend WithEvents lblIntro As Label
+    Friend WithEvents tpgAudioFragment As TabPage
+    Friend WithEvents pnlAudioFragment As Panel
+    Friend WithEvents btnAudioFragmentAfspelen As Button
+    Friend WithEvents btnAudioFragmentToevoegen As Button
+    Friend WithEvents btnAudioFragmentVerwijderen As Button
+    Friend WithEvents lstvAudioFragmenten As ListView
+    Friend WithEvents ColumnHeader1 As ColumnHeader
+    Friend WithEvents ColumnHeader2 As ColumnHeader
+    Friend WithEvents cmsAudioFragment As ContextMenuStrip
+    Friend WithEvents tsmiAudioFragmentToevoegen As ToolStripMenuItem
+    Friend WithEvents tsmiAudioFragmentVerwijderen As ToolStripMenuItem
+    Friend WithEvents tsmiAudioFragmentOpmerking As ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator3 As ToolStripSeparator
+    Friend WithEvents ToolStripSeparator4 As ToolStripSeparator
+    Friend WithEvents tsmiAudioFragmentAfspelen As ToolStripMenuItem
+    Friend WithEvents ToolTip1 As ToolTip
+    Friend WithEvents ImageList1 As ImageList
+    Friend WithEvents Chk5 As CheckBox
+    Friend WithEvents chk4 As CheckBox
+    Friend WithEvents tsmiTrackCreditAdd As ToolStripMenuItem
+    Friend WithEvents cbFilmTitel As ComboBox
+    Friend WithEvents btnOKModifyMultipleTracks As Button
+    Friend WithEvents Label11 As Label
+    Friend WithEvents gbWaardering As GroupBox
+    Friend WithEvents srTrack As StarRateControl.StarRate
+    Friend WithEvents btnPlayTrack As Button
+    Friend WithEvents ToolStrip1 As ToolStrip
+    Friend WithEvents tscbFont1 As ToolStripComboBox
+    Friend WithEvents tscbFontSize1 As ToolStripComboBox
+    Friend WithEvents ToolStripColorPicker2 As OfficePickers.ColorPicker.ToolStripColorPicker
+    Friend WithEvents ToolStripSeparator13 As ToolStripSeparator
+    Friend WithEvents tsbBold1 As ToolStripButton
+    Friend WithEvents tsbItalic1 As ToolStripButton
+    Friend WithEvents tsbUnderline1 As ToolStripButton
+    Friend WithEvents tsbBullets As ToolStripButton
+    Friend WithEvents ToolStripSeparator15 As ToolStripSeparator
+    Friend WithEvents tsbCut As ToolStripButton
+    Friend WithEvents tsbCopy As ToolStripButton
+    Friend WithEvents tsbPaste As ToolStripButton
+    Friend WithEvents tsbUndo1 As ToolStripButton
+    Friend WithEvents tsbRedo1 As ToolStripButton
+End Class

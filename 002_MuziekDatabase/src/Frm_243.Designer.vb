@@ -1,0 +1,52 @@
+Partial Class Frm_243
+    Inherits Form
+
+    Friend WithEvents tsbCopy As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsbPaste As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsbUndo1 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsbRedo1 As System.Windows.Forms.ToolStripButton
+    Friend WithEvents btnPlayAlbum As System.Windows.Forms.Button
+    Friend WithEvents Label11 As System.Windows.Forms.Label
+    Friend WithEvents cbFilmType As System.Windows.Forms.ComboBox
+    Friend WithEvents btnFilmAdd As System.Windows.Forms.Button
+    Friend WithEvents tpgDiscogs As System.Windows.Forms.TabPage
+    Friend WithEvents txtOpnameDatum As System.Windows.Forms.TextBox
+    Friend WithEvents Label18 As System.Windows.Forms.Label
+    Friend WithEvents cmsAudioFile As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents tsmiRenameAudioFile As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tpgImages As System.Windows.Forms.TabPage
+    Friend WithEvents btnAlbumImagePrevious As System.Windows.Forms.Button
+    Friend WithEvents btnAlbumImageNext As System.Windows.Forms.Button
+    Friend WithEvents cmsImageCollection As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents tsmiImageCollectionSetAsMainImage As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiImageCollectionDelete As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiImageCollectionAdd As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator3 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ToolStripSeparator8 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsmiImageCollectionShow As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ilExtensions As System.Windows.Forms.ImageList
+    Friend WithEvents pnlDiscogsUnknown As System.Windows.Forms.Panel
+    Friend WithEvents btnDiscogsAddToWantedListOrCollection As System.Windows.Forms.Button
+    Friend WithEvents rbDiscogsAddToWantedList As System.Windows.Forms.RadioButton
+    Friend WithEvents rbDiscogsAddToCollection As System.Windows.Forms.RadioButton
+    Friend WithEvents lblDiscogsInfo As System.Windows.Forms.Label
+    Friend WithEvents Label23 As System.Windows.Forms.Label
+    Friend WithEvents txtDiscogsReleaseCode As System.Windows.Forms.TextBox
+    Friend WithEvents pnlDiscogsWanted As System.Windows.Forms.Panel
+    Friend WithEvents gbDiscogsWantedListDelete As System.Windows.Forms.GroupBox
+    Friend WithEvents chkDiscogsWantedListDelete As System.Windows.Forms.CheckBox
+    Friend WithEvents btnDiscogsWantedListDelete As System.Windows.Forms.Button
+    Friend WithEvents lblDiscogsWantedlist As System.Windows.Forms.Label
+    Friend WithEvents pnlDiscogsInCollection As System.Windows.Forms.Panel
+    Friend WithEvents gbDiscogsCollectionDelete As System.Windows.Forms.GroupBox
+    Friend WithEvents chkDiscogsCollectionDelete As System.Windows.Forms.CheckBox
+    Friend WithEvents btnDiscogsCollectionDelete As System.Windows.Forms.Button
+    Friend WithEvents gbDiscogsfolder As System.Windows.Forms.GroupBox
+    Friend WithEvents Label24 As System.Windows.Forms.Label
+    Friend WithEvents cbDiscogsFolder As System.Windows.Forms.ComboBox
+    Friend WithEvents lblDiscogsInCollection As System.Windows.Forms.Label
+    Friend WithEvents txtArtist As System.Windows.Forms.TextBox
+    Friend WithEvents txtGenre As System.Windows.Forms.TextBox
+    Friend WithEvents txtTitle As System.Windows.Forms.TextBox
+    Friend WithEvents txtLabel As System.Windows.Forms.TextBox
+End Class
