@@ -321,7 +321,7 @@ Public Module Mod_variabelen
     Public strGlobalHostedMySQLUserName As String
     Public strGlobalHostedMySQLFriendlyUserName As String
 
-    Public strGlobalHostedMySQLHostName As String = "database.musicdb.example"
+    Public strGlobalHostedMySQLHostName As String = "db-server.example"
     Public strGlobalHostedMySQLPort As String = "3306"
     Public strGlobalHostedMySQLSysAdminUserName As String = "md_app_admin"
     Public strGlobalHostedMySQLSysAdminPassword As String = "YOUR_MYSQL_ADMIN_PASSWORD"
