@@ -31,7 +31,7 @@ Partial Public Class Frm_005
     Friend WithEvents pnlArtistGallery As System.Windows.Forms.Panel
 
 #Region "Groep_0.1-ALGEMENE_SUBROUTINES"
-    Private Sub Frm_005_Load(sender As Object, e As EventArgs)
+    Private Sub Frm_005_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         ' The timestamp goes down to the second, so each load in a different second gets its own
         ' log file name.
         strLogFileName = Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData) & "\MuziekDatabase\LOG-MDBB-" & Now.ToString("yyyyMMddHHmmss") & ".log"

@@ -446,7 +446,7 @@ Partial Public Class Frm_005
 	''' Header and content are kept 10 narrower than the outer panel, and the content starts 35
 	''' down, below the header.
 	''' </summary>
-	Private Sub pnlBirthday_Resize(sender As Object, e As EventArgs)
+	Private Sub pnlBirthday_Resize(sender As Object, e As EventArgs) Handles pnlBirthday.Resize
 		pnlBirthdayHeader.Width = pnlBirthday.ClientRectangle.Width - 10
 		pnlBirthdayContent.Width = pnlBirthday.ClientRectangle.Width - 10
 		pnlBirthdayContent.Left = 5
@@ -461,7 +461,7 @@ Partial Public Class Frm_005
 		pnlDeceasedContent.Top = 35
 	End Sub
 
-	Private Sub pnlArtistGallery_Resize(sender As Object, e As EventArgs)
+	Private Sub pnlArtistGallery_Resize(sender As Object, e As EventArgs) Handles pnlArtistGallery.Resize
 		pnlArtistGalleryHeader.Width = pnlArtistGallery.ClientRectangle.Width - 10
 		pnlDeceasedContent.Left = 5
 		pnlArtistGalleryContent.Height = pnlArtistGallery.ClientRectangle.Height - 35

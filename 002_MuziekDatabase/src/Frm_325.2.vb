@@ -176,7 +176,7 @@ Partial Public Class Frm_325
 
     End Sub
 
-    Private Sub btnChangeArtiestType_Click(sender As Object, e As EventArgs)
+    Private Sub btnChangeArtiestType_Click(sender As Object, e As EventArgs) Handles btnChangeArtiestType.Click
 
         Dim strQuestion As String = ""
 
@@ -360,7 +360,7 @@ Partial Public Class Frm_325
     ''' subLocalAdjustLayOutTabControl, so that must run before a redraw for the look to be current.
     ''' A tab whose Name is not listed below gets no text drawn, so a new tab needs its own Case.
     ''' </summary>
-    Private Sub TabControl1_DrawItem(sender As Object, e As DrawItemEventArgs)
+    Private Sub TabControl1_DrawItem(sender As Object, e As DrawItemEventArgs) Handles TabControl1.DrawItem
 
         Dim g As Graphics = e.Graphics
         Dim fntTab As Font
@@ -479,19 +479,19 @@ Partial Public Class Frm_325
     ''' <summary>
     ''' Each of the three checkboxes feeds only the Details flag, so only that title is refreshed.
     ''' </summary>
-    Private Sub chk1_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub chk1_CheckedChanged(sender As Object, e As EventArgs) Handles chk1.CheckedChanged
         subLocalAdjustLayOutTabControl(tpgDetails.Name)
     End Sub
 
-    Private Sub chk2_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub chk2_CheckedChanged(sender As Object, e As EventArgs) Handles chk2.CheckedChanged
         subLocalAdjustLayOutTabControl(tpgDetails.Name)
     End Sub
 
-    Private Sub chk3_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub chk3_CheckedChanged(sender As Object, e As EventArgs) Handles chk3.CheckedChanged
         subLocalAdjustLayOutTabControl(tpgDetails.Name)
     End Sub
 
-    Private Sub tsmiAlbumInhoud1_Click(sender As Object, e As EventArgs)
+    Private Sub tsmiAlbumInhoud1_Click(sender As Object, e As EventArgs) Handles tsmiAlbumInhoud1.Click
 
         Me.Cursor = Cursors.WaitCursor
         My.Forms.Frm_000.Cursor = Cursors.WaitCursor
@@ -523,7 +523,7 @@ Partial Public Class Frm_325
 
     End Sub
 
-    Private Sub tsmiAlbumInhoud_Click(sender As Object, e As EventArgs)
+    Private Sub tsmiAlbumInhoud_Click(sender As Object, e As EventArgs) Handles tsmiAlbumInhoud.Click
 
         Dim nodeSelected As New CstmTreeNodeDiscography()
 

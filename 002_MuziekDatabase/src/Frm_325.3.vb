@@ -24,12 +24,12 @@ Partial Public Class Frm_325
 #Region "Functies"
 #Region "Event handlers"
 #Region "Treeview discografie"
-  Private Sub trvwDiscography_NodeMouseClick(ByVal sender As Object, ByVal e As TreeNodeMouseClickEventArgs)
+  Private Sub trvwDiscography_NodeMouseClick(ByVal sender As Object, ByVal e As TreeNodeMouseClickEventArgs) Handles trvwDiscography.NodeMouseClick
     ' A right-click does not change the TreeView selection by itself. Selecting the clicked node
     ' here lets the context menu handlers below act on that node through SelectedNode.
     trvwDiscography.SelectedNode = e.Node
   End Sub
-  Private Sub tsmiAlbumInfo1_Click(sender As Object, e As EventArgs)
+  Private Sub tsmiAlbumInfo1_Click(sender As Object, e As EventArgs) Handles tsmiAlbumInfo1.Click
 
     Dim SelectedCstmTreeNodeDiscography As New CstmTreeNodeDiscography
 
@@ -81,7 +81,7 @@ Partial Public Class Frm_325
   ''' <summary>
   ''' This handler runs the same steps as tsmiAlbumInfo1_Click, and the two must stay alike.
   ''' </summary>
-  Private Sub tsmiAlbumInfo_Click(sender As Object, e As EventArgs)
+  Private Sub tsmiAlbumInfo_Click(sender As Object, e As EventArgs) Handles tsmiAlbumInfo.Click
     Me.Cursor = Cursors.WaitCursor      'Muis verandert in wachten
     Frm_000.Cursor = Cursors.WaitCursor      'Muis verandert in wachten
 
@@ -125,7 +125,7 @@ Partial Public Class Frm_325
     Me.Cursor = Cursors.Arrow      'muis verandert in pijl
     Frm_000.Cursor = Cursors.Arrow      'muis verandert in pijl
   End Sub
-  Private Sub tsmiTrackInfo1_Click(sender As Object, e As EventArgs)
+  Private Sub tsmiTrackInfo1_Click(sender As Object, e As EventArgs) Handles tsmiTrackInfo.Click
     Me.Cursor = Cursors.WaitCursor      'Muis verandert in wachten
     Frm_000.Cursor = Cursors.WaitCursor      'Muis verandert in wachten
 
@@ -173,7 +173,7 @@ Partial Public Class Frm_325
     Me.Cursor = Cursors.Arrow      'muis verandert in pijl
     Frm_000.Cursor = Cursors.Arrow      'muis verandert in pijl
   End Sub
-  Private Sub tsmiSpeelAudiobestand_Click(sender As Object, e As EventArgs)
+  Private Sub tsmiSpeelAudiobestand_Click(sender As Object, e As EventArgs) Handles tsmiSpeelAudiobestand.Click
     Me.Cursor = Cursors.WaitCursor      'Muis verandert in wachten
     Frm_000.Cursor = Cursors.WaitCursor      'Muis verandert in wachten
 
@@ -307,7 +307,7 @@ Partial Public Class Frm_325
     Return intReturnValue
   End Function
 
-  Private Sub btnAliasVerwijderen_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+  Private Sub btnAliasVerwijderen_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAliasDelete.Click
     Dim SelectedListviewItem As New ListViewItem
     ' A list view row must be selected. Item(0) on an empty selection throws, and only the first
     ' selected row is handled.
@@ -333,7 +333,7 @@ Partial Public Class Frm_325
     End If
     Call subLocalAdjustLayOutTabControl(tpgDetails.Name)
   End Sub
-  Private Sub btnAliasToevoegen_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+  Private Sub btnAliasToevoegen_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAliasAdd.Click
     Dim NewListviewItem As New ListViewItem
     ' Tag "0" and ArtistAliasID 0 mark the row and the alias as not yet stored.
     NewListviewItem.Tag = "0"
@@ -362,7 +362,7 @@ Partial Public Class Frm_325
   End Sub
 #End Region
 #Region "Track credit"
-  Private Sub tsmiTrackinfo_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+  Private Sub tsmiTrackinfo_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsmiTrackCreditTrackInfo.Click
 
     Me.Cursor = Cursors.WaitCursor      'Muis verandert in wachten
     Frm_000.Cursor = Cursors.WaitCursor      'Muis verandert in wachten
@@ -412,12 +412,12 @@ Partial Public Class Frm_325
     End If
 
   End Sub
-  Private Sub tsmiVerwijderTrackCredit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+  Private Sub tsmiVerwijderTrackCredit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsmiTrackCreditDelete.Click
     Call subLocalDeleteFromListviewCredit(lstvwTrackCredits, lstCollectionOfTrackCredits)
     ' Column widths are recalculated after the row set changes.
     Call subAdjustColumnWidthsOfListviews(lstvwTrackCredits)
   End Sub
-  Private Sub tsmiArtiestInfo_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+  Private Sub tsmiArtiestInfo_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsmiTrackCreditArtiestInfo.Click
     Dim strSQL As String
     Dim rowResults As DataRow
     Dim qryOutput As New qryOutputDataSet
@@ -500,7 +500,7 @@ Partial Public Class Frm_325
 
     End Select
   End Sub
-  Private Sub tsmiAlbumsVanDezeArtiest_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+  Private Sub tsmiAlbumsVanDezeArtiest_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles tsmiTrackCreditAlbumsVanDezeArtiest.Click
     Dim intArtistID As Integer = 0
     Dim intMainArtistID As Integer = 0
 
@@ -539,7 +539,7 @@ Partial Public Class Frm_325
       Call ErrorHandling(30211, strFormTitle, Me, "")
     End If
   End Sub
-  Private Sub tsmiTracksVanDezeArtiest_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+  Private Sub tsmiTracksVanDezeArtiest_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles tsmiTrackCreditTracksVanDezeArtiest.Click
     Me.Cursor = Cursors.WaitCursor      'Muis verandert in wachten
     Frm_000.Cursor = Cursors.WaitCursor      'Muis verandert in wachten
 
@@ -584,7 +584,7 @@ Partial Public Class Frm_325
   End Sub
 #End Region
 #Region "Album credit"
-  Private Sub tsmiAlbumInfo2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+  Private Sub tsmiAlbumInfo2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsmiAlbumCreditAlbumInfo.Click, lstvwAlbumCredits.DoubleClick
     Me.Cursor = Cursors.WaitCursor      'Muis verandert in wachten
     Frm_000.Cursor = Cursors.WaitCursor      'Muis verandert in wachten
 

@@ -217,7 +217,7 @@ Partial Public Class Frm_325
         Return intActionResult
     End Function
 
-    Private Sub rbPersoonToevoegen_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub rbPersoonToevoegen_CheckedChanged(sender As Object, e As EventArgs) Handles rbPersoonToevoegen.CheckedChanged
         If rbPersoonToevoegen.Checked Then
             blArtiestIsPersoon = True
         Else
@@ -225,7 +225,7 @@ Partial Public Class Frm_325
         End If
     End Sub
 
-    Private Sub rbBandToevoegen_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub rbBandToevoegen_CheckedChanged(sender As Object, e As EventArgs) Handles rbBandToevoegen.CheckedChanged
         If rbBandToevoegen.Checked Then
             blArtiestIsPersoon = False
         Else
@@ -233,7 +233,7 @@ Partial Public Class Frm_325
         End If
     End Sub
 
-    Private Sub cbAliasArtiest_Leave(sender As Object, e As EventArgs)
+    Private Sub cbAliasArtiest_Leave(sender As Object, e As EventArgs) Handles cbAliasArtiest.Leave
         Dim masterArtistFound As New classTextboxSuggestionListArtist 'class ontleend aan textbox suggestionsList: Text & ID
         masterArtistFound = GetArtistID(cbAliasArtiest.Text, pub_DB_Server_Type)
 
@@ -339,7 +339,7 @@ Partial Public Class Frm_325
         End If
     End Sub
 
-    Private Sub pnlStep3_VisibleChanged(sender As Object, e As EventArgs)
+    Private Sub pnlStep3_VisibleChanged(sender As Object, e As EventArgs) Handles pnlStep3.VisibleChanged
         If pnlStep3.Visible Then
             btnDiscogsDataProvideDataManually.Visible = False
 
@@ -369,7 +369,7 @@ Partial Public Class Frm_325
         End If
     End Sub
 
-    Private Sub TabControl1_SelectedIndexChanged(sender As Object, e As EventArgs)
+    Private Sub TabControl1_SelectedIndexChanged(sender As Object, e As EventArgs) Handles TabControl1.SelectedIndexChanged
         ' Tabs are matched by their Name, so renaming a tab page breaks this dispatch.
         If TabControl1.SelectedTab.Name = "tpgBandleden" Then
             subLocalInitializeEnabledStateBandMember()
@@ -397,12 +397,12 @@ Partial Public Class Frm_325
                 tsmiAlbumCreditAlbumInfo.Enabled = False
                 tsmiAlbumCreditArtiestInfo.Enabled = False
                 tsmiAlbumCreditAlbumsVanDezeArtiest.Enabled = False
-                tsmiAlbumCreditAlbumsVanDezeArtiest.Enabled = False
+                tsmiAlbumCreditTracksVanDezeArtiest.Enabled = False
             End If
         End If
     End Sub
 
-    Private Sub txtArtiest_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs)
+    Private Sub txtArtiest_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txtArtiest.Validating
 
         'validatie:
         txtArtiest.Text = txtArtiest.Text.Trim

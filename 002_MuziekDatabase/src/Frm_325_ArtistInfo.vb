@@ -25,7 +25,7 @@ Partial Public Class Frm_325
     ''' failure resets the cursor and reports through ErrorHandling. Frm_702 is given lstImage to
     ''' choose from.
     ''' </summary>
-    Private Sub btnArtiestFotoSelecteren_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub btnArtiestFotoSelecteren_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnArtiestFotoSelecteren.Click
         Me.Cursor = Cursors.WaitCursor
 
         If lblMultipleArtistPictures.Visible Then
@@ -82,7 +82,7 @@ Partial Public Class Frm_325
     ''' Menu items ending in 1 act on album nodes, the others on track nodes. Every item is set in
     ''' every branch, so nothing stays enabled from a previous selection.
     ''' </summary>
-    Private Sub trvwDiscography_AfterSelect(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeViewEventArgs)
+    Private Sub trvwDiscography_AfterSelect(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeViewEventArgs) Handles trvwDiscography.AfterSelect
 
         Dim trvwSelectedNode As CstmTreeNodeDiscography
         ' Assigning SelectedNode to CstmTreeNodeDiscography relies on every node in the tree being
@@ -135,7 +135,7 @@ Partial Public Class Frm_325
     ''' loaded yet. Removing it before loading means the next expand finds a real first child and
     ''' exits without loading again.
     ''' </summary>
-    Private Sub trvwDiscography_BeforeExpand(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeViewCancelEventArgs)
+    Private Sub trvwDiscography_BeforeExpand(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeViewCancelEventArgs) Handles trvwDiscography.BeforeExpand
         'SAVE CURRENT NODE TO AN OBJECT
         Dim objCurrentTreeNode = New CstmTreeNodeDiscography
         objCurrentTreeNode = CType(e.Node, CstmTreeNodeDiscography)
@@ -178,7 +178,7 @@ Partial Public Class Frm_325
     ''' sets e.Cancel so focus stays in the box. Tag must already hold a value here, since ToString
     ''' is called on it.
     ''' </summary>
-    Private Sub txtCountryA_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs)
+    Private Sub txtCountryA_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txtCountryA.Validating
         Dim strCountry As String = ""
         Dim objCountryRecord As New classTextboxSuggestionListCountry
 
@@ -298,7 +298,7 @@ Partial Public Class Frm_325
     ''' The auto-complete list is reloaded only after a validation flagged it. The current text is
     ''' then stored in Tag as the baseline Validating compares against.
     ''' </summary>
-    Private Sub txtCountryA_Enter(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txtCountryA_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtCountryA.Enter
         If txtCountryA.Tag = "do_refresh" Then
             Dim strSQL = "SELECT TBL_107.LAND FROM TBL_107 ORDER BY TBL_107.LAND;"
             subPopulateTextBoxAutoCompleteSource(txtCountryA, strSQL)
@@ -307,7 +307,7 @@ Partial Public Class Frm_325
     End Sub
 
 
-    Private Sub txtCountryB_Enter(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txtCountryB_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtCountryB.Enter
         If txtCountryB.Tag = "do_refresh" Then
             Dim strSQL = "SELECT TBL_107.LAND FROM TBL_107 ORDER BY TBL_107.LAND;"
             subPopulateTextBoxAutoCompleteSource(txtCountryB, strSQL)
@@ -319,7 +319,7 @@ Partial Public Class Frm_325
     ''' Same rules as txtCountryA_Validating, with the A and B fields swapped and "LANDB" sent to
     ''' the calling form.
     ''' </summary>
-    Private Sub txtCountryB_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs)
+    Private Sub txtCountryB_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txtCountryB.Validating
         Dim strCountry As String = ""
         Dim objCountryRecord As New classTextboxSuggestionListCountry
 
@@ -425,7 +425,7 @@ Partial Public Class Frm_325
     ''' Same flow as the country fields, using GetCityID, funcUpdateCity and funcCreateCity; the
     ''' calling form is not updated in this handler.
     ''' </summary>
-    Private Sub txtCityA_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs)
+    Private Sub txtCityA_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txtCityA.Validating
         Dim strCity As String = ""
         Dim objCityRecord As New classTextboxSuggestionListCity
 
@@ -512,7 +512,7 @@ Partial Public Class Frm_325
     ''' <summary>
     ''' Same rules as txtCityA_Validating, with the A and B fields swapped.
     ''' </summary>
-    Private Sub txtCityB_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs)
+    Private Sub txtCityB_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txtCityB.Validating
         Dim strCity As String = ""
         Dim objCityRecord As New classTextboxSuggestionListCity
         Dim intLevel As Int16 = 5
@@ -595,7 +595,7 @@ Partial Public Class Frm_325
         End If
     End Sub
 
-    Private Sub txtCityA_Enter(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txtCityA_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtCityA.Enter
         If txtCityA.Tag = "do_refresh" Then
             Dim strSQL = "SELECT TBL_110.PLAATS FROM TBL_110 ORDER BY TBL_110.PLAATS;"
             subPopulateTextBoxAutoCompleteSource(txtCityA, strSQL)

@@ -480,40 +480,40 @@ Partial Public Class Frm_325
         WriteToLog("", "Frm_325.Load", swFormLoad.ElapsedMilliseconds, "Form loaded.", False)
     End Sub
 
-    Private Sub TabControl1_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub TabControl1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles TabControl1.Click
         subLocalFormResized()
         If TabControl1.SelectedTab Is tpgBiografie Then
             rtxtArtiestInformatie.Focus()
         End If
     End Sub
 
-    Private Sub tsmiKnippen_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub tsmiKnippen_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles tsmiKnippen.Click
         rtxtArtiestInformatie.Cut()
     End Sub
 
-    Private Sub tsmiKopiëren_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub tsmiKopiëren_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles tsmiKopiëren.Click
         rtxtArtiestInformatie.Copy()
     End Sub
 
-    Private Sub tsmiPlakken_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub tsmiPlakken_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles tsmiPlakken.Click
         subLocalDoPasteText()
     End Sub
 
-    Private Sub tsmiVerwijderen_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub tsmiVerwijderen_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles tsmiVerwijderen.Click
         ' Assigning an empty SelectedRtf deletes the selection without putting it on the
         ' clipboard.
         rtxtArtiestInformatie.SelectedRtf = ""
     End Sub
 
-    Private Sub tsmiAllesSelecteren_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub tsmiAllesSelecteren_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles tsmiAllesSelecteren.Click
         rtxtArtiestInformatie.SelectAll()
     End Sub
 
-    Private Sub rtxtArtiestInformatie_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub rtxtArtiestInformatie_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles rtxtArtiestInformatie.Click
         subReInitalizeRTF(rtxtArtiestInformatie, tscbFont1, tscbFontSize1, tsbBold1, tsbItalic1, tsbUnderline1, ToolStripColorPicker2)
     End Sub
 
-    Private Sub rtxtArtiestInformatie_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub rtxtArtiestInformatie_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles rtxtArtiestInformatie.KeyDown
         ' Modifiers must be exactly Control, so Ctrl+Shift+B and similar combinations pass
         ' through. SuppressKeyPress stops the RichTextBox's own handling of these keys from also
         ' running.

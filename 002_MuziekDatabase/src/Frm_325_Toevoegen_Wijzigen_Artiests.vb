@@ -31,7 +31,7 @@ Partial Public Class Frm_325
     ''' Proces the OK button
     ''' </summary>
     ''' <remarks></remarks>
-    Private Sub btnOK_Click(sender As Object, e As EventArgs)
+    Private Sub btnOK_Click(sender As Object, e As EventArgs) Handles btnOK.Click
 
         Dim intEmptyFieldCheck As Short
 
@@ -181,9 +181,10 @@ Partial Public Class Frm_325
             End If
         ElseIf FormMode = enumFormMode.Edit Then
 
-            ' There is no name or genre check here. The check inside
-            ' subLocalUpdateChangesToDatabase is the only one for Edit mode.
+            ' The check inside subLocalUpdateChangesToDatabase is the only one for Edit mode; when it
+            ' refuses an empty name or genre the form stays open.
             subLocalUpdateChangesToDatabase(FormMode)
+            If Len(txtArtiest.Text) = 0 Or txtGenre.Text.Length = 0 Then Exit Sub
 
             DialogResult = Windows.Forms.DialogResult.OK
 
