@@ -19,7 +19,7 @@ Partial Public Class Frm_005
 		Dim strFilter As String
 		strFilter = ""
 		strMonth = Month(Today).ToString("00")
-		strDay = Day(Today).ToString("00")
+		strDay = DateAndTime.Day(Today).ToString("00")
 		strDate = strDay & "-" & strMonth
 		strFilter = " ORDER BY TBL_101.ARTIEST"
 		' Dates are stored as text beginning with day and month, so today's "dd-mm" plus the
@@ -40,9 +40,9 @@ Partial Public Class Frm_005
 						tmpBirthday.ARTIEST_ID = rowQuery("ARTIEST_ID")
 						tmpBirthday.ARTIEST = rowQuery("ARTIEST")
 						' The last four characters of the stored date text are taken as the year.
-						If NZ_str(rowQuery("DATUMA"), "").Length > 0 Then tmpBirthday.YEAR_A = Right(rowQuery("DATUMA"), 4)
+						If NZ_str(rowQuery("DATUMA"), "").Length > 0 Then tmpBirthday.YEAR_A = Strings.Right(rowQuery("DATUMA"), 4)
 						If NZ_str(rowQuery("DATUMB"), "").Length > 0 Then
-							tmpBirthday.YEAR_B = Right(rowQuery("DATUMB"), 4)
+							tmpBirthday.YEAR_B = Strings.Right(rowQuery("DATUMB"), 4)
 							intAge = funcLocalGetAge(rowQuery("DATUMA"), rowQuery("DATUMB"))
 							' Counts whole years from the death date to today.
 							tmpBirthday.YEARS_DECEASED = funcLocalGetAge(rowQuery("DATUMB"), Now.ToShortDateString)
@@ -143,7 +143,7 @@ Partial Public Class Frm_005
 		Next
 		If lstBirthday.Count = 0 Then 'No birthdays; put in a placeholder.
 			Dim lblDummy As New Label
-			lblDummy.Text = "Op deze dag Is niemand jarig."
+			lblDummy.Text = "Op deze dag is niemand jarig."
 			lblDummy.Dock = DockStyle.Fill
 			lblDummy.TextAlign = ContentAlignment.MiddleCenter
 			Dim myFont As New Font(lblDummy.Font.Name, lblDummy.Font.Size, FontStyle.Italic)
@@ -162,7 +162,7 @@ Partial Public Class Frm_005
 		Dim strFilter As String
 		strFilter = ""
 		strMonth = Month(Today).ToString("00")
-		strDay = Day(Today).ToString("00")
+		strDay = DateAndTime.Day(Today).ToString("00")
 		strDate = strDay & "-" & strMonth
 		strFilter = " ORDER BY TBL_101.ARTIEST"
 		strSQL = "Select TBL_101.ARTIEST, TBL_501.DATUMA, TBL_501.DATUMB, TBL_501.ARTIEST_ID FROM TBL_101 INNER JOIN TBL_501 On TBL_101.ARTIEST_ID = TBL_501.ARTIEST_ID WHERE TBL_501.PERSOON = True And TBL_501.DATUMB Like " & Chr(34) & strDate & "%" & Chr(34) & strFilter
@@ -176,8 +176,8 @@ Partial Public Class Frm_005
 						tmpDeceased.ARTIEST_ID = rowQuery("ARTIEST_ID")
 						tmpDeceased.ARTIEST = rowQuery("ARTIEST")
 						' YEAR_A is only assigned when a birth date is present.
-						If NZ_str(rowQuery("DATUMA"), "").Length > 0 Then tmpDeceased.YEAR_A = Right(rowQuery("DATUMA"), 4)
-						tmpDeceased.YEAR_B = Right(rowQuery("DATUMB"), 4)
+						If NZ_str(rowQuery("DATUMA"), "").Length > 0 Then tmpDeceased.YEAR_A = Strings.Right(rowQuery("DATUMA"), 4)
+						tmpDeceased.YEAR_B = Strings.Right(rowQuery("DATUMB"), 4)
 						' A missing birth date becomes an empty string, which makes
 						' funcLocalGetAge return -1. The deceased panel then drops the age from
 						' the text.
@@ -266,7 +266,7 @@ Partial Public Class Frm_005
 		Next
 		If lstDeceased.Count = 0 Then 'No deceased; put in a placeholder.
 			Dim lblDummy As New Label
-			lblDummy.Text = "Op deze dag Is niemand overleden."
+			lblDummy.Text = "Op deze dag is niemand overleden."
 			lblDummy.Dock = DockStyle.Fill
 			lblDummy.TextAlign = ContentAlignment.MiddleCenter
 			Dim myFont As New Font(lblDummy.Font.Name, lblDummy.Font.Size, FontStyle.Italic)
@@ -429,7 +429,7 @@ Partial Public Class Frm_005
 				' before 6, so the age is 49.
 				If Month(datDeathday) < Month(datBirthday) Then
 					intAge = DateDiff(DateInterval.Year, datBirthday, datDeathday, FirstDayOfWeek.Monday, FirstWeekOfYear.FirstFourDays) - 1
-				ElseIf Month(datDeathday) = Month(datBirthday) And Day(datDeathday) < Day(datBirthday) Then
+				ElseIf Month(datDeathday) = Month(datBirthday) And DateAndTime.Day(datDeathday) < DateAndTime.Day(datBirthday) Then
 					intAge = DateDiff(DateInterval.Year, datBirthday, datDeathday, FirstDayOfWeek.Monday, FirstWeekOfYear.FirstFourDays) - 1
 				Else
 					intAge = DateDiff(DateInterval.Year, datBirthday, datDeathday, FirstDayOfWeek.Monday, FirstWeekOfYear.FirstFourDays)
@@ -463,7 +463,8 @@ Partial Public Class Frm_005
 
 	Private Sub pnlArtistGallery_Resize(sender As Object, e As EventArgs) Handles pnlArtistGallery.Resize
 		pnlArtistGalleryHeader.Width = pnlArtistGallery.ClientRectangle.Width - 10
-		pnlDeceasedContent.Left = 5
+		pnlArtistGalleryContent.Width = pnlArtistGallery.ClientRectangle.Width - 10
+		pnlArtistGalleryContent.Left = 5
 		pnlArtistGalleryContent.Height = pnlArtistGallery.ClientRectangle.Height - 35
 		pnlArtistGalleryContent.Top = 35
 	End Sub

@@ -137,4 +137,15 @@ Public Class classBandCollectionItem
         End Set
     End Property
 
+    ''' <summary>
+    ''' Predicates for List.Find: the same band membership (band and member) as _Other.
+    ''' </summary>
+    Public Function CheckIdentityByBandID(ByVal _Other As classBandCollectionItem) As Boolean
+        Return _Other.BandID = _BandID And _Other.BandMemberID = _BandMemberID
+    End Function
+
+    Public Function CheckIdentityByBandLidID(ByVal _Other As classBandCollectionItem) As Boolean
+        Return _Other.BandLidID = _BandLidID And _Other.BandMemberID = _BandMemberID
+    End Function
+
 End Class

@@ -113,4 +113,11 @@ Public Class classBandMemberCollectionItem
         End Set
     End Property
 
+    ''' <summary>
+    ''' Predicate for List.Find: the same member (TBL_027.LID_ID) as _Other.
+    ''' </summary>
+    Public Function CheckIdentity(ByVal _Other As classBandMemberCollectionItem) As Boolean
+        Return _Other.BandMemberID = _BandMemberID
+    End Function
+
 End Class
