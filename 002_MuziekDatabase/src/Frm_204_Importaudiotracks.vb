@@ -3,7 +3,6 @@ Imports System.Windows.Forms
 Imports System.Data.OleDb
 Imports System.Math
 Imports System.Data.SqlClient
-Imports TagLib
 Imports MuziekDatabase.MuziekDatabase.Functions
 
 Partial Public Class Frm_204

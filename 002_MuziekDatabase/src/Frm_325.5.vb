@@ -6,7 +6,6 @@ Imports MuziekDatabase.MuziekDatabase.Functions
 Imports StarRateControl
 Imports csAudioCDLibrary
 Imports Microsoft.VisualBasic.Devices
-Imports taglib = TagLib
 Imports Newtonsoft.Json
 Imports System.Net.Http.Headers
 Imports System.Net.Http
