@@ -85,7 +85,7 @@ Module _Mod_BassNet
                 lTotalTime = Bass.BASS_ChannelGetLength(bnlafrResult.intID, BASSMode.BASS_POS_BYTE)
                 Dim totaltime As Double = Bass.BASS_ChannelBytes2Seconds(bnlafrResult.intID, lTotalTime)
                 lengthInBytes = lTotalTime
-                dTotalTimeFormatted = Replace(totaltime.ToString, ".", ",")
+                dTotalTimeFormatted = totaltime
                 ' Assigning a Double to an Integer rounds to the nearest whole second, so
                 ' 245.6 becomes 246.
                 lengthInSeconds = dTotalTimeFormatted
@@ -239,7 +239,7 @@ Module _Mod_BassNet
         End Select
 
         bnapAudioProperties.intLengthInBytes = lTotalTime
-        dTotalTimeFormatted = Replace(totaltime.ToString, ".", ",")
+        dTotalTimeFormatted = totaltime
         bnapAudioProperties.intLengthInSeconds = dTotalTimeFormatted
         ' Same formatting as funcGetTrackDuration: mm:ss below an hour, hh:mm:ss from 3600
         ' seconds on, with 754 seconds giving "12:34".
