@@ -243,6 +243,8 @@ Namespace ARMSoft.FlexibleTreeView
             Finally
                 _filling = False
             End Try
+            ' Nodes that were removed or hidden leave the selection: that is a programmatic change.
+            If SelectedItems.Count <> selected.Count Then RaiseEvent SelectionChanged(Me, New SelectionChangedEventArgs(True))
         End Sub
 
         Private Sub AddRows(list As NodeCollection, level As Integer, rows As List(Of ListViewItem))
