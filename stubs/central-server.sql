@@ -47,6 +47,8 @@ CREATE USER IF NOT EXISTS 'md_app_user'@'%' IDENTIFIED BY 'YOUR_NEWS_DB_PASSWORD
 CREATE USER IF NOT EXISTS 'app_reader'@'%' IDENTIFIED BY '<password>';
 CREATE USER IF NOT EXISTS 'md_app_admin'@'%' IDENTIFIED BY 'YOUR_MYSQL_ADMIN_PASSWORD';
 GRANT SELECT, INSERT, UPDATE ON DB_MD_MGMT.* TO 'md_client'@'%';
+-- A hosted database that is dropped is also removed from the registry (AddHostedUserToDatabasesTable "DELETE").
+GRANT DELETE ON DB_MD_MGMT.TBL_DATABASES TO 'md_client'@'%';
 GRANT SELECT, INSERT, UPDATE ON DB_MD_MGMT.* TO 'app_client'@'%';
 GRANT SELECT ON DB_NEWS.* TO 'md_app_user'@'%';
 GRANT SELECT ON DB_NEWS.* TO 'app_reader'@'%';

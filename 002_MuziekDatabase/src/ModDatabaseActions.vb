@@ -3,9 +3,9 @@ Imports MuziekDatabase.MuziekDatabase.Functions.ns_Functions
 Module ModDatabaseActions
 
     ''' <summary>
-    ''' Escapes a value for a double-quoted SQL literal. Quotes are doubled for both server types.
-    ''' Backslashes are doubled only for MySQL, where a backslash starts an escape sequence. For
-    ''' example, 12" Single becomes 12"" Single, and C:\Foto becomes C:\\Foto on MySQL. Nothing
+    ''' Escapes a value for a double-quoted SQL literal: quotes are doubled for both server types.
+    ''' Backslashes are doubled for MySQL by qryGetDataSet/qryRunSQL, which run every statement
+    ''' built here. For example, 12" Single becomes 12"" Single. Nothing
     ''' gives an empty string, so the column receives "". Double-quoted literals work in MySQL only
     ''' while the ANSI_QUOTES mode is off.
     ''' </summary>
@@ -13,9 +13,6 @@ Module ModDatabaseActions
         ' Prepares a text value that is placed between double quotes in an SQL statement.
         If _Value Is Nothing Then Return ""
         Dim _Result As String = _Value
-        ' The server type comparison is exact and case sensitive, so only "MySQL" gets the
-        ' backslash doubling.
-        If _DB_ServerType = "MySQL" Then _Result = _Result.Replace("\", "\\")
         Return _Result.Replace(Chr(34), Chr(34) & Chr(34))
     End Function
 

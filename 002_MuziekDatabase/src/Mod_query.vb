@@ -129,8 +129,12 @@ Module mod_Query
 		End If
 
 		'Uitvoeren SQL-query
-		If pub_DB_Server_Type = "MDB" Then 'Microsoft Access database
+		If blConnectedToDatabase = False Then
+			qryResult.strResult = ""
+			qryResult.intReturnvalue = 1
+		ElseIf pub_DB_Server_Type = "MDB" Then 'Microsoft Access database
 			Dim dbCommand1 As New OleDbCommand(strSQL, pub_MDB_DatabaseVerbinding)
+			Try
 			Dim dBReader1 As OleDbDataReader = dbCommand1.ExecuteReader(CommandBehavior.Default)
 			If dBReader1.HasRows Then
 				Do While dBReader1.Read
@@ -142,6 +146,10 @@ Module mod_Query
 				qryResult.strResult = Nothing
 			End If
 			dBReader1.Close()
+			Catch exExcept As Exception
+				qryResult.strResult = ""
+				qryResult.intReturnvalue = 1
+			End Try
 		ElseIf pub_DB_Server_Type = "MySQL" Then 'MySQL database
 			strSQL = Replace(strSQL, "\", "\\")
 			Dim dbCommand1 As New MySqlCommand(strSQL, pub_MySQL_DatabaseVerbinding)
@@ -184,28 +192,7 @@ Module mod_Query
 
 		If CheckInternetConnection() = True Then
 
-			If str_db_server_type = "MDB" Then
-				Try
-					Dim dbCommand1 As New OleDbCommand(strSQL, pub_MDB_DatabaseVerbinding)
-					intRowsAffected = dbCommand1.ExecuteNonQuery
-					intReturnValue = 0
-				Catch ex As Exception
-					intReturnValue = 1
-					strExcept = ex.Message
-				End Try
-
-			ElseIf str_db_server_type = "MySQL" Then
-				strSQL = Replace(strSQL, "\", "\\")
-				Try
-					Dim dbCommand1 As New MySqlCommand(strSQL, pub_MySQL_DatabaseVerbinding)
-					intRowsAffected = dbCommand1.ExecuteNonQuery
-					intReturnValue = 0
-				Catch ex As Exception
-					intReturnValue = 1
-					strExcept = ex.Message
-				End Try
-
-			End If
+			intReturnValue = funcExecuteNonQuery(strSQL, str_db_server_type, intRowsAffected, strExcept)
 		Else
 			intReturnValue = 2
 		End If

@@ -330,7 +330,7 @@ Module ModAccount
 
         Dim strLogging As String = Format(Now, "dd-MM-yyyy HH:mm:ss") & " MuziekDatabase.FuncAccountRequest : Account request"
         sqlStatement = "INSERT INTO TBL_ACCOUNTS ( USER_NAME, USER_PASSWORD_HASH, DATE_ACCOUNT_REQUEST, PC_IDENTIFIER, PC_HOSTNAME, PC_OS, DATE_ACCOUNT_REQUEST_TIMESTAMP, ACCOUNT_DELETED, APPLICATION_VERSION,  ACCOUNT_LOG, DATE_ACCOUNT_REQUEST_INITIAL, ACCOUNT_ID ) " & _
-            " SELECT @UserName AS USER_NAME, @Password AS USER_PASSWORD_HASH, @DateAccountRequest AS DATE_ACCOUNT_REQUEST, @PC_Identifier AS PC_IDENTIFIER, @PC_Hostname AS PC_HOSTNAME, @PC_OS AS PC_OS, @DateAccountRequestTimestamp AS DATE_ACCOUNT_REQUEST_TIMESTAMP, FALSE AS ACCOUNT_DELETED, ""2024.1.1"" AS APPLICATION_VERSION, @AccountLog AS ACCOUNT_LOG, @DateAccountRequest AS DATE_ACCOUNT_REQUEST_INITIAL, @AccountID;"
+            " SELECT @UserName AS USER_NAME, @Password AS USER_PASSWORD_HASH, @DateAccountRequest AS DATE_ACCOUNT_REQUEST, @PC_Identifier AS PC_IDENTIFIER, @PC_Hostname AS PC_HOSTNAME, @PC_OS AS PC_OS, @DateAccountRequestTimestamp AS DATE_ACCOUNT_REQUEST_TIMESTAMP, FALSE AS ACCOUNT_DELETED, @ApplicationVersion AS APPLICATION_VERSION, @AccountLog AS ACCOUNT_LOG, @DateAccountRequest AS DATE_ACCOUNT_REQUEST_INITIAL, @AccountID;"
 
         strConnectionStringAccounts = strAccountsServerConnectionString
 
@@ -346,6 +346,7 @@ Module ModAccount
         cmdAccounts.Parameters.AddWithValue("@DateAccountRequestTimestamp", DateAccountRequestTimestamp)
         cmdAccounts.Parameters.AddWithValue("@AccountLog", strLogging)
         cmdAccounts.Parameters.AddWithValue("@AccountID", _AccountID)
+        cmdAccounts.Parameters.AddWithValue("@ApplicationVersion", ApplicationVersion)
 
         Try
             cnAccounts.Open()
