@@ -32,7 +32,11 @@ Public Module Mod_variabelen
     Public pub_DB_Host As String
     Public pub_DB_User As String
     Public pub_DB_Password As String
-    Public pub_MDB_DatabaseVerbinding As New OleDbConnection
+    ''' <summary>
+    ''' Created when an Access database is opened (funcOpenConnectionWithDatabase): Mono has no OleDb,
+    ''' so constructing it here would stop the whole module from loading. Nothing until then.
+    ''' </summary>
+    Public pub_MDB_DatabaseVerbinding As OleDbConnection
     ''' <summary>
     ''' This is a public backing field. Writing it directly replaces the connection without the
     ''' open-state check in the property below.

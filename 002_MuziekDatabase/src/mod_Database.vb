@@ -74,6 +74,7 @@ Public Module mod_Database
                     strConnection &= ";Jet OLEDB:Database Password=" & strGlobalAccess2k16Password
                 End If
 
+                If pub_MDB_DatabaseVerbinding Is Nothing Then pub_MDB_DatabaseVerbinding = New OleDbConnection
                 If pub_MDB_DatabaseVerbinding.State <> ConnectionState.Closed Then pub_MDB_DatabaseVerbinding.Close()
                 pub_MDB_DatabaseVerbinding.ConnectionString = strConnection
                 pub_MDB_DatabaseVerbinding.Open()
@@ -110,7 +111,7 @@ Public Module mod_Database
                 Return False
             End Try
 
-            If pub_MDB_DatabaseVerbinding.State <> ConnectionState.Closed Then pub_MDB_DatabaseVerbinding.Close()
+            If pub_MDB_DatabaseVerbinding IsNot Nothing AndAlso pub_MDB_DatabaseVerbinding.State <> ConnectionState.Closed Then pub_MDB_DatabaseVerbinding.Close()
             If _MySQL_DatabaseVerbinding IsNot Nothing AndAlso _MySQL_DatabaseVerbinding IsNot cnNew AndAlso _MySQL_DatabaseVerbinding.State <> ConnectionState.Closed Then _MySQL_DatabaseVerbinding.Close()
             ' Assigned only now that it is open: the property reports every connection that is not.
             pub_MySQL_DatabaseVerbinding = cnNew
