@@ -11,9 +11,9 @@ Partial Public Class Frm_000
 
     ' ================================================================================================================================================
     ' Bij Shown
-    Private Sub Frm_000_Shown(sender As Object, e As EventArgs)
+    Private Sub Frm_000_Shown(sender As Object, e As EventArgs) Handles Me.Shown
 
-        Dim blLocalCheckClosingApp As Boolean
+        Dim blLocalCheckClosingApp As Boolean = True
         Dim mdaTempAccountState As MuziekDatabaseAccount.AccountState
         Dim blLocalAccountIsActivated As Boolean = False
         Dim blAutoReminderFormIsShown As Boolean = False
@@ -380,7 +380,7 @@ Partial Public Class Frm_000
                     ' Wijziging muziekdatabase eigen gehoste omgeving
                     If blGlobalHostedMySQLIsUsed Then
                         If My.Settings.db_hostedmysqldatabaseuser = "" Then
-                            pub_DB_User = GetHostedMySQLDatabaseUserName(My.Settings.db_hostedmysqldatabaseuser, pub_DB_Password, pub_DB_DatabaseName)
+                            pub_DB_User = GetHostedMySQLDatabaseUserName(My.Settings.acc_username, funcConvertPasswordFromPlaintextToHash(pub_DB_Password), pub_DB_DatabaseName)
                         Else
                             pub_DB_User = My.Settings.db_user
                         End If
@@ -864,7 +864,7 @@ Partial Public Class Frm_000
 
             If My.Settings.acc_verification_key.ToString.Length > 0 Then
                 Select Case funcCheckPendingAccountConfirmation(My.Settings.acc_verification_key.ToString)
-                    Case enumAccountPendingConfirmation.NoPendingConfirmation
+                    Case enumAccountPendingConfirmation.None
                         ' -> geen actie
                     Case Else
                         Dim frm993 As New Frm_993

@@ -67,7 +67,7 @@ Partial Public Class Frm_000
         End If
     End Sub
 
-    Private Sub tsmiWijzigenMediumtype_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub tsmiWijzigenMediumtype_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles tsmiWijzigenMediumtype.Click
         Dim blOpen As Boolean = False
         For Each frmCurrent As Form In Application.OpenForms
             If frmCurrent.Name = "Frm_412" Then blOpen = True

@@ -578,7 +578,7 @@ Partial Public Class Frm_000
 
     End Sub
 
-    Private Sub tsmiDuplicerenAlbum_Click(sender As Object, e As EventArgs)
+    Private Sub tsmiDuplicerenAlbum_Click(sender As Object, e As EventArgs) Handles tsmiDuplicerenAlbum.Click
         'Album dupliceren.
 
         'Check of Frm_408 is geopend.
@@ -604,7 +604,7 @@ Partial Public Class Frm_000
 
     End Sub
 
-    Private Sub tsmiGeavanceerdZoeken_Click(sender As Object, e As EventArgs)
+    Private Sub tsmiGeavanceerdZoeken_Click(sender As Object, e As EventArgs) Handles tsmiGeavanceerdZoeken.Click
         'Geavanceerd Zoeken.
 
         'Check of Frm_408 is geopend.
@@ -634,7 +634,7 @@ Partial Public Class Frm_000
 
     End Sub
 
-    Private Sub tsmiManageFiles_Click(sender As Object, e As EventArgs)
+    Private Sub tsmiManageFiles_Click(sender As Object, e As EventArgs) Handles tsmiManageFiles.Click
         'Beheren bestanden.
 
         'Check of Frm_809 is geopend.
@@ -661,7 +661,7 @@ Partial Public Class Frm_000
 
     End Sub
 
-    Private Sub tsmiSearchAdvanced_Click(sender As Object, e As EventArgs)
+    Private Sub tsmiSearchAdvanced_Click(sender As Object, e As EventArgs) Handles tsmiSearchAdvanced.Click
         'Geavanceerd Zoeken.
 
         'Check of Frm_408 is geopend.
@@ -691,7 +691,7 @@ Partial Public Class Frm_000
 
     End Sub
 
-    Private Sub tsmiAccountAanvragenActiveren_Click(sender As Object, e As EventArgs)
+    Private Sub tsmiAccountAanvragenActiveren_Click(sender As Object, e As EventArgs) Handles tsmiAccountAanvragenActiveren.Click
         'ACCOUNT AANVRAGEN of ACTIVEREN
 
         Dim Instance As New Frm_998(CBool(False))
@@ -703,7 +703,7 @@ Partial Public Class Frm_000
 
     End Sub
 
-    Private Sub tsmiAccountAanmelden_Click(sender As Object, e As EventArgs)
+    Private Sub tsmiAccountAanmelden_Click(sender As Object, e As EventArgs) Handles tsmiAccountAanmelden.Click
         'AANMELDEN.
 
         Dim Instance As New Frm_993
@@ -711,7 +711,7 @@ Partial Public Class Frm_000
 
     End Sub
 
-    Private Sub tsmiAccountBewerken_Click(sender As Object, e As EventArgs)
+    Private Sub tsmiAccountBewerken_Click(sender As Object, e As EventArgs) Handles tsmiAccountBewerken.Click
         'MUZIEKDATABASE ACCOUNT BEWERKEN.
 
         Dim Instance As New Frm_992
@@ -719,7 +719,7 @@ Partial Public Class Frm_000
 
     End Sub
 
-    Private Sub tsmiPortDatabase_Click(sender As Object, e As EventArgs)
+    Private Sub tsmiPortDatabase_Click(sender As Object, e As EventArgs) Handles tsmiPortDatabase.Click
 
         Dim Instance As New Frm_352
         Instance.ShowDialog()

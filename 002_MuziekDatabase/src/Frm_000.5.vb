@@ -25,7 +25,7 @@ Partial Public Class Frm_000
 #End Region
 
 #Region "MenuItems"
-	Private Sub tsbDiscogs_Click(sender As Object, e As EventArgs)
+	Private Sub tsbDiscogs_Click(sender As Object, e As EventArgs) Handles tsbDiscogs.Click
 		'Controleren of frm_501 openstaat
 		Dim blFound As Boolean = False
 		For Each Formutext As Form In Application.OpenForms
@@ -44,7 +44,7 @@ Partial Public Class Frm_000
 		End If
 	End Sub
 
-	Private Sub tsmiDiscogs_Click(sender As Object, e As EventArgs)
+	Private Sub tsmiDiscogs_Click(sender As Object, e As EventArgs) Handles tsmiDiscogs.Click
 		'Controleren of frm_501 openstaat
 		Dim blFound As Boolean = False
 		For Each Formutext As Form In Application.OpenForms
@@ -63,7 +63,7 @@ Partial Public Class Frm_000
 		End If
 	End Sub
 
-	Private Sub tsmiDiscogsFolders_Click(sender As Object, e As EventArgs)
+	Private Sub tsmiDiscogsFolders_Click(sender As Object, e As EventArgs) Handles tsmiDiscogsFolders.Click
 
 		If blGlobalDiscogsAuthorizedForAccount = True Then
 			'Controleren of frm_502 openstaat
@@ -87,7 +87,7 @@ Partial Public Class Frm_000
 		End If
 	End Sub
 
-	Private Sub tsmiExportDatabase_Click(sender As Object, e As EventArgs)
+	Private Sub tsmiExportDatabase_Click(sender As Object, e As EventArgs) Handles tsmiExportDatabase.Click
 		'Controleren of frm_410 openstaat
 		Dim blFound As Boolean = False
 		For Each Formutext As Form In Application.OpenForms
@@ -106,23 +106,23 @@ Partial Public Class Frm_000
 		End If
 	End Sub
 
-	Private Sub tsmiHDAPlayer_Click(sender As Object, e As EventArgs)
+	Private Sub tsmiHDAPlayer_Click(sender As Object, e As EventArgs) Handles tsmiHDAPlayer.Click, tsbtnHDAPlayer.Click
 		subStartAudioPlayer()
 	End Sub
 
-	Private Sub tsmiMuziekDatabaseVerkenner_Click(sender As Object, e As EventArgs)
+	Private Sub tsmiMuziekDatabaseVerkenner_Click(sender As Object, e As EventArgs) Handles tsmiMuziekDatabaseVerkenner.Click
 		subMuziekDatabaseVerkenner()
 	End Sub
 
-	Private Sub tsmiToevoegenHarddiskaudioTracks_1_Click(sender As Object, e As EventArgs)
+	Private Sub tsmiToevoegenHarddiskaudioTracks_1_Click(sender As Object, e As EventArgs) Handles tsmiToevoegenHarddiskaudioTracks_1.Click
 		DoAddHDATrack()
 	End Sub
 
-	Private Sub tsmiToevoegenHarddiskaudioTracks_2_Click(sender As Object, e As EventArgs)
+	Private Sub tsmiToevoegenHarddiskaudioTracks_2_Click(sender As Object, e As EventArgs) Handles tsmiToevoegenHarddiskaudioTracks_2.Click
 		DoAddHDATrack()
 	End Sub
 
-	Private Sub tsmiMuziekDatabaseVerkenner_Click_1(sender As Object, e As EventArgs)
+	Private Sub tsmiMuziekDatabaseVerkenner_Click_1(sender As Object, e As EventArgs) Handles tsmiMuziekDatabaseVerkenner1.Click, tsbtnMuziekDatabaseVerkenner.Click
 		subMuziekDatabaseVerkenner()
 	End Sub
 
@@ -136,31 +136,31 @@ Partial Public Class Frm_000
 		End Try
 	End Sub
 
-	Private Sub tsbtnHelp_Click(sender As Object, e As EventArgs)
+	Private Sub tsbtnHelp_Click(sender As Object, e As EventArgs) Handles tsbtnHelp.Click
 		subOpenOnlineHelp()
 	End Sub
 
-	Private Sub tsmiHelp_Click(sender As Object, e As EventArgs)
+	Private Sub tsmiHelp_Click(sender As Object, e As EventArgs) Handles tsmiHelp.Click
 		subOpenOnlineHelp()
 	End Sub
 
-	Private Sub tsbtnToevoegenLabel_Click(sender As Object, e As EventArgs)
+	Private Sub tsbtnToevoegenLabel_Click(sender As Object, e As EventArgs) Handles tsbtnToevoegenLabel.Click
 		subLocalAddLabel()
 	End Sub
 
-	Private Sub tsmiToevoegenLabel_Click(sender As Object, e As EventArgs)
+	Private Sub tsmiToevoegenLabel_Click(sender As Object, e As EventArgs) Handles tsmiToevoegenLabel.Click
 		subLocalAddLabel()
 	End Sub
 
-	Private Sub tsbtnLabelSearch_Click(sender As Object, e As EventArgs)
+	Private Sub tsbtnLabelSearch_Click(sender As Object, e As EventArgs) Handles tsbtnLabelSearch.Click
 		subLocalSearchLabel()
 	End Sub
 
-	Private Sub tsmiSearchLabel_Click(sender As Object, e As EventArgs)
+	Private Sub tsmiSearchLabel_Click(sender As Object, e As EventArgs) Handles tsmiSearchLabel.Click
 		subLocalSearchLabel()
 	End Sub
 
-	Private Sub tsbtnMessageNotification_Click(sender As Object, e As EventArgs)
+	Private Sub tsbtnMessageNotification_Click(sender As Object, e As EventArgs) Handles tsbtnMessageNotification.Click
 		tmrNewsButton.Enabled = False
 		tsbtnMessageNotification.Visible = False
 
@@ -170,7 +170,7 @@ Partial Public Class Frm_000
 		subformMessages.Show()
 	End Sub
 
-	Private Sub tmrNewsButton_Tick(sender As Object, e As EventArgs)
+	Private Sub tmrNewsButton_Tick(sender As Object, e As EventArgs) Handles tmrNewsButton.Tick
 		If tsbtnMessageNotification.Tag = "icon" Then
 			tsbtnMessageNotification.Image = My.Resources.newsflash_blank_new_32
 			tsbtnMessageNotification.Tag = ""
@@ -271,7 +271,7 @@ Partial Public Class Frm_000
 		WriteToLog("", "Frm_000.subLocalSetPasswordOnServer", swX.ElapsedMilliseconds, strComment, False)
 	End Sub
 
-	Private Sub tmrDatabaseConnection_Tick(sender As Object, e As EventArgs)
+	Private Sub tmrDatabaseConnection_Tick(sender As Object, e As EventArgs) Handles tmrDatabaseConnection.Tick
 
 		Dim blConnectionStateChanged = False
 		tmrDatabaseConnection.Enabled = False
@@ -353,7 +353,7 @@ Partial Public Class Frm_000
 		tmrDatabaseConnection.Enabled = True
 	End Sub
 
-	Private Sub tmrAppUptime_Tick(sender As Object, e As EventArgs)
+	Private Sub tmrAppUptime_Tick(sender As Object, e As EventArgs) Handles tmrAppUptime.Tick
 		Dim ts As TimeSpan = Now.Subtract(dtAppStarted)
 		tsslUsageTime.Text = ts.ToString("hh\:mm\:ss")
 
@@ -398,15 +398,15 @@ Partial Public Class Frm_000
 		End If
 	End Sub
 
-	Private Sub tsbtnAlbumAppend_Click(sender As Object, e As EventArgs)
+	Private Sub tsbtnAlbumAppend_Click(sender As Object, e As EventArgs) Handles tsbtnAlbumAppend.Click
 		subStartWizardAddAlbum(True)
 	End Sub
 
-	Private Sub tsmiAlbumAppend_Click(sender As Object, e As EventArgs)
+	Private Sub tsmiAlbumAppend_Click(sender As Object, e As EventArgs) Handles tsmiAlbumAppend.Click
 		subStartWizardAddAlbum(True)
 	End Sub
 
-	Private Sub tsmiCollectieAlbumAppend_Click(sender As Object, e As EventArgs)
+	Private Sub tsmiCollectieAlbumAppend_Click(sender As Object, e As EventArgs) Handles tsmiCollectieAlbumAppend.Click
 		subStartWizardAddAlbum(True)
 	End Sub
 
@@ -621,7 +621,7 @@ Partial Public Class Frm_000
 	End Sub
 	Private Sub tmrAccountRequestedCheckVerificationKeyMailed_Tick(sender As Object, e As EventArgs) Handles tmrAccountRequestedCheckVerificationKeyMailed.Tick
 		If mdaGlobalAccountState = MuziekDatabaseAccount.AccountState.Requested Then
-			Dim intResult As Short = funcCheckVerificationKeyMailed(My.Settings.acc_local_verification_key)
+			Dim intResult As Short = funcCheckVerificationKeyMailed(My.Settings.account_id)
 		End If
 	End Sub
 
@@ -697,16 +697,16 @@ Partial Public Class Frm_000
 
 #Region "Replace resize events"
 
-	Private Sub Frm_000_ResizeEnd(sender As Object, e As EventArgs)
+	Private Sub Frm_000_ResizeEnd(sender As Object, e As EventArgs) Handles Me.ResizeEnd
 		blResizing = False
 		subLocalReOpenMuziekDatabaseDesktop()
 	End Sub
-	Private Sub Frm_000_Resize(sender As Object, e As EventArgs)
+	Private Sub Frm_000_Resize(sender As Object, e As EventArgs) Handles Me.Resize
 		If blResizing = False Then
 			subLocalReOpenMuziekDatabaseDesktop()
 		End If
 	End Sub
-	Private Sub Frm_000_ResizeBegin(sender As Object, e As EventArgs)
+	Private Sub Frm_000_ResizeBegin(sender As Object, e As EventArgs) Handles Me.ResizeBegin
 		blResizing = True
 	End Sub
 

@@ -311,17 +311,17 @@ Partial Public Class Frm_000
         Me.Cursor = Cursors.Arrow
     End Sub
 
-    Private Sub tsmiOpenenDatabase_Click(sender As Object, e As EventArgs)
+    Private Sub tsmiOpenenDatabase_Click(sender As Object, e As EventArgs) Handles tsmiDatabaseOpenen.Click
         MenuDatabaseOpenen()
         ' Runs after MenuDatabaseOpenen returns, whether or not a database was actually opened.
         AddMenuRecentlyUsedDatabases()
     End Sub
 
-    Private Sub tsmiMakenNieuweDatabase_Click(sender As Object, e As EventArgs)
+    Private Sub tsmiMakenNieuweDatabase_Click(sender As Object, e As EventArgs) Handles tsmiDatabaseMaken.Click
         MenuDatabaseMaken()
     End Sub
 
-    Private Sub tsmiZoekenArtiest_Click(sender As Object, e As EventArgs)
+    Private Sub tsmiZoekenArtiest_Click(sender As Object, e As EventArgs) Handles tsmiZoekenArtiest.Click
         If blConnectStatus Then
             Dim frmSearchArtiest As New Frm_102
             frmSearchArtiest.MdiParent = Me
@@ -329,7 +329,7 @@ Partial Public Class Frm_000
         End If
     End Sub
 
-    Private Sub tsmiInstellingen_Click(sender As Object, e As EventArgs)
+    Private Sub tsmiInstellingen_Click(sender As Object, e As EventArgs) Handles tsmiInstellingen.Click, tsbtnInstellingen.Click
         Dim blFormState = False
         For Each frm As Form In Application.OpenForms
             If frm.Name = "Frm_804" Then
@@ -344,7 +344,7 @@ Partial Public Class Frm_000
             frmGlobSettings.ShowDialog()
         End If
     End Sub
-    Private Sub tsmiMediumtype_Click(sender As Object, e As EventArgs)
+    Private Sub tsmiMediumtype_Click(sender As Object, e As EventArgs) Handles tsmiMediumtype.Click
         'Controleren of een formulier reeds geopend is:
         Dim blFormState = False
         'Mediumtype
@@ -359,7 +359,7 @@ Partial Public Class Frm_000
         End If
     End Sub
 
-    Private Sub tsmiInfo_Click(sender As Object, e As EventArgs)
+    Private Sub tsmiInfo_Click(sender As Object, e As EventArgs) Handles tsmiInfo.Click
         Dim blFormState = False
         'Informatie
         For Each frm As Form In Application.OpenForms
@@ -373,7 +373,7 @@ Partial Public Class Frm_000
         End If
     End Sub
 
-    Private Sub tsmiTekstConversie_Click(sender As Object, e As EventArgs)
+    Private Sub tsmiTekstConversie_Click(sender As Object, e As EventArgs) Handles tsmiTekstConversie.Click
         Dim blFormState = False
         For Each frm As Form In Application.OpenForms
             If frm.Name = "Frm_803" Then
@@ -388,11 +388,11 @@ Partial Public Class Frm_000
 
     End Sub
 
-    Private Sub tsmiDatabaseOverzicht1_Click(sender As Object, e As EventArgs)
+    Private Sub tsmiDatabaseOverzicht1_Click(sender As Object, e As EventArgs) Handles tsmiDatabaseOverzicht1.Click
         MenuDatabaseOverzicht()
     End Sub
 
-    Private Sub tsmiVerlanglijstOverzicht_Click(sender As Object, e As EventArgs)
+    Private Sub tsmiVerlanglijstOverzicht_Click(sender As Object, e As EventArgs) Handles tsmiVerlanglijstOverzicht.Click
         Dim blFormState = False
         For Each frm As Form In Application.OpenForms
             If frm.Name = "Frm_226" Then
@@ -406,7 +406,7 @@ Partial Public Class Frm_000
         End If
     End Sub
 
-    Private Sub tsmiVerlangLijstItemToevoegen_Click(sender As Object, e As EventArgs)
+    Private Sub tsmiVerlangLijstItemToevoegen_Click(sender As Object, e As EventArgs) Handles tsmiVerlangLijstItemToevoegen.Click
         If blUpgrading = False Then
             ' Frm_225 receives Nothing and is shown modal; only blUpgrading blocks it, not the
             ' connection state.
@@ -415,13 +415,13 @@ Partial Public Class Frm_000
         End If
     End Sub
 
-    Private Sub tsmiToevoegenArtiest_Click(sender As Object, e As EventArgs)
+    Private Sub tsmiToevoegenArtiest_Click(sender As Object, e As EventArgs) Handles tsmiToevoegenArtiest.Click
         If blConnectStatus Then
             DoAddArtiest()
         End If
     End Sub
 
-    Private Sub tsmiZoekenAlbum_Click(sender As Object, e As EventArgs)
+    Private Sub tsmiZoekenAlbum_Click(sender As Object, e As EventArgs) Handles tsmiZoekenAlbum.Click
         If blConnectStatus Then
             Dim frmSearchAlbum As New Frm_105
             frmSearchAlbum.MdiParent = Me
@@ -429,13 +429,13 @@ Partial Public Class Frm_000
         End If
     End Sub
 
-    Private Sub tsmiWizardCompleteren_Click(sender As Object, e As EventArgs)
+    Private Sub tsmiWizardCompleteren_Click(sender As Object, e As EventArgs) Handles tsmiWizardCompleteren.Click
         If blConnectStatus Then
             subStartWizardAddAlbum(True)
         End If
     End Sub
 
-    Private Sub tsmiHernummeren_Click(sender As Object, e As EventArgs)
+    Private Sub tsmiHernummeren_Click(sender As Object, e As EventArgs) Handles tsmiHernummeren.Click
         Dim blFormState = False
         For Each frm As Form In Application.OpenForms
             If frm.Name = "Frm_401" Then
@@ -452,17 +452,17 @@ Partial Public Class Frm_000
 
     End Sub
 
-    Private Sub tsmiToevoegenAlbum_Click(sender As Object, e As EventArgs)
+    Private Sub tsmiToevoegenAlbum_Click(sender As Object, e As EventArgs) Handles tsmiToevoegenAlbum.Click
         subStartWizardAddAlbum(False)
     End Sub
 
-    Private Sub tsmiWizardToevoegen_Click(sender As Object, e As EventArgs)
+    Private Sub tsmiWizardToevoegen_Click(sender As Object, e As EventArgs) Handles tsmiWizardToevoegen.Click
         If blConnectStatus Then
             subStartWizardAddAlbum(False)
         End If
     End Sub
 
-    Private Sub tsmiMuziekDatabaseOnline_Click(sender As Object, e As EventArgs)
+    Private Sub tsmiMuziekDatabaseOnline_Click(sender As Object, e As EventArgs) Handles tsmiMuziekDatabaseOnline.Click
         Dim myStringAddress As String = "http://www.music-catalog.example"
         ' Process.Start with a URL hands it to the shell, which opens the default browser under
         ' .NET Framework. Any failure, such as no registered handler, is reported as error 30073
@@ -478,17 +478,17 @@ Partial Public Class Frm_000
 
 
     'Toolbar:
-    Private Sub tsbtnDatabaseOverzicht_Click(sender As Object, e As EventArgs)
+    Private Sub tsbtnDatabaseOverzicht_Click(sender As Object, e As EventArgs) Handles tsbtnDatabaseOverzicht.Click
         MenuDatabaseOverzicht()
     End Sub
 
 
-    Private Sub tsbtnOpenenDatabase_Click(sender As Object, e As EventArgs)
+    Private Sub tsbtnOpenenDatabase_Click(sender As Object, e As EventArgs) Handles tsbtnOpenenDatabase.Click
         MenuDatabaseOpenen()
         AddMenuRecentlyUsedDatabases()
     End Sub
 
-    Private Sub tsbtnMakenNieuweDatabase_Click(sender As Object, e As EventArgs)
+    Private Sub tsbtnMakenNieuweDatabase_Click(sender As Object, e As EventArgs) Handles tsbtnMakenNieuweDatabase.Click
         MenuDatabaseMaken()
     End Sub
 
@@ -496,7 +496,7 @@ Partial Public Class Frm_000
     ''' No blConnectStatus check, unlike the menu handler; this relies on
     ''' DoInitializeMenuAndToolBar(False) disabling the button.
     ''' </summary>
-    Private Sub tsbtnToevoegenArtiest_Click(sender As Object, e As EventArgs)
+    Private Sub tsbtnToevoegenArtiest_Click(sender As Object, e As EventArgs) Handles tsbtnToevoegenArtiest.Click
         DoAddArtiest()
     End Sub
 
@@ -504,11 +504,11 @@ Partial Public Class Frm_000
     ''' No blConnectStatus check; while disconnected the button is disabled by
     ''' DoInitializeMenuAndToolBar(False).
     ''' </summary>
-    Private Sub tsbtnToevoegenAlbum_Click(sender As Object, e As EventArgs)
+    Private Sub tsbtnToevoegenAlbum_Click(sender As Object, e As EventArgs) Handles tsbtnToevoegenAlbum.Click
         subStartWizardAddAlbum(False)
     End Sub
 
-    Private Sub tsbtnWizardToevoegen_Click(sender As Object, e As EventArgs)
+    Private Sub tsbtnWizardToevoegen_Click(sender As Object, e As EventArgs) Handles tsbtnWizardToevoegen.Click
         subStartWizardAddAlbum(False)
     End Sub
 
@@ -539,11 +539,11 @@ Partial Public Class Frm_000
         End If
     End Sub
 
-    Private Sub tsbtnWizardCompleteren_Click(sender As Object, e As EventArgs)
+    Private Sub tsbtnWizardCompleteren_Click(sender As Object, e As EventArgs) Handles tsbtnWizardCompleteren.Click
         subStartWizardAddAlbum(True)
     End Sub
 
-    Private Sub tsbtnZoekenArtiest_Click(sender As Object, e As EventArgs)
+    Private Sub tsbtnZoekenArtiest_Click(sender As Object, e As EventArgs) Handles tsbtnZoekenArtiest.Click
         If blConnectStatus Then
             Dim frmSearchArtiest As New Frm_102
             frmSearchArtiest.MdiParent = Me
@@ -554,7 +554,7 @@ Partial Public Class Frm_000
 
 
 
-    Private Sub tsbtnZoekenAlbum_Click(sender As Object, e As EventArgs)
+    Private Sub tsbtnZoekenAlbum_Click(sender As Object, e As EventArgs) Handles tsbtnZoekenAlbum.Click
         If blConnectStatus Then
             Dim frmSearchAlbum As New Frm_105
             frmSearchAlbum.MdiParent = Me
@@ -562,11 +562,11 @@ Partial Public Class Frm_000
         End If
     End Sub
 
-    Private Sub tsbtnZoekenTrack_Click(sender As Object, e As EventArgs)
+    Private Sub tsbtnZoekenTrack_Click(sender As Object, e As EventArgs) Handles tsbtnZoekenTrack.Click
         OpenFormZoekenTracks()
     End Sub
 
-    Private Sub tsmiZoekentrack_Click(sender As Object, e As EventArgs)
+    Private Sub tsmiZoekentrack_Click(sender As Object, e As EventArgs) Handles tsmiZoekentrack.Click
         OpenFormZoekenTracks()
     End Sub
 
@@ -596,7 +596,7 @@ Partial Public Class Frm_000
         End If
     End Sub
 
-    Private Sub tsbtnVerlanglijstOverzicht_Click(sender As Object, e As EventArgs)
+    Private Sub tsbtnVerlanglijstOverzicht_Click(sender As Object, e As EventArgs) Handles tsbtnVerlanglijstOverzicht.Click
         Dim blFormState = False
         For Each frm As Form In Application.OpenForms
             If frm.Name = "Frm_226" Then
@@ -610,41 +610,41 @@ Partial Public Class Frm_000
         End If
     End Sub
 
-    Private Sub tsbtnVerlanglijstItemToevoegen_Click(sender As Object, e As EventArgs)
+    Private Sub tsbtnVerlanglijstItemToevoegen_Click(sender As Object, e As EventArgs) Handles tsbtnVerlanglijstItemToevoegen.Click
         If blUpgrading = False Then
             Dim frmVerlangLijstItemToevoegen As New Frm_225(Nothing)
             frmVerlangLijstItemToevoegen.ShowDialog()
         End If
     End Sub
 
-    Private Sub tsbtnHardDiskAudioTrack_Click(sender As Object, e As EventArgs)
+    Private Sub tsbtnHardDiskAudioTrack_Click(sender As Object, e As EventArgs) Handles tsbtnHardDiskAudioTrack.Click
         DoAddHDATrack()
 
     End Sub
 
-    Private Sub tsmiCollectieToevoegenArtiest_Click(sender As Object, e As EventArgs)
+    Private Sub tsmiCollectieToevoegenArtiest_Click(sender As Object, e As EventArgs) Handles tsmiCollectieToevoegenArtiest.Click
         If blConnectStatus Then
             DoAddArtiest()
         End If
     End Sub
 
-    Private Sub tsmiCollectieToevoegenAlbum_Click(sender As Object, e As EventArgs)
+    Private Sub tsmiCollectieToevoegenAlbum_Click(sender As Object, e As EventArgs) Handles tsmiCollectieToevoegenAlbum.Click
         subStartWizardAddAlbum(False)
     End Sub
 
-    Private Sub tsmiCollectieToevoegenWizardToevoegen_Click(sender As Object, e As EventArgs)
+    Private Sub tsmiCollectieToevoegenWizardToevoegen_Click(sender As Object, e As EventArgs) Handles tsmiCollectieToevoegenWizardToevoegen.Click
         If blConnectStatus Then
             subStartWizardAddAlbum(False)
         End If
     End Sub
 
-    Private Sub tsmiCollectieToevoegenWizardCompleteren_Click(sender As Object, e As EventArgs)
+    Private Sub tsmiCollectieToevoegenWizardCompleteren_Click(sender As Object, e As EventArgs) Handles tsmiCollectieToevoegenWizardCompleteren.Click
         If blConnectStatus Then
             subStartWizardAddAlbum(True)
         End If
     End Sub
 
-    Private Sub tsmiHardDiskAudioSpeler_Click(sender As Object, e As EventArgs)
+    Private Sub tsmiHardDiskAudioSpeler_Click(sender As Object, e As EventArgs) Handles tsmiHardDiskAudioSpeler.Click
         subStartAudioPlayer()
     End Sub
 
@@ -721,7 +721,7 @@ Partial Public Class Frm_000
     End Sub
 
 
-    Private Sub tsmiWeergaveAanpassen_Click(sender As Object, e As EventArgs)
+    Private Sub tsmiWeergaveAanpassen_Click(sender As Object, e As EventArgs) Handles tsmiWeergaveAanpassen.Click
         Dim blFormState = False
         For Each frm As Form In Application.OpenForms
             If frm.Name = "Frm_808" Then
