@@ -122,7 +122,7 @@ Partial Public Class Frm_011
         ns_Functions.DoRunSQL(strSQL, pub_DB_Server_Type)
 
         ' Both branches tick once, so the bar reaches 7 whichever way this goes.
-        If DoesIndexExits("TBL_503", "R060") Then
+        If DoesIndexExist("TBL_503", "R060", pub_DB_Server_Type) Then
             ProgressBar1.Value = ProgressBar1.Value + 1
 
             lstStatus.Items.Add("     Hernoemen index TBL_503.MUZIEKUITGEVER_ID ...")
@@ -482,7 +482,7 @@ Partial Public Class Frm_011
         lstStatus.Focus()
     End Sub
 
-    Private Sub Frm_011_FormClosing(sender As Object, e As FormClosingEventArgs)
+    Private Sub Frm_011_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
         ' Cancelling the close does not stop the DialogResult mapping below, so the result is
         ' still assigned while updating.
         If blIsUpdatingNow Then
@@ -499,7 +499,7 @@ Partial Public Class Frm_011
         End If
     End Sub
 
-    Private Sub Frm_011_Shown(sender As Object, e As EventArgs)
+    Private Sub Frm_011_Shown(sender As Object, e As EventArgs) Handles Me.Shown
         ' The upgrade runs on the UI thread inside Shown. This flag makes FormClosing cancel any
         ' close request until the whole chain has finished.
         blIsUpdatingNow = True
