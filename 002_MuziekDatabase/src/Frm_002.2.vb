@@ -198,7 +198,7 @@ Partial Public Class Frm_002
         End If
     End Sub
 
-    Private Sub Frm_002_Load(sender As Object, e As EventArgs)
+    Private Sub Frm_002_Load(sender As Object, e As EventArgs) Handles Me.Load
         pnl_Main.Width = 528
         pnl_Main.Height = 312
 
@@ -402,7 +402,7 @@ Partial Public Class Frm_002
             txtAdminUserName.Text = ""
             txtAdminPassword.Text = ""
 
-            pgbHostedMySQLCreateDatabase.Value = 0
+            pgbMySQLCreateDatabase.Value = 0
             pgbMySQLCreateDatabase.Visible = False
             txtHostNaam.Focus()
         End If

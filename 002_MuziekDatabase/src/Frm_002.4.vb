@@ -4,7 +4,7 @@ Partial Public Class Frm_002
     ''' <summary>
     ''' Shows only the open panel that matches the checked database type.
     ''' </summary>
-    Private Sub btnDatabaseExistingSelectTypeNext_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnDatabaseExistingSelectTypeNext_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDatabaseExistingSelectTypeNext.Click
         ' If no option is checked, nothing changes and the type panel stays visible.
         If rbDatabaseExistingMDB.Checked = True Then
             pnlDataBaseExistingMDBOpen.Visible = True
@@ -23,7 +23,7 @@ Partial Public Class Frm_002
     ''' schema version, migrates schemas 9 through 44 through Frm_011, and opens the application
     ''' desktop. The summary panel is shown only on success.
     ''' </summary>
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         Me.Cursor = Cursors.WaitCursor
 
         Dim blGlobalHostedMySQLNextStep As Boolean
@@ -248,7 +248,7 @@ Partial Public Class Frm_002
 
     End Sub
 
-    Private Sub DataBaseExistingHostedMySQLOpenCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub DataBaseExistingHostedMySQLOpenCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DataBaseExistingHostedMySQLOpenCancel.Click
         ' Returns to the type choice without clearing the hosted fields. They are reset the next
         ' time this panel is shown.
         pnlDataBaseExistingHostedMySQLOpen.Visible = False
@@ -259,7 +259,7 @@ Partial Public Class Frm_002
     ''' Opens a database on the hosted server. Same version rules as the self-managed path, but the
     ''' account name is looked up and the settings are saved before the schema version is known.
     ''' </summary>
-    Private Sub DataBaseExistingHostedMySQLOpenNext_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub DataBaseExistingHostedMySQLOpenNext_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DataBaseExistingHostedMySQLOpenNext.Click
 
         Me.Cursor = Cursors.WaitCursor
 
@@ -389,7 +389,7 @@ Partial Public Class Frm_002
                     '***************************
                     '*** Controleer rechten
                     '***************************
-                    If mod_Database.DoCheckMySQLUserPrivileges(txtExistingDBMySQLDatabaseName.Text) = True Then
+                    If mod_Database.DoCheckMySQLUserPrivileges(strMySQLDatabaseNamePara) = True Then
 
                         Dim oldVersion As New Frm_011
 
@@ -484,7 +484,7 @@ Partial Public Class Frm_002
     ''' VisibleChanged fires on hide as well as on show. The fields are cleared only on show, so
     ''' going back to this panel throws away what was typed before.
     ''' </summary>
-    Private Sub pnlDataBaseExistingMySQLOpen_VisibleChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub pnlDataBaseExistingMySQLOpen_VisibleChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles pnlDataBaseExistingMySQLOpen.VisibleChanged
         If pnlDataBaseExistingMySQLOpen.Visible = True Then
             txtExistingDBMySQLHost.Text = ""
             txtExistingDBMySQLPort.Text = ""
@@ -495,13 +495,13 @@ Partial Public Class Frm_002
         End If
     End Sub
 
-    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
         ' Returns to the type choice. The MySQL fields are cleared when that panel is shown again.
         pnlDataBaseExistingMySQLOpen.Visible = False
         pnlDatabaseExistingSelectType.Visible = True
     End Sub
 
-    Private Sub pnlDataBaseExistingHostedMySQLOpen_VisibleChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub pnlDataBaseExistingHostedMySQLOpen_VisibleChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles pnlDataBaseExistingHostedMySQLOpen.VisibleChanged
 
         If pnlDataBaseExistingHostedMySQLOpen.Visible = True Then
 
@@ -534,7 +534,7 @@ Partial Public Class Frm_002
 
             ElseIf strAccStatus = "Requested" Then
 
-                Label36.Text = "Vermeld hier je aanmeldgegevens om je database op onze database-server te openen. " &
+                Label45.Text = "Vermeld hier je aanmeldgegevens om je database op onze database-server te openen. " &
                     "Je hebt een account aangevraagd, je gebruikersnaam en wachtwoord hebben we al ingevuld. Je kunt op de knop 'Volgende' klikken."
 
                 strMySQLUser = My.Settings.acc_username
@@ -550,7 +550,7 @@ Partial Public Class Frm_002
 
             Else
 
-                Label36.Text = "Vermeld hier je aanmeldgegevens om je database op onze database-server te openen. " &
+                Label45.Text = "Vermeld hier je aanmeldgegevens om je database op onze database-server te openen. " &
                     "Je hebt nog geen account, deze kun je later aanvragen op basis van de gegevens die je hier opgeeft."
 
                 txtDataBaseExistingHostedMySQLEMailAdres.Text = ""
@@ -586,12 +586,12 @@ Partial Public Class Frm_002
     ''' <summary>
     ''' Leaves key validation for later and returns to the action choice.
     ''' </summary>
-    Private Sub btnProvideKeyLater_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnProvideKeyLater_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnProvideKeyLater.Click
         pnlAccountNewValidateVerificationKey.Visible = False
         pnlDataBaseChoseAction.Visible = True
     End Sub
 
-    Private Sub cbCloudDatabase_DropDown(sender As Object, e As EventArgs)
+    Private Sub cbCloudDatabase_DropDown(sender As Object, e As EventArgs) Handles cbCloudDatabase.DropDown
         ' Hashes the password as typed at the moment the list opens, so the databases listed
         ' follow the e-mail and password currently in the fields.
         Dim strHashedPassword As String = AccountFunctions.ModAccount.funcConvertPasswordFromPlaintextToHash(txtDataBaseExistingHostedMySQLPassword.Text)

@@ -58,10 +58,9 @@ Partial Public Class Frm_002
     Private blLogonSuccesfull As Boolean
     ''' <summary>
     ''' This is a form-level field, so a connection assigned in one handler is still reachable from
-    ''' the others. It is Nothing until then, and using it before assignment throws a
-    ''' NullReferenceException.
+    ''' the others.
     ''' </summary>
-    Private cnMySQLConnection As MySqlConnection
+    Private cnMySQLConnection As New MySqlConnection
 
 #Region "MessageText"
     ''' <summary>

@@ -333,6 +333,14 @@ Partial Public Class Frm_002
 
                         End If
 
+                    Else
+
+                        subParameterLoadFromConfigTable()
+                        ParameterCheckAndConvert()
+                        subOpenMuziekDatabaseDesktop()
+
+                        CreateEntryRecentlyUsedDatabase("MDB", txtExistingDBLocation.Text, "", 0, "", "", False, False)
+
                     End If
 
                 ElseIf intreturncurrentDBVersion <= 45 And intreturncurrentDBVersion >= 9 Then
@@ -370,6 +378,14 @@ Partial Public Class Frm_002
 
                         Me.Cursor = Cursors.Arrow
                         Frm_000.Cursor = Cursors.Arrow
+
+                    ElseIf myForm.DialogResult = Windows.Forms.DialogResult.OK Then
+
+                        subParameterLoadFromConfigTable()
+                        ParameterCheckAndConvert()
+                        subOpenMuziekDatabaseDesktop()
+
+                        CreateEntryRecentlyUsedDatabase("MDB", txtExistingDBLocation.Text, "", 0, "", "", False, False)
 
                     Else
 

@@ -614,13 +614,13 @@ Partial Public Class Frm_002
 
     End Sub
 
-    Private Sub btnDatabaseExistingSelectTypeCancel_Click(sender As Object, e As EventArgs)
+    Private Sub btnDatabaseExistingSelectTypeCancel_Click(sender As Object, e As EventArgs) Handles btnDatabaseExistingSelectTypeCancel.Click
         pnlDatabaseExistingSelectType.Visible = False
         pnlDataBaseChoseAction.Visible = True
 
     End Sub
 
-    Private Sub pnlDatabaseExistingSelectType_VisibleChanged(sender As Object, e As EventArgs)
+    Private Sub pnlDatabaseExistingSelectType_VisibleChanged(sender As Object, e As EventArgs) Handles pnlDatabaseExistingSelectType.VisibleChanged
         If pnlDatabaseExistingSelectType.Visible Then
 
             rbDatabaseExistingHostedMySQL.Checked = True
