@@ -1,7 +1,12 @@
 Imports MuziekDatabase
+Imports MySql.Data.MySqlClient
 
 ' The start of the program: what its main window and its trial rest on.
 Public Class StartTests
+
+    Private Const DbHost As String = "127.0.0.1"
+    Private Const DbAdmin As String = "md_app_admin"
+    Private Const DbAdminPassword As String = "YOUR_MYSQL_ADMIN_PASSWORD"
 
     <Fact>
     Public Sub FirstRunStartsInTrialFromTheSentinelDate()
@@ -10,5 +15,180 @@ Public Class StartTests
         Assert.Equal(#11/1/2008#, s.app_installation_date)
         Assert.True(s.app_first_run)
     End Sub
+
+    ' The start connects the main window to the MySQL database of the settings; the next start
+    ' reopens the same database.
+    <Fact>
+    Public Sub StartConnectsToNewMySQLDatabaseAndSecondStartReopensIt()
+        Const strDb As String = "start_t_connect"
+        RunOnUiThread(
+            Sub()
+                Try
+                    CreateDatabase(strDb)
+                    PrepareSettings(strDb, Now.Date)
+
+                    Dim frm = StartMainWindow()
+                    Assert.False(frm.IsDisposed)
+                    Assert.True(blConnectStatus)
+                    Assert.Equal("Database: " & strDb, frm.tsslDatabaseName.Text)
+                    Assert.True(frm.tsmiMenuInvoer.Enabled)
+                    CloseMainWindow(frm)
+                    Assert.Equal(ConnectionState.Closed, pub_MySQL_DatabaseVerbinding.State)
+
+                    Dim frmSecond = StartMainWindow()
+                    Assert.False(frmSecond.IsDisposed)
+                    Assert.True(blConnectStatus)
+                    Assert.Equal(strDb, pub_DB_DatabaseName)
+                    Assert.Equal("Database type: MySQL Server", frmSecond.tsslDatabaseType.Text)
+                    CloseMainWindow(frmSecond)
+                Finally
+                    DropDatabase(strDb)
+                    Global.MuziekDatabase.My.MySettings.Default.Reset()
+                End Try
+            End Sub)
+    End Sub
+
+    ' Without an account on the accounts server the trial ends 30 days after installation: the
+    ' start then demands an account (Frm_998) and closes the application when none is requested.
+    <Fact>
+    Public Sub AccountCheckAfterTrialClosesTheApplication()
+        RunOnUiThread(
+            Sub()
+                Try
+                    PrepareSettings("", Now.Date.AddDays(-31))
+                    Dim s = Global.MuziekDatabase.My.MySettings.Default
+                    s.db_server_type = ""
+                    s.Save()
+
+                    Dim frm = StartMainWindow()
+                    Assert.True(frm.IsDisposed)
+                    Assert.False(blConnectStatus)
+                    Assert.Equal("Unknown", s.acc_status)
+                    ' Only an answer of the accounts server (not the fallback on a server error) sets this date.
+                    Assert.NotEqual("", s.acc_date_not_valid_timestamp)
+                Finally
+                    Global.MuziekDatabase.My.MySettings.Default.Reset()
+                End Try
+            End Sub)
+    End Sub
+
+    ' A database of version 44 is upgraded to 45 by Frm_011 when the start opens it.
+    <Fact>
+    Public Sub StartUpgradesOlderDatabaseTo45()
+        Const strDb As String = "start_t_upgrade"
+        RunOnUiThread(
+            Sub()
+                Try
+                    CreateDatabase(strDb)
+                    Using cn As New MySqlConnection(AdminConnectionString(strDb))
+                        cn.Open()
+                        For Each strSQL As String In {"ALTER TABLE TBL_502 ADD COLUMN UITVOERING VARCHAR(50) NULL",
+                                                      "ALTER TABLE TBL_503 ADD COLUMN UITVOERING VARCHAR(50) NULL",
+                                                      "UPDATE TBL_018 SET ITEM_VALUE = '44' WHERE ITEM = 'DB_VERSION'"}
+                            Call New MySqlCommand(strSQL, cn).ExecuteNonQuery()
+                        Next
+                    End Using
+                    PrepareSettings(strDb, Now.Date)
+
+                    Dim frm = StartMainWindow()
+                    Assert.True(blConnectStatus)
+                    CloseMainWindow(frm)
+
+                    Using cn As New MySqlConnection(AdminConnectionString(strDb))
+                        cn.Open()
+                        Assert.Equal("45", CStr(New MySqlCommand("SELECT ITEM_VALUE FROM TBL_018 WHERE ITEM = 'DB_VERSION'", cn).ExecuteScalar()))
+                        Assert.Equal(0L, CLng(New MySqlCommand("SELECT COUNT(*) FROM information_schema.COLUMNS WHERE TABLE_SCHEMA = '" & strDb & "' AND TABLE_NAME = 'TBL_502' AND COLUMN_NAME = 'UITVOERING'", cn).ExecuteScalar()))
+                    End Using
+                Finally
+                    DropDatabase(strDb)
+                    Global.MuziekDatabase.My.MySettings.Default.Reset()
+                End Try
+            End Sub)
+    End Sub
+
+#Region "Helpers"
+    Private Shared Function AdminConnectionString(strDb As String) As String
+        Return "Server=" & DbHost & ";Port=3306;Database=" & strDb & ";Uid=" & DbAdmin & ";Pwd=" & DbAdminPassword & ";Pooling=false;"
+    End Function
+
+    Private Shared Sub CreateDatabase(strDb As String)
+        DropDatabase(strDb)
+        Dim cn As New MySqlConnection(AdminConnectionString("mysql"))
+        Assert.True(mod_Database.DoCreateMySQLDatabase(strDb, New ProgressBar With {.Maximum = 100}, cn))
+    End Sub
+
+    Private Shared Sub DropDatabase(strDb As String)
+        Using cn As New MySqlConnection(AdminConnectionString("mysql"))
+            cn.Open()
+            Call New MySqlCommand("DROP DATABASE IF EXISTS `" & strDb & "`", cn).ExecuteNonQuery()
+        End Using
+    End Sub
+
+    ' Settings of an installation in its trial (no account) with the given database.
+    Private Shared Sub PrepareSettings(strDb As String, dtInstalled As Date)
+        Dim s = Global.MuziekDatabase.My.MySettings.Default
+        s.Reset()
+        s.app_first_run = False
+        s.app_installation_date = dtInstalled
+        s.db_server_type = "MySQL"
+        s.db_host = DbHost
+        s.db_port = "3306"
+        s.db_databasename = strDb
+        s.db_user = DbAdmin
+        s.db_password = DbAdminPassword
+        s.Save()
+
+        ' No outside time server and no session logging (with its geolocation look-up) in tests.
+        blGlobalSkipInternetTime = True
+        blCommandLineArgumentSkipAppLogging = True
+        _blConnectStatus = False
+        blUpgrading = False
+    End Sub
+
+    ' Shows the main window (the default instance, as the program's start does) and waits until
+    ' its start sequence is done; every dialog that the start shows is closed as soon as it opens.
+    Private Shared Function StartMainWindow() As Frm_000
+        Dim tmrCloser As New Timer With {.Interval = 250}
+        AddHandler tmrCloser.Tick,
+            Sub()
+                For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+                    If f.Modal Then f.Close()
+                Next
+            End Sub
+        tmrCloser.Start()
+
+        Dim frm As Frm_000 = Global.MuziekDatabase.My.MyProject.Forms.Frm_000
+        frm.Show()
+        Dim sw = Stopwatch.StartNew()
+        Do While Not frm.IsDisposed AndAlso Not frm.tmrAppUptime.Enabled AndAlso sw.Elapsed.TotalSeconds < 120
+            Application.DoEvents()
+            Threading.Thread.Sleep(20)
+        Loop
+        tmrCloser.Stop()
+        tmrCloser.Dispose()
+        Return frm
+    End Function
+
+    Private Shared Sub CloseMainWindow(frm As Frm_000)
+        blGlobalConfirmOnClosingApp = False
+        frm.Close()
+    End Sub
+
+    Private Shared Sub RunOnUiThread(body As Action)
+        Dim exError As Exception = Nothing
+        Dim t As New Threading.Thread(
+            Sub()
+                Try
+                    body()
+                Catch ex As Exception
+                    exError = ex
+                End Try
+            End Sub)
+        t.SetApartmentState(Threading.ApartmentState.STA)
+        t.Start()
+        t.Join()
+        If exError IsNot Nothing Then Throw New Exception(exError.Message, exError)
+    End Sub
+#End Region
 
 End Class
