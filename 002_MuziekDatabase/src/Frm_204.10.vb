@@ -461,7 +461,7 @@ Partial Public Class Frm_204
 
     End Sub
 
-    Private Sub lblHintDragAndDrop_DoubleClick(sender As Object, e As EventArgs)
+    Private Sub lblHintDragAndDrop_DoubleClick(sender As Object, e As EventArgs) Handles lblHintDragAndDrop.DoubleClick
 
         'Declare a variable to hold the selected path folder
         Dim SelectedPath As String
@@ -490,6 +490,8 @@ Partial Public Class Frm_204
         fbDialog.Description = "Map voor te importeren bestandsnamen ..."
 
         'Display the browser dialog
+        OpenFileDialog1.InitialDirectory = fbDialog.SelectedPath
+        OpenFileDialog1.Title = fbDialog.Description
         Dim DialogResult As DialogResult = OpenFileDialog1.ShowDialog()
 
 
@@ -790,7 +792,7 @@ Partial Public Class Frm_204
 
     End Sub
 
-    Private Sub lblHintDragAndDrop_DragDrop(sender As Object, e As DragEventArgs)
+    Private Sub lblHintDragAndDrop_DragDrop(sender As Object, e As DragEventArgs) Handles lblHintDragAndDrop.DragDrop
 
         ' Ensure that the list of available files contains at least 1 file.
         '
@@ -823,7 +825,7 @@ Partial Public Class Frm_204
 
     End Sub
 
-    Private Sub lblHintDragAndDrop_DragEnter(sender As Object, e As DragEventArgs)
+    Private Sub lblHintDragAndDrop_DragEnter(sender As Object, e As DragEventArgs) Handles lblHintDragAndDrop.DragEnter
 
         ' Without an effect set here the DragDrop event is not raised. Drags of anything other
         ' than files keep the default effect and are refused.
@@ -837,7 +839,7 @@ Partial Public Class Frm_204
 
 #Region "CONTEXT MENU - EDIT ALBUM DATA"
 
-    Private Sub cmsExternalDataEditAlbumData_Opening(sender As Object, e As CancelEventArgs)
+    Private Sub cmsExternalDataEditAlbumData_Opening(sender As Object, e As CancelEventArgs) Handles cmsExternalDataEditAlbumData.Opening
 
         ' Context menu is only usefull if there's an ITEM in the listview
         '

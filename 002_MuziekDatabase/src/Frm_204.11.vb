@@ -22,7 +22,7 @@ Partial Public Class Frm_204
     ''' <summary>
     ''' Combining needs at least two selected rows, while the other track edits need at least one.
     ''' </summary>
-    Private Sub cmsExternalDataEditTrackData_Opening(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs)
+    Private Sub cmsExternalDataEditTrackData_Opening(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles cmsExternalDataEditTrackData.Opening
         ' This will enable/disable the menu-item based on the number of selected tracks.
         If lstvTracks.SelectedItems.Count = 0 Then
             tsmiExternalDataEditTrackDiscOrSide.Enabled = False
@@ -50,7 +50,7 @@ Partial Public Class Frm_204
     ''' "Album" it shows "artist - title". When headed "Artiest" it shows only the artist, with the
     ''' title in the second column.
     ''' </summary>
-    Private Sub tsmiExternaldataEditAlbumArtiest_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub tsmiExternaldataEditAlbumArtiest_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsmiExternaldataEditAlbumArtiest.Click
         Dim lviExternaldataItem As New cstmListviewItemAlbum
         lviExternaldataItem = lstvAlbums.SelectedItems(0)
 
@@ -71,7 +71,7 @@ Partial Public Class Frm_204
         End If
     End Sub
 
-    Private Sub tsmiExternalDataEditAlbumTitel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub tsmiExternalDataEditAlbumTitel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsmiExternalDataEditAlbumTitel.Click
         Dim lviExternaldataItem As New cstmListviewItemAlbum
         lviExternaldataItem = lstvAlbums.SelectedItems(0)
 
@@ -92,7 +92,7 @@ Partial Public Class Frm_204
         End If
     End Sub
 
-    Private Sub tsmiExternalDataEditAlbumJaar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub tsmiExternalDataEditAlbumJaar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsmiExternalDataEditAlbumJaar.Click
         Dim lviExternaldataItem As New cstmListviewItemAlbum
         lviExternaldataItem = lstvAlbums.SelectedItems(0)
 
@@ -120,7 +120,7 @@ Partial Public Class Frm_204
         End If
     End Sub
 
-    Private Sub tsmiExternalDataEditTrackDiscOrSide_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub tsmiExternalDataEditTrackDiscOrSide_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsmiExternalDataEditTrackDiscOrSide.Click
 
         Dim frmPopupInputbox As New Frm_601
         If strExternalDataMethod = "Discogs" Then
@@ -174,7 +174,7 @@ Partial Public Class Frm_204
         End If
     End Sub
 
-    Private Sub tsmiExternalDataEditTrackTracknummer_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub tsmiExternalDataEditTrackTracknummer_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsmiExternalDataEditTrackTracknummer.Click
         Dim frmPopupInputbox As New Frm_601
         frmPopupInputbox.strReturnItemType = "TRACKNUMMER"
         frmPopupInputbox.strReturnItem = lstvTracks.SelectedItems(0).SubItems(1).Text
@@ -199,7 +199,7 @@ Partial Public Class Frm_204
         End If
     End Sub
 
-    Private Sub tsmiExternalDataEditTrackArtiest_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub tsmiExternalDataEditTrackArtiest_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsmiExternalDataEditTrackArtiest.Click
         Dim frmPopupInputbox As New Frm_601
         frmPopupInputbox.strReturnItemType = "ARTIEST"
         frmPopupInputbox.strReturnItem = lstvTracks.SelectedItems(0).SubItems(2).Text
@@ -221,7 +221,7 @@ Partial Public Class Frm_204
         End If
     End Sub
 
-    Private Sub tsmiExternaldataEditTrackTitel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub tsmiExternaldataEditTrackTitel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsmiExternaldataEditTrackTitel.Click
         Dim frmPopupInputbox As New Frm_601
         frmPopupInputbox.strReturnItemType = "TITEL"
         frmPopupInputbox.strReturnItem = lstvTracks.SelectedItems(0).SubItems(3).Text
@@ -248,7 +248,7 @@ Partial Public Class Frm_204
     ''' joined with "/" and times are summed. The other rows and their list entries are removed, and
     ''' track numbers are recounted per disc or side.
     ''' </summary>
-    Private Sub tsmiExternalDataEditTrackCombineTracks_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub tsmiExternalDataEditTrackCombineTracks_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsmiExternalDataEditTrackCombineTracks.Click
         'Combine multiple tracks into one when only one track is found in the tag information
         Dim i As Integer
         Dim shtDeletedLines As Short = 0
@@ -572,20 +572,20 @@ Partial Public Class Frm_204
         End If
     End Sub
 
-    Private Sub btnSearchForAlbumToBeCompleted_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnSearchForAlbumToBeCompleted_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSearchForAlbumToBeCompleted.Click
         subLocalGetAlbumDetails_3(txtSearchForAlbumToBeCompletedArtist.Text, txtSearchForAlbumToBeCompletedTitle.Text)
     End Sub
 
     ''' <summary>
     ''' Enter in either search box runs the same search as the button.
     ''' </summary>
-    Private Sub txtSearchForAlbumToBeCompletedArtist_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub txtSearchForAlbumToBeCompletedArtist_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtSearchForAlbumToBeCompletedArtist.KeyUp
         If e.KeyCode = Keys.Enter Then
             subLocalGetAlbumDetails_3(txtSearchForAlbumToBeCompletedArtist.Text, txtSearchForAlbumToBeCompletedTitle.Text)
         End If
     End Sub
 
-    Private Sub txtSearchForAlbumToBeCompletedTitle_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub txtSearchForAlbumToBeCompletedTitle_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtSearchForAlbumToBeCompletedTitle.KeyUp
         If e.KeyCode = Keys.Enter Then
             subLocalGetAlbumDetails_3(txtSearchForAlbumToBeCompletedArtist.Text, txtSearchForAlbumToBeCompletedTitle.Text)
         End If
@@ -595,7 +595,7 @@ Partial Public Class Frm_204
     ''' Next is enabled only while exactly one album is selected. The same check runs on click and
     ''' on selection change.
     ''' </summary>
-    Private Sub lstvAlbumsToBeCompleted_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub lstvAlbumsToBeCompleted_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles lstvAlbumsToBeCompleted.SelectedIndexChanged
         If lstvAlbumsToBeCompleted.SelectedItems.Count = 1 Then
             btnNext.Enabled = True
         Else
@@ -603,7 +603,7 @@ Partial Public Class Frm_204
         End If
     End Sub
 
-    Private Sub lstvAlbumsToBeCompleted_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub lstvAlbumsToBeCompleted_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles lstvAlbumsToBeCompleted.Click
         If lstvAlbumsToBeCompleted.SelectedItems.Count = 1 Then
             btnNext.Enabled = True
         Else
@@ -614,7 +614,7 @@ Partial Public Class Frm_204
     ''' <summary>
     ''' Next needs both an artist and a title filled in.
     ''' </summary>
-    Private Sub txtSelectAudioFilesAlbumArtist_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtSelectAudioFilesAlbumArtist.TextChanged
+    Private Sub txtSelectAudioFilesAlbumArtist_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtSelectAudioFilesAlbumArtist.TextChanged, txtSelectAudioFilesAlbumTitle.TextChanged
         If txtSelectAudioFilesAlbumArtist.Text.Length > 0 And txtSelectAudioFilesAlbumTitle.Text.Length > 0 Then
             btnNext.Enabled = True
         Else

@@ -49,7 +49,7 @@ Partial Public Class Frm_204
     ''' calling form. Only OK and Cancel are logged, so closing with any other DialogResult leaves
     ''' no log entry.
     ''' </summary>
-    Private Sub Frm_204_FormClosing(sender As Object, e As System.Windows.Forms.FormClosingEventArgs)
+    Private Sub Frm_204_FormClosing(sender As Object, e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         Dim strSQL As String
         Dim blIsInCollection As Boolean
         Dim blIsWanted As Boolean

@@ -18,7 +18,7 @@ Partial Public Class Frm_204
     ''' block. strScenario works as a path: its last entry is the current step, and every transition
     ''' appends one label and copies it into strScenarioFull and strScenarioX.
     ''' </summary>
-    Private Sub btnNext_Click(sender As Object, e As EventArgs)
+    Private Sub btnNext_Click(sender As Object, e As EventArgs) Handles btnNext.Click
         Dim blCanGoNext As Boolean
         Dim blSuggestedAlbumHasMoreDiscsThanMediumType As Boolean = False
 

@@ -261,21 +261,21 @@ Partial Public Class Frm_204
 
 #Region " --- OUTPUT VALIDATIE --- "
 
-    Private Sub txtAlbumJaar_Leave(sender As Object, e As EventArgs)
+    Private Sub txtAlbumJaar_Leave(sender As Object, e As EventArgs) Handles txtAlbumJaar.Leave
         txtAlbumJaar.Text = ReturnJaar(txtAlbumJaar.Text, Me)
     End Sub
 
-    Private Sub txtAlbumBestelNummer_Leave(sender As Object, e As EventArgs)
+    Private Sub txtAlbumBestelNummer_Leave(sender As Object, e As EventArgs) Handles txtAlbumBestelNummer.Leave
         txtAlbumBestelNummer.Text = DoDeleteHaakje(txtAlbumBestelNummer.Text)
     End Sub
 
-    Private Sub txtTrackJaar_Leave(sender As Object, e As EventArgs)
+    Private Sub txtTrackJaar_Leave(sender As Object, e As EventArgs) Handles txtTrackJaar.Leave
         txtTrackJaar.Text = DoDeleteHaakje(txtTrackJaar.Text)
         ' Brackets are removed before the year is parsed, so ReturnJaar sees the stripped text.
         txtTrackJaar.Text = ReturnJaar(txtTrackJaar.Text, Me)
     End Sub
 
-    Private Sub txtTrackTrefwoord_Leave(sender As Object, e As EventArgs)
+    Private Sub txtTrackTrefwoord_Leave(sender As Object, e As EventArgs) Handles txtTrackTrefwoord.Leave
         txtTrackTrefwoord.Text = DoDeleteHaakje(txtTrackTrefwoord.Text)
         txtTrackTrefwoord.Text = DoTekstConversie(txtTrackTrefwoord.Text, intGlobalTxtConvert_Track_Trefwoord)
     End Sub
@@ -485,7 +485,7 @@ Partial Public Class Frm_204
         End If
     End Sub
 
-    Private Sub btnAlbumBevestig_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub btnAlbumBevestig_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnAlbumBevestig.Click
 
         ProcessAlbumData(True)
         ' ProcessAlbumData reports a failed validation through ErrorHandling and returns normally,

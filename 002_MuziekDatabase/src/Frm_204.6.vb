@@ -9,7 +9,7 @@ Partial Public Class Frm_204
     ''' This runs only when the step 2 panel becomes visible, and it rebuilds the album tree from
     ''' scratch on every showing.
     ''' </summary>
-    Private Sub pnlStep2_VisibleChanged(sender As Object, e As EventArgs)
+    Private Sub pnlStep2_VisibleChanged(sender As Object, e As EventArgs) Handles pnlStep2.VisibleChanged
 
         If pnlStep2.Visible = True Then
 

@@ -443,7 +443,7 @@ Partial Public Class Frm_204
 
     End Function
     Private Sub lblAudioFileName_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles lblAudioFileName.TextChanged
-        OpmaakTabControlAlbum(tpgTrackBestandsGegevens.Name)
+        OpmaakTabControlTrack(tpgTrackBestandsGegevens.Name)
     End Sub
     Sub subLocalInitializeRichTextBoxes()
         ' Both Font and SelectionFont are set so that existing and newly typed text use the global
@@ -782,7 +782,7 @@ Partial Public Class Frm_204
     ''' Next is enabled only when both a medium type ID and a medium number other than 0 are known;
     ''' an empty type clears both.
     ''' </summary>
-    Private Sub cbMediumType_DropDownClosed(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub cbMediumType_DropDownClosed(ByVal sender As Object, ByVal e As System.EventArgs) Handles cbMediumType.DropDownClosed
 
         Dim intMediumTypeId As Integer
         If Len(cbMediumType.Text) > 0 Then

@@ -566,9 +566,9 @@ Partial Public Class Frm_204
 
                         Case 1 'One image
 
-                            ' Only the first image is added, so the release must have at least one
-                            ' image. lstImage is appended to, not cleared.
-                            lstImage.Add(objDiscogsDetails.lstOfAlbumImages(0))
+                            ' Only the first image is taken, so the release must have at least one
+                            ' image. It replaces the image of a release selected earlier.
+                            lstImage = New List(Of String) From {objDiscogsDetails.lstOfAlbumImages(0)}
 
                         Case 2 'All images
 

@@ -171,7 +171,7 @@ Partial Public Class Frm_204
 
     End Sub 'tsmiTracksVanDezeArtiest_Click
 
-    Private Sub tsmiVerwijderTrackCredit_Click(sender As Object, e As EventArgs) Handles tsmiTrackCreditDelete.Click
+    Private Sub tsmiVerwijderTrackCredit_Click(sender As Object, e As EventArgs) Handles tsmiTrackCreditDelete.Click, btntrackCreditDelete.Click
 
         ' The order matters. The credit is removed from both the listview and the backing list
         ' first. Then the rows are recoloured and the columns resized. Last, the Credits tab
@@ -185,15 +185,15 @@ Partial Public Class Frm_204
 #End Region
 
 #Region "Textbox: Tracktekst"
-    Private Sub tsmiKnippen_Click(sender As Object, e As EventArgs) Handles tsmiTrackTextEditKnippen.Click
+    Private Sub tsmiKnippen_Click(sender As Object, e As EventArgs) Handles tsmiTrackTextEditKnippen.Click, tsbTrackCut.Click
         rtxtTrackInformatie.Cut()
     End Sub 'tsmiKnippen_Click
 
-    Private Sub tsmiKopiëren_Click(sender As Object, e As EventArgs) Handles tsmiTrackTextEditKopiëren.Click
+    Private Sub tsmiKopiëren_Click(sender As Object, e As EventArgs) Handles tsmiTrackTextEditKopiëren.Click, tsbTrackCopy.Click
         rtxtTrackInformatie.Copy()
     End Sub 'tsmiKopiëren_Click
 
-    Private Sub tsmiPlakken_Click(sender As Object, e As EventArgs) Handles tsmiTrackTextEditPlakken.Click
+    Private Sub tsmiPlakken_Click(sender As Object, e As EventArgs) Handles tsmiTrackTextEditPlakken.Click, tsbTrackPaste.Click
         subLocalDoPasteText(rtxtTrackInformatie)
     End Sub 'tsmiPlakken_Click
 
@@ -548,7 +548,7 @@ Partial Public Class Frm_204
     ''' date or returns "". An invalid date therefore clears the box before error 30262 is
     ''' shown.
     ''' </summary>
-    Private Sub txtAlbumAanschafDatum_Leave(sender As Object, e As EventArgs)
+    Private Sub txtAlbumAanschafDatum_Leave(sender As Object, e As EventArgs) Handles txtAlbumAanschafDatum.Leave
 
         If txtAlbumAanschafDatum.Text <> Nothing Then
             'Verwijder eventuele haakjes
@@ -568,7 +568,7 @@ Partial Public Class Frm_204
     ''' "€12,50" starts at 2, and "12,50" starts at 1, which is the whole text. A value that
     ''' fails the check is cleared and error 30050 is shown.
     ''' </summary>
-    Private Sub txtAlbumAanschafPrijs_Leave(sender As Object, e As EventArgs)
+    Private Sub txtAlbumAanschafPrijs_Leave(sender As Object, e As EventArgs) Handles txtAlbumAanschafPrijs.Leave
 
         If Len(txtAlbumAanschafPrijs.Text) > 0 Then
 
@@ -601,7 +601,7 @@ Partial Public Class Frm_204
     ''' This follows the same rules as the purchase date: empty is allowed, and an invalid date
     ''' is cleared and reported with 30262.
     ''' </summary>
-    Private Sub txtAlbumOntvangstDatum_Leave(sender As Object, e As EventArgs)
+    Private Sub txtAlbumOntvangstDatum_Leave(sender As Object, e As EventArgs) Handles txtAlbumOntvangstDatum.Leave
 
         If txtAlbumOntvangstDatum.Text <> Nothing Then
             'Verwijder eventuele haakjes
@@ -724,7 +724,7 @@ Partial Public Class Frm_204
     ''' Adding the credit first is needed before the Credits tab is retitled, because
     ''' blContainsAlbumCredits is read from lstvwAlbumCredits.Items.Count.
     ''' </summary>
-    Private Sub btnToevoegenAlbumCredit_Click(sender As Object, e As EventArgs)
+    Private Sub btnToevoegenAlbumCredit_Click(sender As Object, e As EventArgs) Handles btnAlbumCreditAdd.Click
 
         subCreditAddToListview(lstvwAlbumCredits, lstAlbumCredits, Me, "ALBUM", True)
         subAdjustColumnWidthsOfListviews(lstvwAlbumCredits)

@@ -365,7 +365,7 @@ Partial Public Class Frm_204
     ''' There is no Handles clause here, so this and the other TabControlTrack handlers run only
     ''' when attached at run time.
     ''' </summary>
-    Private Sub TabControlTrack_MouseDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub TabControlTrack_MouseDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles TabControlTrack.MouseDown
         If e.Button = Windows.Forms.MouseButtons.Left Then
             Dim tpg As TabPage = TabControlTrack.SelectedTab
             If tpg Is Nothing OrElse TabControlTrack.GetTabRect(TabControlTrack.SelectedIndex).IsEmpty Then Exit Sub
@@ -397,7 +397,7 @@ Partial Public Class Frm_204
         End If
     End Sub
 
-    Private Sub TabControlTrack_MouseMove(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub TabControlTrack_MouseMove(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles TabControlTrack.MouseMove
         If IsNothing(tpgDragNDrop) = False Then
             'An item has been picked up for dragging
             Dim tpgMover As TabPage = ns_Functions.GetTabPageFromXY(e.X, e.Y, TabControlTrack)
@@ -445,7 +445,7 @@ Partial Public Class Frm_204
 
     End Sub
 
-    Private Sub TabControlTrack_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub TabControlTrack_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles TabControlTrack.MouseUp
         Dim tpgMover As TabPage = ns_Functions.GetTabPageFromXY(e.X, e.Y, TabControlTrack)
         'Which tab are we hovering?
         Dim t As Rectangle = TabControlTrack.GetTabRect(TabControlTrack.TabPages.IndexOf(TabControlTrack.SelectedTab))
@@ -484,22 +484,22 @@ Partial Public Class Frm_204
         Call OpmaakTabControlTrack(tpgDetails.Name)
     End Sub
 
-    Private Sub txtTrackIntro_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txtTrackIntro_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtTrackIntro.TextChanged
         Call OpmaakTabControlTrack(tpgDetails.Name)
     End Sub
 
-    Private Sub txtTrackEinde_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txtTrackEinde_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtTrackEinde.TextChanged
         Call OpmaakTabControlTrack(tpgDetails.Name)
     End Sub
 
-    Private Sub txtAlbumAanschafDatum_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txtAlbumAanschafDatum_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtAlbumAanschafDatum.TextChanged
         Call OpmaakTabControlAlbum(tpgAlbumDetails.Name)
     End Sub
-    Private Sub txtAlbumOntvangstDatum_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txtAlbumOntvangstDatum_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtAlbumOntvangstDatum.TextChanged
         Call OpmaakTabControlAlbum(tpgAlbumDetails.Name)
     End Sub
 
-    Private Sub txtAlbumAanschafPrijs_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txtAlbumAanschafPrijs_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtAlbumAanschafPrijs.TextChanged
         Call OpmaakTabControlAlbum(tpgAlbumDetails.Name)
     End Sub
 

@@ -17,7 +17,7 @@ Partial Public Class Frm_204
     ''' already run above it. Moving a block below the one it reveals would let a single click go
     ''' back two steps.
     ''' </summary>
-    Private Sub btnBack_Click(sender As Object, e As EventArgs)
+    Private Sub btnBack_Click(sender As Object, e As EventArgs) Handles btnBack.Click
         ' Every pop below needs at least two entries on the stack, because the new top is read
         ' right after RemoveAt. That new top is appended to strScenarioFull, so this list grows
         ' with each step back and is never shortened here.
@@ -262,10 +262,9 @@ Partial Public Class Frm_204
                             x1.intTrackNumber = drData("TRACKNUMMER")
                             x1.strArtiest = drData("ARTIEST")
                             x1.strTitel = drData("TITEL")
-                            ' The key is the disc digits followed by the track digits, with no
-                            ' separator or padding: disc 2, track 5 gives "25", and disc 1, track
-                            ' 12 gives "112".
-                            x1.intSortDiscAndTrackNumber = drData("DISC_OR_SIDE") & drData("TRACKNUMMER")
+                            ' The key is disc times 100 plus track: disc 2, track 5 gives 205, and
+                            ' disc 1, track 12 gives 112.
+                            x1.intSortDiscAndTrackNumber = drData("DISC_OR_SIDE") * 100 + drData("TRACKNUMMER")
                             x1.blIsHDA = ns_Functions.NZ_str(drData("IS_HDA"), False)
                             x1.strAudioFilePath = ns_Functions.NZ_str(drData("HDA_BESTAND_LOCATIE"), "")
                             x1.strAudioFileName = ns_Functions.NZ_str(drData("HDA_BESTAND_NAAM"), "")
@@ -285,7 +284,7 @@ Partial Public Class Frm_204
                                 .intTrackNumber = drData("TRACKNUMMER")
                                 .strArtiest = drData("ARTIEST")
                                 .strTitel = drData("TITEL")
-                                .intSortDiscAndTrackNumber = drData("DISC_OR_SIDE") & drData("TRACKNUMMER")
+                                .intSortDiscAndTrackNumber = drData("DISC_OR_SIDE") * 100 + drData("TRACKNUMMER")
                                 .blIsHDA = ns_Functions.NZ_str(drData("IS_HDA"), False)
                                 .strAudioFilePath = ns_Functions.NZ_str(drData("HDA_BESTAND_LOCATIE"), "")
                                 .strAudioFileName = ns_Functions.NZ_str(drData("HDA_BESTAND_NAAM"), "")

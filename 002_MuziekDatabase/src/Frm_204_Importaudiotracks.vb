@@ -286,7 +286,7 @@ Partial Public Class Frm_204
     ''' or side, it moves to the first track of the next disc or side, if there is one. The move
     ''' happens whether or not the save succeeded. The selected node must have a parent.
     ''' </summary>
-    Private Sub btnTrackBevestig_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnTrackBevestig_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnTrackBevestig.Click
 
         ProcessTrackData(True)
 
@@ -318,7 +318,7 @@ Partial Public Class Frm_204
     ''' Frm_242 asks for the number of tracks to add. That number is used only when the dialog
     ''' returns OK.
     ''' </summary>
-    Private Sub tsmiAddMoreTracks_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub tsmiAddMoreTracks_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsmiAddMoreTracks.Click
 
         Dim Frm_242 = New Frm_242
         DoCenterPopupForm(Frm_242, Me)
@@ -399,7 +399,7 @@ Partial Public Class Frm_204
 
     End Sub
 
-    Private Sub tsmiAddOneTrack_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub tsmiAddOneTrack_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsmiAddOneTrack.Click
 
         subLocalAddTracksToTreeview(1)
 
@@ -410,7 +410,7 @@ Partial Public Class Frm_204
     ''' compared by their text, so moving between nodes with the same text skips the check.
     ''' blSkipCheckIfTrackIsModified turns the check off completely.
     ''' </summary>
-    Private Sub trvwAlbum_BeforeSelect(ByVal sender As System.Object, ByVal e As System.Windows.Forms.TreeViewCancelEventArgs)
+    Private Sub trvwAlbum_BeforeSelect(ByVal sender As System.Object, ByVal e As System.Windows.Forms.TreeViewCancelEventArgs) Handles trvwAlbum.BeforeSelect
 
         If blSkipCheckIfTrackIsModified = False And e.Node.Text <> ndPreviouslySelectedNode.Text Then
 

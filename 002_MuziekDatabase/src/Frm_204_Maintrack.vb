@@ -5,7 +5,7 @@ Imports MuziekDatabase.MuziekDatabase.Functions
 Partial Public Class Frm_204
     Inherits Form
 
-    Private Sub txtTrackTitle_Validated(sender As Object, e As EventArgs)
+    Private Sub txtTrackTitle_Validated(sender As Object, e As EventArgs) Handles txtTrackTitle.Validated
         Dim tvNode As New TreeNode
 
         If blGlobalWACCopyTrackData Then
@@ -304,7 +304,7 @@ Partial Public Class Frm_204
 
     End Sub
 
-    Private Sub txtTrackUitvoering_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs)
+    Private Sub txtTrackUitvoering_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txtTrackUitvoering.Validating
         Dim strConvertedValue As String = ""
         Dim objTXTVersie As New classTextboxSuggestionListVersion
 
@@ -410,7 +410,7 @@ Partial Public Class Frm_204
         End If
     End Sub
 
-    Private Sub txtTrackUitvoering_Enter(sender As Object, e As EventArgs)
+    Private Sub txtTrackUitvoering_Enter(sender As Object, e As EventArgs) Handles txtTrackUitvoering.Enter
         ' The autocomplete source is reloaded only when flagged, because each reload queries the
         ' whole table. Tag then becomes the current text, which the following Validating compares
         ' against.
@@ -422,7 +422,7 @@ Partial Public Class Frm_204
         End If
     End Sub
 
-    Private Sub txtTrackComposer_Enter(sender As Object, e As EventArgs)
+    Private Sub txtTrackComposer_Enter(sender As Object, e As EventArgs) Handles txtTrackComposer.Enter
         If txtTrackComposer.Tag = "do_refresh" Then
             Dim SQL_Str As String = "SELECT TBL_103.COMPONIST FROM TBL_103 ORDER BY TBL_103.COMPONIST"
             ns_Functions.subPopulateTextBoxAutoCompleteSource(txtTrackComposer, SQL_Str)
@@ -433,7 +433,7 @@ Partial Public Class Frm_204
         txtTrackComposer.CausesValidation = True
     End Sub
 
-    Private Sub txtTrackComposer_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs)
+    Private Sub txtTrackComposer_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txtTrackComposer.Validating
         Dim strConvertedValue As String = ""
         Dim objTXTComponist As New classTextboxSuggestionListComposer
 
@@ -524,7 +524,7 @@ Partial Public Class Frm_204
 
     End Sub
 
-    Private Sub txtTrackCoverArtist_Enter(sender As Object, e As EventArgs)
+    Private Sub txtTrackCoverArtist_Enter(sender As Object, e As EventArgs) Handles txtTrackCoverArtist.Enter
         If txtTrackCoverArtist.Tag = "do_refresh" Then
             ' Only artists with a TBL_501 row matching their ALIAS_ARTIEST_ID are offered. The
             ' inner join gives one row per match, so an artist can appear more than once.
@@ -536,7 +536,7 @@ Partial Public Class Frm_204
 
     End Sub
 
-    Private Sub txtTrackCoverArtist_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs)
+    Private Sub txtTrackCoverArtist_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txtTrackCoverArtist.Validating
         Dim strConvertedValue As String = ""
         Dim objTXTArtist As New classTextboxSuggestionListArtist
 
@@ -596,7 +596,7 @@ Partial Public Class Frm_204
         End If
     End Sub
 
-    Private Sub txtTrackCoverTitle_Enter(sender As Object, e As EventArgs)
+    Private Sub txtTrackCoverTitle_Enter(sender As Object, e As EventArgs) Handles txtTrackCoverTitle.Enter
         If txtTrackCoverTitle.Tag = "do_refresh" Then
             ' Offers every title in TBL_102 for the cover title. Tag is set to the current text
             ' after loading, as in the other Enter handlers.

@@ -219,7 +219,7 @@ Partial Public Class Frm_204
         End If
     End Sub
 
-    Private Sub chkTrackCover_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub chkTrackCover_CheckedChanged(sender As Object, e As EventArgs) Handles chkTrackCover.CheckedChanged
         OpmaakTabControlTrack(tpgDetails.Name)
     End Sub
 

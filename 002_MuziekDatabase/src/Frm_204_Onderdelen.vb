@@ -666,7 +666,7 @@ Partial Public Class Frm_204
     ''' which a TreeView does not do by itself. The method has no Handles clause, so it runs only
     ''' when attached with AddHandler.
     ''' </summary>
-    Private Sub trvwAlbum_NodeMouseClick(sender As Object, e As TreeNodeMouseClickEventArgs)
+    Private Sub trvwAlbum_NodeMouseClick(sender As Object, e As TreeNodeMouseClickEventArgs) Handles trvwAlbum.NodeMouseClick
 
         trvwAlbum.SelectedNode = e.Node
 
@@ -682,7 +682,7 @@ Partial Public Class Frm_204
     ''' Or here, so going from Minimized to Maximized and back does not rebuild. The first resize
     ''' does not rebuild either, because the stored state is still Nothing then.
     ''' </summary>
-    Private Sub Frm_204_Resize(sender As Object, e As EventArgs)
+    Private Sub Frm_204_Resize(sender As Object, e As EventArgs) Handles Me.Resize
 
         subLocalFormResizeUpdateLayout()
 
@@ -714,7 +714,7 @@ Partial Public Class Frm_204
     ''' Passes the box and its toolbar controls to subReInitalizeRTF on each mouse click. Caret
     ''' moves made with the keyboard do not raise Click and leave the toolbar as it was.
     ''' </summary>
-    Private Sub rtxtTrackInformatie_Click(sender As Object, e As EventArgs) Handles rtxtTrackInformatie.Click
+    Private Sub rtxtTrackInformatie_Click(sender As Object, e As EventArgs) Handles rtxtTrackInformatie.Click, rtxtTrackInformatie.KeyUp
 
         subReInitalizeRTF(rtxtTrackInformatie, _
                           tscbTrackFont, _

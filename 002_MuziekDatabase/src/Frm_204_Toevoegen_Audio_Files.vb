@@ -294,7 +294,7 @@ Partial Public Class Frm_204
     End Function
 
 #Region "tabDiscogs"
-    Private Sub btnDiscogsAddToWantedListOrCollection_Click(sender As Object, e As EventArgs)
+    Private Sub btnDiscogsAddToWantedListOrCollection_Click(sender As Object, e As EventArgs) Handles btnDiscogsAddToWantedListOrCollection.Click
 
         Dim classDCI As New class_DiscogsGetCollectionItem
         Dim listDCI As List(Of class_DiscogsGetCollectionItem)
@@ -503,7 +503,7 @@ Partial Public Class Frm_204
         End If
 
     End Sub
-    Private Sub pnlDiscogsWanted_VisibleChanged(sender As Object, e As EventArgs)
+    Private Sub pnlDiscogsWanted_VisibleChanged(sender As Object, e As EventArgs) Handles pnlDiscogsWanted.VisibleChanged
 
         If pnlDiscogsWanted.Visible = True Then
             chkDiscogsWantedListDelete.Checked = False
@@ -514,7 +514,7 @@ Partial Public Class Frm_204
     ''' <summary>
     ''' The delete button is enabled only while its confirmation box is checked.
     ''' </summary>
-    Private Sub chkDiscogsWantedListDelete_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub chkDiscogsWantedListDelete_CheckedChanged(sender As Object, e As EventArgs) Handles chkDiscogsWantedListDelete.CheckedChanged
 
         If chkDiscogsWantedListDelete.Checked = True Then
             btnDiscogsWantedListDelete.Enabled = True
@@ -523,7 +523,7 @@ Partial Public Class Frm_204
         End If
 
     End Sub
-    Private Sub chkDiscogsCollectionDelete_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub chkDiscogsCollectionDelete_CheckedChanged(sender As Object, e As EventArgs) Handles chkDiscogsCollectionDelete.CheckedChanged
 
         If chkDiscogsCollectionDelete.Checked = True Then
             btnDiscogsCollectionDelete.Enabled = True
@@ -533,7 +533,7 @@ Partial Public Class Frm_204
 
     End Sub
 
-    Private Sub btnDiscogsWantedListDelete_Click(sender As Object, e As EventArgs)
+    Private Sub btnDiscogsWantedListDelete_Click(sender As Object, e As EventArgs) Handles btnDiscogsWantedListDelete.Click
 
         Dim valueTwitterListRemove As Boolean
         valueTwitterListRemove = funcDiscogsWantedListAddOrRemove(intDiscogsReleaseCode, strConsumerKey, strConsumerSecret, strDiscogsUserToken, strDiscogsUserTokenSecret, strGlobalDiscogsUserName, "DELETE")
@@ -555,7 +555,7 @@ Partial Public Class Frm_204
         End If
 
     End Sub
-    Private Sub btnDiscogsCollectionDelete_Click(sender As Object, e As EventArgs)
+    Private Sub btnDiscogsCollectionDelete_Click(sender As Object, e As EventArgs) Handles btnDiscogsCollectionDelete.Click
 
         Dim objLocalDiscogsRelease As New class_DiscogsCollectionData
         Me.Cursor = Cursors.WaitCursor
@@ -602,7 +602,7 @@ Partial Public Class Frm_204
         Frm_000.Cursor = Cursors.Arrow
 
     End Sub
-    Private Sub cbDiscogsFolder_SelectedIndexChanged(sender As Object, e As EventArgs)
+    Private Sub cbDiscogsFolder_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cbDiscogsFolder.SelectedIndexChanged
 
         ' A folder move is attempted only after pnlDiscogsInCollection has stored the current
         ' folder name. A return code of -1 means failure, and the combo box then goes back to the
@@ -627,7 +627,7 @@ Partial Public Class Frm_204
 #End Region 'Procedures
 
 
-    Private Sub txtAlbumArtist_Validating(sender As Object, e As CancelEventArgs)
+    Private Sub txtAlbumArtist_Validating(sender As Object, e As CancelEventArgs) Handles txtAlbumArtist.Validating
 
 
         Dim strLocalArtistname As String = ""

@@ -286,7 +286,7 @@ Partial Public Class Frm_204
 
         OpmaakTabControlAlbum(tpgAlbumCredits.Name)
     End Sub
-    Private Sub tsmiTrackCreditToevoegen_Click(sender As Object, e As EventArgs) Handles tsmiTrackCreditAdd.Click
+    Private Sub tsmiTrackCreditToevoegen_Click(sender As Object, e As EventArgs) Handles tsmiTrackCreditAdd.Click, btntrackCreditAdd.Click
         'Dit moet Me zijn, niet de naam van het form (Call by value, geen referentie)
         subCreditAddToListview(lstvwTrackCredits, lstTrackCredits, Me, "TRACK", False)
         subAdjustColumnWidthsOfListviews(lstvwTrackCredits)

@@ -153,8 +153,7 @@ Partial Public Class Frm_204
         End If
     End Sub
     ''' <summary>
-    ''' Same forwarding as for genre, but frmCallingForm.Name is read without a Nothing check, so
-    ''' this must only run when a calling form is set.
+    ''' Same forwarding as for genre. With no calling form, nothing happens.
     ''' </summary>
     Public Sub subLocalUpdateCallingFormAttributeChangedQuality( _
         _QualityOld As String, _
@@ -164,7 +163,7 @@ Partial Public Class Frm_204
         _EditingTrackID As Integer)
 
 
-        If frmCallingForm.Name = "Frm_000" Then
+        If IsNothing(frmCallingForm) OrElse frmCallingForm.Name = "Frm_000" Then
             ' Do nothing
         ElseIf frmCallingForm.Name = "Frm_105" Then
             Dim frm As Frm_105
@@ -182,11 +181,11 @@ Partial Public Class Frm_204
     End Sub
 
     ''' <summary>
-    ''' Same rule as for quality: a calling form must be set before this is called.
+    ''' Same rule as for quality: with no calling form, nothing happens.
     ''' </summary>
     Public Sub subLocalUpdateCallingFormAttributeChangedLanguage(_LanguageOld As String, _LanguageNew As String, _Mode As String, _EditingAlbumID As Integer, _EditingTrackID As Integer)
 
-        If frmCallingForm.Name = "Frm_000" Then
+        If IsNothing(frmCallingForm) OrElse frmCallingForm.Name = "Frm_000" Then
             ' Do nothing
         ElseIf frmCallingForm.Name = "Frm_105" Then
             Dim frm As Frm_105
@@ -340,7 +339,7 @@ Partial Public Class Frm_204
         End If
     End Sub
 
-    Private Sub TabControlTrack_SelectedIndexChanged(sender As Object, e As System.EventArgs)
+    Private Sub TabControlTrack_SelectedIndexChanged(sender As Object, e As System.EventArgs) Handles TabControlTrack.SelectedIndexChanged
 
 
         If TabControlTrack.SelectedTab.Name = "tpgCredits" Then
@@ -369,15 +368,15 @@ Partial Public Class Frm_204
         ElseIf TabControlTrack.SelectedTab.Name = "tpgAudioFragment" Then
             subLocalUpdateLayoutAudioFragmenten()
 
-        ElseIf TabControlTrack.SelectedTab.Name = "tpgTrackInfo" Then
+        ElseIf TabControlTrack.SelectedTab.Name = "tpgTrackinfo" Then
             Const intGlobalX As Int16 = 5
             Const intGlobalY As Int16 = 5
 
             ' The text box starts 5 pixels below its toolbar and fills the rest of the tab.
             rtxtTrackInformatie.Top = tsTractTextEditor.Height + intGlobalY
             rtxtTrackInformatie.Left = intGlobalX
-            rtxtTrackInformatie.Width = tpgAlbumInfo.ClientSize.Width - intGlobalX - rtxtTrackInformatie.Left
-            rtxtTrackInformatie.Height = tpgAlbumInfo.ClientSize.Height - intGlobalY - rtxtTrackInformatie.Top
+            rtxtTrackInformatie.Width = tpgTrackinfo.ClientSize.Width - intGlobalX - rtxtTrackInformatie.Left
+            rtxtTrackInformatie.Height = tpgTrackinfo.ClientSize.Height - intGlobalY - rtxtTrackInformatie.Top
 
         End If
     End Sub
@@ -424,13 +423,13 @@ Partial Public Class Frm_204
     End Sub
 
 
-    Private Sub lstvwAlbumCredits_DoubleClick(sender As Object, e As System.EventArgs)
+    Private Sub lstvwAlbumCredits_DoubleClick(sender As Object, e As System.EventArgs) Handles lstvwAlbumCredits.DoubleClick
         ' Album credits are edited through the same routine as track credits. The list, the
         ' "ALBUM" label and the True flag select the album behaviour.
         subCreditEditListview(lstvwAlbumCredits, lstAlbumCredits, Me, "ALBUM", True)
     End Sub
 
-    Private Sub lstvwTrackCredits_DoubleClick(sender As Object, e As System.EventArgs)
+    Private Sub lstvwTrackCredits_DoubleClick(sender As Object, e As System.EventArgs) Handles lstvwTrackCredits.DoubleClick
         subCreditEditListview(lstvwTrackCredits, lstTrackCredits, Me, "TRACK", False)
     End Sub
 
