@@ -208,6 +208,31 @@ Public Class csAudioCDLibrary05
 #Region "CD Player"
 
 #Region "CD Player Controls (cmd .)"
+    ''' <summary>
+    ''' Opens the audio CD device of the given drive ("D", "D:" or "D:\") under the alias "cd"
+    ''' that every other command uses; without a drive letter the default CD device is opened.
+    ''' </summary>
+    Public Sub cmd_StartCDAudioDevice(ByVal drivePath As String)
+        Try
+            Dim strDrive As String = ""
+            If Not String.IsNullOrEmpty(drivePath) AndAlso Char.IsLetter(drivePath.Chars(0)) Then
+                strDrive = drivePath.Substring(0, 1) & ":"
+                _cdDrive = strDrive
+            End If
+            ' A device left open under the alias by an earlier instance is closed first.
+            retVal = mciSendString("close cd", Nothing, 0, 0)
+            If strDrive.Length > 0 Then
+                retVal = mciSendString("open " & strDrive & " type cdaudio alias cd wait shareable", Nothing, 0, 0)
+            Else
+                retVal = mciSendString("open cdaudio alias cd wait shareable", Nothing, 0, 0)
+            End If
+        Catch ex As Exception
+            If Not _suppressInternalMessages Then
+                MessageBox.Show(ex.Message, " Internal Message", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+            End If
+        End Try
+    End Sub
+
     Public Sub cmd_PlayCD()
         Try
             ' mciSendString reports MCI failures through its return code, stored in retVal, rather

@@ -78,7 +78,7 @@ Partial Public Class Frm_204
         OpmaakTabControlAlbum(tpgAlbumDetails.Name)
     End Sub
 
-    Private Sub lblHint_DoubleClick(sender As System.Object, e As System.EventArgs) Handles lblHint.DoubleClick
+    Private Sub lblHint_DoubleClick(sender As System.Object, e As System.EventArgs) Handles lblHint.DoubleClick, tsmiSelectAudioFile.Click
 
         Dim lstFileNames As New List(Of String)
         Dim intListIndex As Short = 0

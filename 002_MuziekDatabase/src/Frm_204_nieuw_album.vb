@@ -103,13 +103,13 @@ Partial Public Class Frm_204
             End If
         End If
     End Sub
-    Private Sub tsmiAudioFragmentToevoegen_Click(sender As Object, e As EventArgs) Handles tsmiAudioFragmentToevoegen.Click
+    Private Sub tsmiAudioFragmentToevoegen_Click(sender As Object, e As EventArgs) Handles tsmiAudioFragmentToevoegen.Click, btnAudioFragmentToevoegen.Click
         subLocalAddAudioFragment()
         subLocalUpdateLayoutAudioFragmenten()
 
         OpmaakTabControlTrack(tpgAudioFragment.Name)
     End Sub
-    Private Sub tsmiAudioFragmentVerwijderen_Click(sender As Object, e As EventArgs) Handles tsmiAudioFragmentVerwijderen.Click
+    Private Sub tsmiAudioFragmentVerwijderen_Click(sender As Object, e As EventArgs) Handles tsmiAudioFragmentVerwijderen.Click, btnAudioFragmentVerwijderen.Click
         subLocalDeleteSelectedAudioFragment()
         subLocalUpdateLayoutAudioFragmenten()
 
@@ -135,7 +135,7 @@ Partial Public Class Frm_204
             End If
         End If
     End Sub
-    Private Sub tsmiAudioFragmentAfspelen_Click(sender As Object, e As EventArgs) Handles tsmiAudioFragmentAfspelen.Click
+    Private Sub tsmiAudioFragmentAfspelen_Click(sender As Object, e As EventArgs) Handles tsmiAudioFragmentAfspelen.Click, btnAudioFragmentAfspelen.Click
         subLocalPlayAudioFragment()
     End Sub
 #End Region
@@ -272,7 +272,7 @@ Partial Public Class Frm_204
     ''' Deletes the credit from both the list view and lstAlbumCredits, then recolours the rows and
     ''' resizes the columns.
     ''' </summary>
-    Private Sub tsmiAlbumCreditVerwijderCredit_Click(sender As Object, e As EventArgs) Handles tsmiAlbumCreditDelete.Click
+    Private Sub tsmiAlbumCreditVerwijderCredit_Click(sender As Object, e As EventArgs) Handles tsmiAlbumCreditDelete.Click, btnAlbumCreditDelete.Click
         subDeleteTrackCreditFromListview(lstvwAlbumCredits, lstAlbumCredits)
         InitializeBackGroundColorForListview(lstvwAlbumCredits)
         subAdjustColumnWidthsOfListviews(lstvwAlbumCredits)

@@ -423,13 +423,13 @@ Partial Public Class Frm_204
     End Sub
 
 
-    Private Sub lstvwAlbumCredits_DoubleClick(sender As Object, e As System.EventArgs) Handles lstvwAlbumCredits.DoubleClick
+    Private Sub lstvwAlbumCredits_DoubleClick(sender As Object, e As System.EventArgs) Handles lstvwAlbumCredits.DoubleClick, btnAlbumCreditEdit.Click, tsmiAlbumCreditEdit.Click
         ' Album credits are edited through the same routine as track credits. The list, the
         ' "ALBUM" label and the True flag select the album behaviour.
         subCreditEditListview(lstvwAlbumCredits, lstAlbumCredits, Me, "ALBUM", True)
     End Sub
 
-    Private Sub lstvwTrackCredits_DoubleClick(sender As Object, e As System.EventArgs) Handles lstvwTrackCredits.DoubleClick
+    Private Sub lstvwTrackCredits_DoubleClick(sender As Object, e As System.EventArgs) Handles lstvwTrackCredits.DoubleClick, btnTrackCreditEdit.Click, tsmiTrackCreditEdit.Click
         subCreditEditListview(lstvwTrackCredits, lstTrackCredits, Me, "TRACK", False)
     End Sub
 
