@@ -49,8 +49,6 @@ Partial Public Class Frm_203
 
 #Region " interfaces Forms "
 
-    Public Property interface_frmCallingForm As Form
-
 #End Region
 
 #Region " Eigen Afhankelijke "
@@ -58,7 +56,7 @@ Partial Public Class Frm_203
     ''' <summary>
     ''' Click runs after the box has toggled, so Checked already holds the new state.
     ''' </summary>
-    Private Sub chkCover_Click(sender As Object, e As EventArgs)
+    Private Sub chkCover_Click(sender As Object, e As EventArgs) Handles chkCover.Click
 
         If chkCover.Checked Then
 
@@ -133,13 +131,13 @@ Partial Public Class Frm_203
     ''' This also fires when chkCover_Click unchecks this box, which keeps the details marker
     ''' current.
     ''' </summary>
-    Private Sub chkNieuweVersie_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub chkNieuweVersie_CheckedChanged(sender As Object, e As EventArgs) Handles chkNieuweVersie.CheckedChanged
 
         OpmaakTabControl(tpgDetails1.Name)
 
     End Sub
 
-    Private Sub chkNieuweVersie_Click(sender As Object, e As EventArgs)
+    Private Sub chkNieuweVersie_Click(sender As Object, e As EventArgs) Handles chkNieuweVersie.Click
 
         If chkNieuweVersie.Checked Then
 
@@ -207,11 +205,11 @@ Partial Public Class Frm_203
 #End Region
 
 
-    Private Sub chkEigenSchijf_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub chkEigenSchijf_CheckedChanged(sender As Object, e As EventArgs) Handles chkEigenSchijf.CheckedChanged
         OpmaakTabControl(tpgDetails1.Name)
     End Sub
 
-    Private Sub chkEigenSchijf_Click(sender As Object, e As EventArgs)
+    Private Sub chkEigenSchijf_Click(sender As Object, e As EventArgs) Handles chkEigenSchijf.Click
 
         If chkEigenSchijf.Checked Then
             txtEigenSchijfDatum.Enabled = True
@@ -227,7 +225,7 @@ Partial Public Class Frm_203
         DoFormResize()
     End Sub
 
-    Private Sub TabControl1_Click(sender As Object, e As EventArgs)
+    Private Sub TabControl1_Click(sender As Object, e As EventArgs) Handles TabControl1.Click
         If TabControl1.SelectedTab Is tpgTrackinfo Then
             rtxtTrackInformatie.Focus()
         ElseIf TabControl1.SelectedTab Is tpgCredits Then
@@ -321,7 +319,7 @@ Partial Public Class Frm_203
 
 #Region " Trackcredits "
 
-    Private Sub btnVerwijderenTrackCredit_Click(sender As Object, e As EventArgs)
+    Private Sub btnVerwijderenTrackCredit_Click(sender As Object, e As EventArgs) Handles btnTrackCreditDelete.Click
 
         subDeleteTrackCreditFromListview(lstvwTrackCredits, lstTrackCredits)
         subAdjustColumnWidthsOfListviews(lstvwTrackCredits)
@@ -399,7 +397,7 @@ Partial Public Class Frm_203
     End Function
 
 
-    Private Sub btnVerwijderenTags_Click(sender As Object, e As EventArgs)
+    Private Sub btnVerwijderenTags_Click(sender As Object, e As EventArgs) Handles btnVerwijderenTags.Click
 
         ' txtTagOndertitel is cleared as well, but DoSavetags never writes it. Here it only
         ' affects the Tags marker.
@@ -415,7 +413,7 @@ Partial Public Class Frm_203
     End Sub
 
 
-    Private Sub btnKopierenTrackGegevensNaarTags_Click(sender As Object, e As EventArgs)
+    Private Sub btnKopierenTrackGegevensNaarTags_Click(sender As Object, e As EventArgs) Handles btnKopierenTrackGegevensNaarTags.Click
 
         ' The local intArtiestID hides the field. Album artist comes from the album row, while the
         ' track artist comes from txtArtist.
@@ -441,7 +439,7 @@ Partial Public Class Frm_203
 
     End Sub
 
-    Private Sub btnOpslaanTags_Click(sender As Object, e As EventArgs)
+    Private Sub btnOpslaanTags_Click(sender As Object, e As EventArgs) Handles btnOpslaanTags.Click
 
         If DoSavetags() = False Then
             ErrorHandling(30025, Me.Text, Me, "")
@@ -460,7 +458,7 @@ Partial Public Class Frm_203
     ''' Only the label is cleared. strHDALocation and strHDAFileName keep their values and are still
     ''' used below to refresh properties and tags.
     ''' </summary>
-    Private Sub btnOntkoppelen_Click(sender As Object, e As EventArgs)
+    Private Sub btnOntkoppelen_Click(sender As Object, e As EventArgs) Handles btnOntkoppelen.Click
 
         lblAudioFileName.Text = ""
         If funcBassNetCheckAudioFileLocal(strHDALocation & strHDAFileName) Then
@@ -477,7 +475,7 @@ Partial Public Class Frm_203
 
     End Sub
 
-    Private Sub btnOpenFile_Click(sender As Object, e As EventArgs)
+    Private Sub btnOpenFile_Click(sender As Object, e As EventArgs) Handles btnOpenFile.Click
 
         ' The album's stored location is re-read on every open and replaces one taken from an
         ' earlier pick.

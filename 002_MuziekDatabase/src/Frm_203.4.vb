@@ -22,7 +22,7 @@ Partial Public Class Frm_203
     ''' when the fragments are saved.
     ''' </summary>
     Public myDeletedAudioFragmenten(999) As String  'Gewijzigd 20160524
-    Private Sub txtTrefwoord_Leave(sender As Object, e As EventArgs)
+    Private Sub txtTrefwoord_Leave(sender As Object, e As EventArgs) Handles txtTrefwoord.Leave
 
         'Doe tekstbewerkingen
         txtTrefwoord.Text = DoDeleteHaakje(txtTrefwoord.Text)
@@ -30,7 +30,7 @@ Partial Public Class Frm_203
 
     End Sub
 
-    Private Sub txtEigenSchijfDatum_Leave(sender As Object, e As EventArgs)
+    Private Sub txtEigenSchijfDatum_Leave(sender As Object, e As EventArgs) Handles txtEigenSchijfDatum.Leave
         Dim blConvertSucces As Boolean
 
         If txtEigenSchijfDatum.Text <> "" Then
@@ -46,7 +46,7 @@ Partial Public Class Frm_203
     End Sub
 
 
-    Private Sub txtDiscKant_Leave(sender As Object, e As EventArgs)
+    Private Sub txtDiscKant_Leave(sender As Object, e As EventArgs) Handles txtDiscKant.Leave
 
         If strMediumType_Type = enumMediumType.Digitaal.ToString Then
             ' A digital medium is only checked when it has more than one disc. With a single disc,
@@ -140,15 +140,15 @@ Partial Public Class Frm_203
     ''' <summary>
     ''' All three check boxes redraw the details tab.
     ''' </summary>
-    Private Sub chk1_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub chk1_CheckedChanged(sender As Object, e As EventArgs) Handles chk1.CheckedChanged
         OpmaakTabControl(tpgDetails1.Name)
     End Sub
 
-    Private Sub chk2_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub chk2_CheckedChanged(sender As Object, e As EventArgs) Handles chk2.CheckedChanged
         OpmaakTabControl(tpgDetails1.Name)
     End Sub
 
-    Private Sub chk3_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub chk3_CheckedChanged(sender As Object, e As EventArgs) Handles chk3.CheckedChanged
         OpmaakTabControl(tpgDetails1.Name)
     End Sub
     Private Sub btnAudioFragmentToevoegen_Click(sender As Object, e As EventArgs) Handles btnAudioFragmentToevoegen.Click

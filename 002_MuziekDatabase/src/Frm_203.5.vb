@@ -18,7 +18,7 @@ Partial Public Class Frm_203
 
 #Region "Rich (textbox) text stuff"
     'Helperfunctions that control the selected text in the rich textbox as a property
-    Private Sub rtxtTrackInformatie_SelectionChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub rtxtTrackInformatie_SelectionChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles rtxtTrackInformatie.SelectionChanged
 
         'Disable clipboard functions of no text is selected (knippen, kopiëren, verwijderen), and the same with the toolstrip equivalents
         If rtxtTrackInformatie.SelectionLength = 0 Then
@@ -37,7 +37,7 @@ Partial Public Class Frm_203
 
     End Sub
 
-    Private Sub rtxtTrackInformatie_TextChanged(sender As Object, e As EventArgs)
+    Private Sub rtxtTrackInformatie_TextChanged(sender As Object, e As EventArgs) Handles rtxtTrackInformatie.TextChanged
         ' The tab header is marked only when the box's emptiness differs from blContainsBiography.
         ' That happens when existing text is cleared, or when text is typed into a box that
         ' started empty. Edits that keep a non-empty box non-empty do not mark it here.

@@ -329,7 +329,7 @@ Partial Public Class Frm_203
 
     End Sub
 
-    Private Sub TabControl1_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub TabControl1_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles TabControl1.MouseDown
 
         If (e.Button = MouseButtons.Left AndAlso TabControl1.SelectedTab IsNot Nothing AndAlso Not TabControl1.GetTabRect(TabControl1.SelectedIndex).IsEmpty) Then
             tpgDragNDrop = TabControl1.SelectedTab
@@ -337,7 +337,7 @@ Partial Public Class Frm_203
 
     End Sub
 
-    Private Sub TabControl1_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub TabControl1_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles TabControl1.MouseMove
 
         If Not IsNothing(tpgDragNDrop) Then
             Dim hoveringTab As TabPage = GetTabPageFromXY(e.X, e.Y, Me.TabControl1)
@@ -359,7 +359,7 @@ Partial Public Class Frm_203
 
     End Sub
 
-    Private Sub TabControl1_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub TabControl1_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles TabControl1.MouseUp
 
         Dim hoveringTab As TabPage = GetTabPageFromXY(e.X, e.Y, Me.TabControl1)
         Dim rTarget As Rectangle = TabControl1.GetTabRect(TabControl1.TabPages.IndexOf(TabControl1.SelectedTab))
