@@ -1026,4 +1026,95 @@ Partial Class Frm_101
         Me.ResumeLayout(False)
     End Sub
 
+    Private components As System.ComponentModel.IContainer
+
+    'Form overrides dispose to clean up the component list.
+    <System.Diagnostics.DebuggerNonUserCode()>
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
+    Friend WithEvents Label_Artiest As System.Windows.Forms.Label
+    Friend WithEvents Label_Titel As System.Windows.Forms.Label
+    Friend WithEvents cmsTrack As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents tsmiTrackEdit As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsmiAlbumTracks As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiAlbumEdit As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsmiArtistEdit As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator3 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsmiExportTrackData As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiExportArtistData As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator4 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsmiAudioFilePlay As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator5 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsmiTrackDelete As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator7 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsmiSelectAll As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator6 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsmiModifyShownColumns As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ImageList1 As System.Windows.Forms.ImageList
+    Friend WithEvents Label_Uitvoering As System.Windows.Forms.Label
+    Friend WithEvents Label_Componist As System.Windows.Forms.Label
+    Friend WithEvents Label_Genre As System.Windows.Forms.Label
+    Friend WithEvents Label_Trefwoord As System.Windows.Forms.Label
+    Friend WithEvents ToolTip1 As System.Windows.Forms.ToolTip
+    Friend WithEvents btAllesWissen As System.Windows.Forms.Button
+    Friend WithEvents btZoeken As System.Windows.Forms.Button
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents Panel1 As System.Windows.Forms.Panel
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents lblDiscOrSide As System.Windows.Forms.Label
+    Friend WithEvents lblTrackNummer As System.Windows.Forms.Label
+    Friend WithEvents lblTrackJaar As System.Windows.Forms.Label
+    Friend WithEvents Label_Tijd As System.Windows.Forms.Label
+    Friend WithEvents txtMediumNummer As System.Windows.Forms.TextBox
+    Friend WithEvents Label_Nummer As System.Windows.Forms.Label
+    Friend WithEvents Panel2 As System.Windows.Forms.Panel
+    Friend WithEvents txtOmni As System.Windows.Forms.TextBox
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents txtArgumentTitel As System.Windows.Forms.TextBox
+    Friend WithEvents Label_ArgumentTitel As System.Windows.Forms.Label
+    Friend WithEvents txtArgumentArtiest As System.Windows.Forms.TextBox
+    Friend WithEvents Label_ArgumentArtiest As System.Windows.Forms.Label
+    Friend WithEvents Panel3 As System.Windows.Forms.Panel
+    Friend WithEvents chkExacteWaarden As System.Windows.Forms.CheckBox
+    Friend WithEvents chkBegintMet As System.Windows.Forms.CheckBox
+    Friend WithEvents ntxtArtiest As ARMSoft.FlexibleTreeView.NodeControls.NodeTextBox
+    Friend WithEvents ntxtTitel As ARMSoft.FlexibleTreeView.NodeControls.NodeTextBox
+    Friend WithEvents ntxtUitvoering As ARMSoft.FlexibleTreeView.NodeControls.NodeTextBox
+    Friend WithEvents ntxtComponist As ARMSoft.FlexibleTreeView.NodeControls.NodeTextBox
+    Friend WithEvents ntxtGenre As ARMSoft.FlexibleTreeView.NodeControls.NodeTextBox
+    Friend WithEvents ntxtTrackJaar As ARMSoft.FlexibleTreeView.NodeControls.NodeTextBox
+    Friend WithEvents ntxtTaal As ARMSoft.FlexibleTreeView.NodeControls.NodeTextBox
+    Friend WithEvents ntxtKwaliteit As ARMSoft.FlexibleTreeView.NodeControls.NodeTextBox
+    Friend WithEvents ntxtTijd As ARMSoft.FlexibleTreeView.NodeControls.NodeTextBox
+    Friend WithEvents ntxtTrefwoord As ARMSoft.FlexibleTreeView.NodeControls.NodeTextBox
+    Friend WithEvents nchk1 As ARMSoft.FlexibleTreeView.NodeControls.NodeCheckBox
+    Friend WithEvents nchk2 As ARMSoft.FlexibleTreeView.NodeControls.NodeCheckBox
+    Friend WithEvents nchk3 As ARMSoft.FlexibleTreeView.NodeControls.NodeCheckBox
+    Friend WithEvents nchk4 As ARMSoft.FlexibleTreeView.NodeControls.NodeCheckBox
+    Friend WithEvents nchk5 As ARMSoft.FlexibleTreeView.NodeControls.NodeCheckBox
+    Friend WithEvents ntxtArtistTitleVersion As ARMSoft.FlexibleTreeView.NodeControls.NodeTextBox
+    Friend WithEvents txtAlbumTitel As System.Windows.Forms.TextBox
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents txtAlbumUitvoering As System.Windows.Forms.TextBox
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents txtAlbumLocatie As System.Windows.Forms.TextBox
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents gbAlbumDetails As System.Windows.Forms.GroupBox
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents txtAlbumArtiest As System.Windows.Forms.TextBox
+    Friend WithEvents Panel4 As System.Windows.Forms.Panel
+    Friend WithEvents Label8 As System.Windows.Forms.Label
+    Friend WithEvents txtMediumtype As System.Windows.Forms.TextBox
+    Friend WithEvents gbTrackDetails As System.Windows.Forms.GroupBox
+
 End Class

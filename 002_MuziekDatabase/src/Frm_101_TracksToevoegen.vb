@@ -31,7 +31,7 @@ Partial Public Class Frm_101
 #Region "events die je opvangt: Zoeken en aanmaken"
 
 
-    Private Sub ftvZoekResultaat_SelectionChanged(pTreeview As FlexibleTreeView, pArgs As SelectionChangedEventArgs)
+    Private Sub ftvZoekResultaat_SelectionChanged(pTreeview As FlexibleTreeView, pArgs As SelectionChangedEventArgs) Handles ftvZoekResultaat.SelectionChanged
 
         ' Acts only on a single selection made by the user, so selections set in code are ignored.
         ' More than one selection clears the details. No selection leaves them as they are.
