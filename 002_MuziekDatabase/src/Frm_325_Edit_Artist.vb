@@ -383,8 +383,9 @@ Partial Public Class Frm_325
 
             subLocalDiscographyCreateRootNode()
             ' Nodes(0) is the root created on the line above. If neither albums nor bands were
-            ' added under it, it is removed, leaving the tree empty.
-            subLocalDiscographyGetAlbumsAndTracks(trvwDiscography.Nodes(0))
+            ' added under it, it is removed, leaving the tree empty. The parentheses pass the root by value,
+            ' so it is not copied back into Nodes(0) (which would take it out of the tree).
+            subLocalDiscographyGetAlbumsAndTracks((trvwDiscography.Nodes(0)))
             subLocalDiscographyGetBandsOrbandMembers()
 
             If trvwDiscography.Nodes(0).Nodes.Count = 0 Then
