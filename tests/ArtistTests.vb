@@ -176,6 +176,8 @@ Public Class ArtistTests
                 CreateArtist("Morgen Jarig", True, strOtherDay & "-1970")
 
                 blGlobalMDV_Gallery_IsShown_Birthday = True
+                blGlobalMDV_Gallery_IsShown_Artist = False
+                blGlobalMDV_Gallery_IsShown_Album = False
                 Dim frm As New Frm_005
                 ShowAndWait(frm)
                 Dim lstNames As List(Of String) = frm.pnlBirthdayContent.Controls.OfType(Of LinkLabel).Select(Function(x) x.Text).Where(Function(x) x.StartsWith("Jarige") Or x.StartsWith("Morgen")).ToList()
