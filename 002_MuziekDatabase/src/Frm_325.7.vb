@@ -375,6 +375,8 @@ Partial Public Class Frm_325
             Next
         End If
 
+        'De rollen zijn met de artiest weggeschreven
+        lstCollectionOfRoles.ForEach(Sub(x) x.DatabaseAction = enumDatabaseAction.NotModified)
         strArtistName = txtArtiest.Text
         WriteToLog("", "Frm_325.subLocalCreateArtist", 0, "Artist '" & strArtistName & "' written, ARTIEST_ID = " & intArtiestID & ".", False)
     End Sub
@@ -708,7 +710,7 @@ Partial Public Class Frm_325
                 objItem.IsAlias = intCreditArtistID <> intArtiestID
                 objItem.RoleID = objRole.RoleID
                 objItem.Role = objRole.Role
-                objItem.DatabaseAction = enumDatabaseAction.Created
+                objItem.DatabaseAction = enumDatabaseAction.NotModified   'de vergelijking bij het opslaan bepaalt Created
                 objCredit.ListOfCredits.Add(objItem)
             End If
         Next

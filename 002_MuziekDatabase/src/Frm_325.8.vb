@@ -171,7 +171,7 @@ Partial Public Class Frm_325
 
         For Each objRole As classRoleCollectionItem In lstPicked
             If Not lstCollectionOfRoles.Exists(Function(x) x.RoleID = objRole.RoleID) Then
-                objRole.DatabaseAction = enumDatabaseAction.Created
+                objRole.DatabaseAction = enumDatabaseAction.NotModified      'de vergelijking bij het opslaan bepaalt Created
                 lstCollectionOfRoles.Add(objRole)
             End If
         Next
@@ -199,7 +199,7 @@ Partial Public Class Frm_325
 
         If lstPicked(0).RoleID <> intOldRoleID And Not lstCollectionOfRoles.Exists(Function(x) x.RoleID = lstPicked(0).RoleID) Then
             lstCollectionOfRoles.RemoveAll(Function(x) x.RoleID = intOldRoleID)
-            lstPicked(0).DatabaseAction = enumDatabaseAction.Created
+            lstPicked(0).DatabaseAction = enumDatabaseAction.NotModified
             lstCollectionOfRoles.Add(lstPicked(0))
             subLocalAddRolesToListview()
         End If
@@ -376,6 +376,17 @@ Partial Public Class Frm_325
     Private Sub tsbRedo1_Click(sender As Object, e As EventArgs) Handles tsbRedo1.Click
         DoRTFRedo(rtxtArtiestInformatie)
         subReInitalizeRTF(rtxtArtiestInformatie, tscbFont1, tscbFontSize1, tsbBold1, tsbItalic1, tsbUnderline1, ToolStripColorPicker2)
+    End Sub
+
+    Private Sub tscbFont1_DropDownClosed(sender As Object, e As EventArgs) Handles tscbFont1.DropDownClosed, tscbFontSize1.DropDownClosed
+        'Het lettertype kan alleen via de Rtf van de selectie gewijzigd worden (de undo-historie blijft dan bewaard)
+        Dim sngFontSize As Single = 8
+        If IsNumeric(tscbFontSize1.Text) Then sngFontSize = CSng(tscbFontSize1.Text)
+        rtxtArtiestInformatie.Rtf = funcRTFChangeFontOfSelectedText(rtxtArtiestInformatie, tscbFont1.Text, sngFontSize)
+    End Sub
+
+    Private Sub ToolStripColorPicker2_SelectedColorChanged(sender As Object, e As EventArgs) Handles ToolStripColorPicker2.SelectedColorChanged
+        rtxtArtiestInformatie.SelectionColor = ToolStripColorPicker2.Color
     End Sub
 
     Private Sub rtxtArtiestInformatie_TextChanged(sender As Object, e As EventArgs) Handles rtxtArtiestInformatie.TextChanged
