@@ -93,17 +93,18 @@ Public Module mod_Database
             Dim strServer As String = strHost
             If strCloudServerIP <> "" AndAlso LCase(strHost) = LCase(strGlobalHostedMySQLHostName) Then strServer = strCloudServerIP
 
-            Dim csbConnection As New MySqlConnectionStringBuilder With {
-                .Server = strServer,
-                .Database = strDatabaseName,
-                .UserID = strUser,
-                .Password = strPassword,
-                .CharacterSet = "utf8",
-                .DefaultCommandTimeout = CUInt(pub_DB_DefaultCommandTimeOut)}
-            If strPort <> "" Then csbConnection.Port = CUInt(strPort)
-
-            Dim cnNew As New MySqlConnection(csbConnection.ConnectionString)
+            Dim cnNew As New MySqlConnection
             Try
+                Dim csbConnection As New MySqlConnectionStringBuilder With {
+                    .Server = strServer,
+                    .Database = strDatabaseName,
+                    .UserID = strUser,
+                    .Password = strPassword,
+                    .CharacterSet = "utf8",
+                    .DefaultCommandTimeout = CUInt(pub_DB_DefaultCommandTimeOut)}
+                If strPort <> "" Then csbConnection.Port = CUInt(strPort)
+
+                cnNew.ConnectionString = csbConnection.ConnectionString
                 cnNew.Open()
             Catch ex As Exception
                 WriteToLog("", "mod_Database.funcOpenConnectionWithDatabase", stpWatch.ElapsedMilliseconds, "EXCEPTION: " & ex.Message & "; MySQL database " & strDatabaseName & " on " & strServer, True)

@@ -190,7 +190,7 @@ Namespace MuziekDatabase.Functions
         ''' other lines when blGlobalLogToFile is on, and lines of category "SQL" only when
         ''' blGlobalLogToFile_SQL is on as well.
         ''' </summary>
-        Public Sub WriteToLog(ByVal strCategory As String, ByVal strSource As String, ByVal lngElapsedMs As Long, ByVal strMessage As String, ByVal blIsError As Boolean)
+        Public Sub WriteToLog(ByVal strCategory As String, ByVal strSource As String, ByVal lngElapsedMs As Long, ByVal strMessage As String, Optional ByVal blIsError As Boolean = False)
             Dim blWrite As Boolean = blIsError OrElse (blGlobalLogToFile AndAlso (strCategory <> "SQL" OrElse blGlobalLogToFile_SQL))
             If Not blWrite Then Return
 
