@@ -202,12 +202,16 @@ Public Class SessionAndRecentDatabaseTests
         Dim strSession As String = "dbcore-" & Guid.NewGuid.ToString()
         Dim details As New classSessionDetails
 
-        subLogApplicationSessionStart("dbcore@example.org", "*HASH", "KEY", "14-12-2026 20:00:00", GetPC_Identifier(), "pc", "os", "2024.1.1", False, "db", strSession, #12/14/2026 8:00:00 PM#, details.IPAddress, details.ISP, details.Country, details.City, details.Latitude, details.Longtitude)
-        Assert.True(IsDBNull(DatabaseTestServer.Scalar("DB_MD_MGMT", "SELECT SESSION_END FROM TBL_LOGIN WHERE SESSION_ID = '" & strSession & "'")))
+        Try
+            subLogApplicationSessionStart("dbcore@example.org", "*HASH", "KEY", "14-12-2026 20:00:00", GetPC_Identifier(), "pc", "os", "2024.1.1", False, "db", strSession, #12/14/2026 8:00:00 PM#, details.IPAddress, details.ISP, details.Country, details.City, details.Latitude, details.Longtitude)
+            Assert.True(IsDBNull(DatabaseTestServer.Scalar("DB_MD_MGMT", "SELECT SESSION_END FROM TBL_LOGIN WHERE SESSION_ID = '" & strSession & "'")))
 
-        subLogApplicationSessionEnd(strSession, #12/14/2026 9:30:00 PM#)
-        Assert.Equal(#12/14/2026 9:30:00 PM#, CDate(DatabaseTestServer.Scalar("DB_MD_MGMT", "SELECT SESSION_END FROM TBL_LOGIN WHERE SESSION_ID = '" & strSession & "'")))
-        Assert.Equal(GetPC_Identifier(), DatabaseTestServer.Scalar("DB_MD_MGMT", "SELECT PC_IDENTIFIER FROM TBL_LOGIN WHERE SESSION_ID = '" & strSession & "'"))
+            subLogApplicationSessionEnd(strSession, #12/14/2026 9:30:00 PM#)
+            Assert.Equal(#12/14/2026 9:30:00 PM#, CDate(DatabaseTestServer.Scalar("DB_MD_MGMT", "SELECT SESSION_END FROM TBL_LOGIN WHERE SESSION_ID = '" & strSession & "'")))
+            Assert.Equal(GetPC_Identifier(), DatabaseTestServer.Scalar("DB_MD_MGMT", "SELECT PC_IDENTIFIER FROM TBL_LOGIN WHERE SESSION_ID = '" & strSession & "'"))
+        Finally
+            DatabaseTestServer.Scalar("DB_MD_MGMT", "DELETE FROM TBL_LOGIN WHERE SESSION_ID = '" & strSession & "'")
+        End Try
     End Sub
 
     <Fact>
