@@ -33,10 +33,10 @@ Public Module Mod_variabelen
     Public pub_DB_User As String
     Public pub_DB_Password As String
     ''' <summary>
-    ''' Created when an Access database is opened (funcOpenConnectionWithDatabase): Mono has no OleDb,
-    ''' so constructing it here would stop the whole module from loading. Nothing until then.
+    ''' Mono has no OleDb (its constructor throws, which would stop this whole module from loading),
+    ''' so there it stays Nothing; opening an Access database creates it when it is missing.
     ''' </summary>
-    Public pub_MDB_DatabaseVerbinding As OleDbConnection
+    Public pub_MDB_DatabaseVerbinding As OleDbConnection = If(Type.GetType("Mono.Runtime") Is Nothing, New OleDbConnection, Nothing)
     ''' <summary>
     ''' This is a public backing field. Writing it directly replaces the connection without the
     ''' open-state check in the property below.
