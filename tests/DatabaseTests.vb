@@ -94,10 +94,12 @@ Public Class DatabaseTests
     End Sub
 
     <Fact>
-    Public Sub ArtistWithBackslashIsFoundInTheCollection()
-        DoRunSQL("INSERT INTO TBL_101 ( ARTIEST_ID, ARTIEST, IS_ALIAS, ALIAS_ARTIEST_ID ) VALUES ( 50, ""Foto\Map"", FALSE, 50 )", pub_DB_Server_Type)
-        DoRunSQL("INSERT INTO TBL_501 ( ARTIEST_ID ) VALUES ( 50 )", pub_DB_Server_Type)
+    Public Sub NewArtistWithBackslashesIsStoredAsTypedAndFoundAgain()
+        Dim artist As New class_ArtistData With {.strArtist = "Foto\Map", .intGenreID = 1, .strFotoPath = "C:\Foto's\map.jpg", .strArtistInfo = "{\rtf1 ""x""}"}
 
+        ModDatabaseActions.funcArtistCreate(artist)
+        Assert.Equal("C:\Foto's\map.jpg", Scalar(db.Name, "SELECT FOTO FROM TBL_501 WHERE ARTIEST_ID = " & artist.intArtistID))
+        Assert.Equal("{\rtf1 ""x""}", Scalar(db.Name, "SELECT BIO FROM TBL_501 WHERE ARTIEST_ID = " & artist.intArtistID))
         Assert.Equal(2, ModDatabaseActions.funcCheckArtistExistence("Foto\Map", pub_DB_Server_Type))
     End Sub
 
