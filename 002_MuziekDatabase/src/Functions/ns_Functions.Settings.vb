@@ -122,9 +122,9 @@ Namespace MuziekDatabase.Functions
         ''' </summary>
         Public Sub subParameterLoadFromConfigTable()
             Dim qryResult As qryOutputDataSet = qryGetDataSet("SELECT ITEM, ITEM_VALUE FROM TBL_018", True, pub_DB_Server_Type, "ns_Functions.subParameterLoadFromConfigTable")
+            lstParameters.Clear()
             If qryResult.intReturnvalue <> 0 OrElse qryResult.dsResults Is Nothing Then Exit Sub
 
-            lstParameters.Clear()
             For Each drRow As DataRow In qryResult.dsResults.Tables(0).Rows
                 lstParameters.Add(New class_Parameter With {.strItem = NZ_str(drRow("ITEM"), ""), .strItemValue = NZ_str(drRow("ITEM_VALUE"), "")})
             Next
