@@ -214,29 +214,32 @@ Public Class ArtistTests
         Next
     End Sub
 
-    ' Answers the next message box(es) of the program with drAnswer.
-    Private Shared Sub AnswerDialogs(drAnswer As DialogResult)
-        Dim tmrAnswer As New Timer With {.Interval = 200}
-        AddHandler tmrAnswer.Tick,
-            Sub()
-                For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
-                    If f.Modal Then
-                        f.DialogResult = drAnswer
-                        tmrAnswer.Stop()
-                    End If
-                Next
-            End Sub
-        tmrAnswer.Start()
+    ' Every message box of the program is answered with drAnswer (OK unless a test asks Yes).
+    Private Shared drAnswer As DialogResult = DialogResult.OK
+
+    Private Shared Sub AnswerDialogs(drNewAnswer As DialogResult)
+        drAnswer = drNewAnswer
     End Sub
 
     Private Shared Sub RunOnUiThread(body As Action)
         Dim exError As Exception = Nothing
         Dim t As New Threading.Thread(
             Sub()
+                Dim tmrAnswer As New Timer With {.Interval = 200}
+                AddHandler tmrAnswer.Tick,
+                    Sub()
+                        For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+                            If f.Modal Then f.DialogResult = drAnswer
+                        Next
+                    End Sub
+                tmrAnswer.Start()
                 Try
                     body()
                 Catch ex As Exception
                     exError = ex
+                Finally
+                    tmrAnswer.Dispose()
+                    drAnswer = DialogResult.OK
                 End Try
             End Sub)
         t.SetApartmentState(Threading.ApartmentState.STA)

@@ -352,7 +352,8 @@ Partial Public Class Frm_325
         Else
             'Repareren: de TBL_101-rij blijft (of komt terug) onder dezelfde ID, de TBL_501-rij wordt opnieuw gemaakt
             intArtiestID = _ArtistID
-            If funcLocalGetDataTable("SELECT TBL_101.ARTIEST_ID FROM TBL_101 WHERE TBL_101.ARTIEST_ID = @p0", _ArtistID).Rows.Count = 0 Then
+            Dim dtArtist As DataTable = funcLocalGetDataTable("SELECT TBL_101.ARTIEST_ID FROM TBL_101 WHERE TBL_101.ARTIEST_ID = @p0", _ArtistID)
+            If Not IsNothing(dtArtist) AndAlso dtArtist.Rows.Count = 0 Then
                 funcLocalExecute("INSERT INTO TBL_101 (ARTIEST_ID, ARTIEST, IS_ALIAS, ALIAS_ARTIEST_ID) VALUES (@p0, @p1, @p2, @p3)", _ArtistID, txtArtiest.Text, False, _ArtistID)
             Else
                 funcLocalExecute("UPDATE TBL_101 SET ARTIEST = @p0, IS_ALIAS = @p1, ALIAS_ARTIEST_ID = @p2 WHERE ARTIEST_ID = @p3", txtArtiest.Text, False, _ArtistID, _ArtistID)
