@@ -56,13 +56,13 @@ Public Class ArtistTests
             Sub()
                 Dim frm As New Frm_325 With {.interface_FormMode = enumFormMode.Add}
                 ShowAndWait(frm)
-                frm.btnOK.PerformClick()                              'Stap 1: artiest, gegevens zelf invoeren
+                ClickButton(frm, frm.btnOK)                              'Stap 1: artiest, gegevens zelf invoeren
                 Assert.True(frm.pnlStep3.Visible)
                 frm.txtArtiest.Text = "Wizard Zangeres"
                 frm.txtDatumA.Text = "12-05-1960"
                 frm.txtGenre.Text = "Pop"
                 frm.rbVrouw.Checked = True
-                frm.btnOK.PerformClick()
+                ClickButton(frm, frm.btnOK)
                 Assert.True(frm.IsDisposed)
 
                 Dim intID As Integer = frm.interface_intArtiestID
@@ -83,7 +83,7 @@ Public Class ArtistTests
                 frm.cbAliasArtiest.Text = "Alias Hoofdartiest"
                 GetType(Frm_325).GetMethod("cbAliasArtiest_Leave", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(frm, New Object() {frm.cbAliasArtiest, EventArgs.Empty})
                 frm.txtAlias.Text = "De Alias"
-                frm.btnOK.PerformClick()
+                ClickButton(frm, frm.btnOK)
                 Assert.True(frm.IsDisposed)
 
                 Assert.Equal(CLng(intID), CLng(db.Scalar("SELECT ALIAS_ARTIEST_ID FROM TBL_101 WHERE ARTIEST = 'De Alias' AND IS_ALIAS = 1")))
@@ -99,7 +99,7 @@ Public Class ArtistTests
                 Assert.Equal("Te Bewerken", frm.txtArtiest.Text)
                 frm.txtEigenNaam.Text = "Echte Naam"
                 frm.txtDatumB.Text = "02-02-2000"
-                frm.btnOK.PerformClick()
+                ClickButton(frm, frm.btnOK)
                 Assert.True(frm.IsDisposed)
 
                 Assert.Equal("Echte Naam|02-02-2000", db.Scalar("SELECT CONCAT(ORIGINELENAAM, '|', DATUMB) FROM TBL_501 WHERE ARTIEST_ID = " & intID))
@@ -118,7 +118,7 @@ Public Class ArtistTests
                 lstMembers.Add(New classBandMemberCollectionItem With {.BandMemberID = intMemberID, .BandMemberAliasID = intMemberID, .BandMemberName = "Het Bandlid",
                                                                          .YearA = "1990", .YearB = "", .RoleCollection = New List(Of classRoleCollectionItem),
                                                                          .DatabaseAction = enumDatabaseAction.Created})
-                frm.btnOK.PerformClick()
+                ClickButton(frm, frm.btnOK)
                 Assert.True(frm.IsDisposed)
 
                 Dim frmBand As Frm_325 = OpenForEdit(intBandID)
@@ -136,7 +136,7 @@ Public Class ArtistTests
                 Dim intID As Integer = CreateArtist("Weg Ermee", True, "")
                 Dim frm As Frm_325 = OpenForEdit(intID)
                 AnswerDialogs(DialogResult.Yes)
-                frm.btnArtistDelete.PerformClick()
+                ClickButton(frm, frm.btnArtistDelete)
                 Assert.True(frm.IsDisposed)
 
                 Assert.Equal(0L, CLng(db.Scalar("SELECT COUNT(*) FROM TBL_101 WHERE ARTIEST_ID = " & intID)))
@@ -153,7 +153,7 @@ Public Class ArtistTests
                 frm.txtArtiest.Text = ""
                 frm.txtEigenNaam.Text = "Niet Opgeslagen"
                 AnswerDialogs(DialogResult.OK)
-                frm.btnOK.PerformClick()
+                ClickButton(frm, frm.btnOK)
 
                 Assert.False(frm.IsDisposed)
                 Assert.Equal("Blijft Staan", db.Scalar("SELECT ARTIEST FROM TBL_101 WHERE ARTIEST_ID = " & intID))
@@ -205,6 +205,12 @@ Public Class ArtistTests
         ShowAndWait(frm)
         Return frm
     End Function
+
+    ' A click as the user makes it: the button takes the focus (validating the field left) first.
+    Private Shared Sub ClickButton(frm As Form, btn As Button)
+        frm.ActiveControl = btn
+        btn.PerformClick()
+    End Sub
 
     Private Sub ShowAndWait(frm As Form)
         db.OpenAsCurrent()

@@ -370,7 +370,9 @@ Partial Public Class Frm_325
     End Sub
 
     Private Sub TabControl1_SelectedIndexChanged(sender As Object, e As EventArgs) Handles TabControl1.SelectedIndexChanged
-        ' Tabs are matched by their Name, so renaming a tab page breaks this dispatch.
+        ' Tabs are matched by their Name, so renaming a tab page breaks this dispatch. While the tab
+        ' pages are being reordered there is no selected tab.
+        If IsNothing(TabControl1.SelectedTab) Then Exit Sub
         If TabControl1.SelectedTab.Name = "tpgBandleden" Then
             subLocalInitializeEnabledStateBandMember()
         ElseIf TabControl1.SelectedTab.Name = "tpgBands" Then

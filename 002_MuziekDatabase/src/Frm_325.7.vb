@@ -376,6 +376,8 @@ Partial Public Class Frm_325
             Next
         End If
 
+        'De naam is nu van deze artiest: bij het sluiten (dat onder Mono alle velden valideert) niet opnieuw als "bestaat al" weigeren
+        txtArtiest.CausesValidation = False
         'De rollen zijn met de artiest weggeschreven
         lstCollectionOfRoles.ForEach(Sub(x) x.DatabaseAction = enumDatabaseAction.NotModified)
         strArtistName = txtArtiest.Text

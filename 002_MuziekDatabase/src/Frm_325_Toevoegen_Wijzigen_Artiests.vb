@@ -120,7 +120,7 @@ Partial Public Class Frm_325
                         ErrorHandling(30023, strFormTitle, Me, "")
                 End Select
 
-                If intEmptyFieldCheck.Equals(0) Then
+                If intEmptyFieldCheck = 0 Then
 
                     Me.Cursor = Cursors.WaitCursor
 
@@ -165,7 +165,7 @@ Partial Public Class Frm_325
                     ErrorHandling(30023, strFormTitle, Me, "")
             End Select
 
-            If intEmptyFieldCheck.Equals(0) Then
+            If intEmptyFieldCheck = 0 Then
 
                 Me.Cursor = Cursors.WaitCursor
 
@@ -225,7 +225,7 @@ Partial Public Class Frm_325
                 ErrorHandling(30023, strFormTitle, Me, "")
         End Select
 
-        If intEmptyFieldCheck.Equals(0) Then
+        If intEmptyFieldCheck = 0 Then
 
             Me.Cursor = Cursors.WaitCursor
 
