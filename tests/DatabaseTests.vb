@@ -94,10 +94,12 @@ Public Class DatabaseTests
     End Sub
 
     <Fact>
-    Public Sub ArtistWithBackslashIsFoundInTheCollection()
-        DoRunSQL("INSERT INTO TBL_101 ( ARTIEST_ID, ARTIEST, IS_ALIAS, ALIAS_ARTIEST_ID ) VALUES ( 50, ""Foto\Map"", FALSE, 50 )", pub_DB_Server_Type)
-        DoRunSQL("INSERT INTO TBL_501 ( ARTIEST_ID ) VALUES ( 50 )", pub_DB_Server_Type)
+    Public Sub NewArtistWithBackslashesIsStoredAsTypedAndFoundAgain()
+        Dim artist As New class_ArtistData With {.strArtist = "Foto\Map", .intGenreID = 1, .strFotoPath = "C:\Foto's\map.jpg", .strArtistInfo = "{\rtf1 ""x""}"}
 
+        ModDatabaseActions.funcArtistCreate(artist)
+        Assert.Equal("C:\Foto's\map.jpg", Scalar(db.Name, "SELECT FOTO FROM TBL_501 WHERE ARTIEST_ID = " & artist.intArtistID))
+        Assert.Equal("{\rtf1 ""x""}", Scalar(db.Name, "SELECT BIO FROM TBL_501 WHERE ARTIEST_ID = " & artist.intArtistID))
         Assert.Equal(2, ModDatabaseActions.funcCheckArtistExistence("Foto\Map", pub_DB_Server_Type))
     End Sub
 
@@ -202,12 +204,16 @@ Public Class SessionAndRecentDatabaseTests
         Dim strSession As String = "dbcore-" & Guid.NewGuid.ToString()
         Dim details As New classSessionDetails
 
-        subLogApplicationSessionStart("dbcore@example.org", "*HASH", "KEY", "14-12-2026 20:00:00", GetPC_Identifier(), "pc", "os", "2024.1.1", False, "db", strSession, #12/14/2026 8:00:00 PM#, details.IPAddress, details.ISP, details.Country, details.City, details.Latitude, details.Longtitude)
-        Assert.True(IsDBNull(DatabaseTestServer.Scalar("DB_MD_MGMT", "SELECT SESSION_END FROM TBL_LOGIN WHERE SESSION_ID = '" & strSession & "'")))
+        Try
+            subLogApplicationSessionStart("dbcore@example.org", "*HASH", "KEY", "14-12-2026 20:00:00", GetPC_Identifier(), "pc", "os", "2024.1.1", False, "db", strSession, #12/14/2026 8:00:00 PM#, details.IPAddress, details.ISP, details.Country, details.City, details.Latitude, details.Longtitude)
+            Assert.True(IsDBNull(DatabaseTestServer.Scalar("DB_MD_MGMT", "SELECT SESSION_END FROM TBL_LOGIN WHERE SESSION_ID = '" & strSession & "'")))
 
-        subLogApplicationSessionEnd(strSession, #12/14/2026 9:30:00 PM#)
-        Assert.Equal(#12/14/2026 9:30:00 PM#, CDate(DatabaseTestServer.Scalar("DB_MD_MGMT", "SELECT SESSION_END FROM TBL_LOGIN WHERE SESSION_ID = '" & strSession & "'")))
-        Assert.Equal(GetPC_Identifier(), DatabaseTestServer.Scalar("DB_MD_MGMT", "SELECT PC_IDENTIFIER FROM TBL_LOGIN WHERE SESSION_ID = '" & strSession & "'"))
+            subLogApplicationSessionEnd(strSession, #12/14/2026 9:30:00 PM#)
+            Assert.Equal(#12/14/2026 9:30:00 PM#, CDate(DatabaseTestServer.Scalar("DB_MD_MGMT", "SELECT SESSION_END FROM TBL_LOGIN WHERE SESSION_ID = '" & strSession & "'")))
+            Assert.Equal(GetPC_Identifier(), DatabaseTestServer.Scalar("DB_MD_MGMT", "SELECT PC_IDENTIFIER FROM TBL_LOGIN WHERE SESSION_ID = '" & strSession & "'"))
+        Finally
+            DatabaseTestServer.Scalar("DB_MD_MGMT", "DELETE FROM TBL_LOGIN WHERE SESSION_ID = '" & strSession & "'")
+        End Try
     End Sub
 
     <Fact>
