@@ -301,7 +301,7 @@ Partial Public Class Frm_005
 		intCountOfContainers_Artist = (intHor * intVer)
 		' Leftover width is spread over the gaps between columns, with one intControlMartin kept
 		' at each side. Example from above: (500 - 20 - 360) / 2 = 60 between cells.
-		Dim sglMartin As Double = (pnlArtistGalleryContent.ClientRectangle.Width - (2 * intControlMartin) - (intHor * intTotalWidth)) / (intHor - 1)
+		Dim sglMartin As Double = (pnlArtistGalleryContent.ClientRectangle.Width - (2 * intControlMartin) - (intHor * intTotalWidth)) / Math.Max(intHor - 1, 1)
 		' Rows get equal space above, between and below them. Example: height 300 and cell height
 		' 146 with one row give (300 - 146) / 2 = 77 above and below.
 		Dim sglHorMartin As Double = (pnlArtistGalleryContent.ClientRectangle.Height - (intVer * intTotalheight)) / (intVer + 1)
@@ -366,7 +366,7 @@ Partial Public Class Frm_005
 		Else
 			intCountOfContainers_Album = (intHor * intVer)
 		End If
-		Dim sglMartin As Double = (pnlAlbumGalleryContent.ClientRectangle.Width - (2 * intControlMartin) - (intHor * intTotalWidth)) / (intHor - 1)
+		Dim sglMartin As Double = (pnlAlbumGalleryContent.ClientRectangle.Width - (2 * intControlMartin) - (intHor * intTotalWidth)) / Math.Max(intHor - 1, 1)
 		Dim sglHorMartin As Double = (pnlAlbumGalleryContent.ClientRectangle.Height - (intVer * intTotalheight)) / (intVer + 1)
 		For intVert As Int16 = 1 To intVer
 			For intHorz As Int16 = 1 To intHor
