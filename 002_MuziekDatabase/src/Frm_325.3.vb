@@ -491,14 +491,15 @@ Partial Public Class Frm_325
           Frm_000.Cursor = Cursors.Arrow      'muis verandert in pijl
           Call ErrorHandling(30128, strFormTitle, Me, "")
         End If
-        ' The data set is disposed only after a successful select. Results 1 and 2 leave the
-        ' cursors as they are.
+        ' The data set is disposed only after a successful select.
         qryOutput.dsResults.Dispose()
 
       Case 1 'select niet gelukt
       Case 2  'geen verbinding met de databank
 
     End Select
+    Me.Cursor = Cursors.Arrow
+    Frm_000.Cursor = Cursors.Arrow
   End Sub
   Private Sub tsmiAlbumsVanDezeArtiest_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles tsmiTrackCreditAlbumsVanDezeArtiest.Click
     Dim intArtistID As Integer = 0
