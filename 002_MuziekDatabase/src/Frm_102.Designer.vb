@@ -1,0 +1,199 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class Frm_102
+    Inherits System.Windows.Forms.Form
+
+    'Form overrides dispose to clean up the component list.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
+    'Required by the Windows Form Designer
+    Private components As System.ComponentModel.IContainer
+
+    'NOTE: The following procedure is required by the Windows Form Designer
+    'It can be modified using the Windows Form Designer.  
+    'Do not modify it using the code editor.
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Me.components = New System.ComponentModel.Container()
+        Me.Panel1 = New System.Windows.Forms.Panel()
+        Me.lblAantal = New System.Windows.Forms.Label()
+        Me.btAllesWissen = New System.Windows.Forms.Button()
+        Me.btZoeken = New System.Windows.Forms.Button()
+        Me.chkExacteWaarden = New System.Windows.Forms.CheckBox()
+        Me.chkBegintMet = New System.Windows.Forms.CheckBox()
+        Me.txtZoeken = New System.Windows.Forms.TextBox()
+        Me.Label_Zoeken = New System.Windows.Forms.Label()
+        Me.lstvArtiesten = New System.Windows.Forms.ListView()
+        Me.cmsArtiest = New System.Windows.Forms.ContextMenuStrip(Me.components)
+        Me.tsmiArtiestInfo = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolStripSeparator1 = New System.Windows.Forms.ToolStripSeparator()
+        Me.tsmiAlbumsVanDezeArtiest = New System.Windows.Forms.ToolStripMenuItem()
+        Me.tsmiTracksVanDezeArtiest = New System.Windows.Forms.ToolStripMenuItem()
+        Me.Panel1.SuspendLayout()
+        Me.cmsArtiest.SuspendLayout()
+        Me.SuspendLayout()
+        '
+        'Panel1
+        '
+        Me.Panel1.Controls.Add(Me.lblAantal)
+        Me.Panel1.Controls.Add(Me.btAllesWissen)
+        Me.Panel1.Controls.Add(Me.btZoeken)
+        Me.Panel1.Controls.Add(Me.chkExacteWaarden)
+        Me.Panel1.Controls.Add(Me.chkBegintMet)
+        Me.Panel1.Controls.Add(Me.txtZoeken)
+        Me.Panel1.Controls.Add(Me.Label_Zoeken)
+        Me.Panel1.Dock = System.Windows.Forms.DockStyle.Top
+        Me.Panel1.Location = New System.Drawing.Point(0, 0)
+        Me.Panel1.Name = "Panel1"
+        Me.Panel1.Size = New System.Drawing.Size(634, 62)
+        Me.Panel1.TabIndex = 0
+        '
+        'lblAantal
+        '
+        Me.lblAantal.AutoSize = True
+        Me.lblAantal.Location = New System.Drawing.Point(460, 39)
+        Me.lblAantal.Name = "lblAantal"
+        Me.lblAantal.Size = New System.Drawing.Size(0, 13)
+        Me.lblAantal.TabIndex = 6
+        '
+        'btAllesWissen
+        '
+        Me.btAllesWissen.Location = New System.Drawing.Point(541, 8)
+        Me.btAllesWissen.Name = "btAllesWissen"
+        Me.btAllesWissen.Size = New System.Drawing.Size(75, 23)
+        Me.btAllesWissen.TabIndex = 3
+        Me.btAllesWissen.Text = "Wissen"
+        Me.btAllesWissen.UseVisualStyleBackColor = True
+        '
+        'btZoeken
+        '
+        Me.btZoeken.Location = New System.Drawing.Point(460, 8)
+        Me.btZoeken.Name = "btZoeken"
+        Me.btZoeken.Size = New System.Drawing.Size(75, 23)
+        Me.btZoeken.TabIndex = 2
+        Me.btZoeken.Text = "Zoeken"
+        Me.btZoeken.UseVisualStyleBackColor = True
+        '
+        'chkExacteWaarden
+        '
+        Me.chkExacteWaarden.AutoSize = True
+        Me.chkExacteWaarden.Location = New System.Drawing.Point(180, 38)
+        Me.chkExacteWaarden.Name = "chkExacteWaarden"
+        Me.chkExacteWaarden.Size = New System.Drawing.Size(102, 17)
+        Me.chkExacteWaarden.TabIndex = 5
+        Me.chkExacteWaarden.Text = "Exacte waarden"
+        Me.chkExacteWaarden.UseVisualStyleBackColor = True
+        '
+        'chkBegintMet
+        '
+        Me.chkBegintMet.AutoSize = True
+        Me.chkBegintMet.Location = New System.Drawing.Point(70, 38)
+        Me.chkBegintMet.Name = "chkBegintMet"
+        Me.chkBegintMet.Size = New System.Drawing.Size(76, 17)
+        Me.chkBegintMet.TabIndex = 4
+        Me.chkBegintMet.Text = "Begint met"
+        Me.chkBegintMet.UseVisualStyleBackColor = True
+        '
+        'txtZoeken
+        '
+        Me.txtZoeken.Location = New System.Drawing.Point(70, 10)
+        Me.txtZoeken.MaxLength = 100
+        Me.txtZoeken.Name = "txtZoeken"
+        Me.txtZoeken.Size = New System.Drawing.Size(380, 20)
+        Me.txtZoeken.TabIndex = 1
+        '
+        'Label_Zoeken
+        '
+        Me.Label_Zoeken.AutoSize = True
+        Me.Label_Zoeken.Location = New System.Drawing.Point(8, 13)
+        Me.Label_Zoeken.Name = "Label_Zoeken"
+        Me.Label_Zoeken.Size = New System.Drawing.Size(46, 13)
+        Me.Label_Zoeken.TabIndex = 0
+        Me.Label_Zoeken.Text = "Artiest:"
+        '
+        'lstvArtiesten
+        '
+        Me.lstvArtiesten.ContextMenuStrip = Me.cmsArtiest
+        Me.lstvArtiesten.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.lstvArtiesten.FullRowSelect = True
+        Me.lstvArtiesten.HideSelection = False
+        Me.lstvArtiesten.Location = New System.Drawing.Point(0, 62)
+        Me.lstvArtiesten.MultiSelect = False
+        Me.lstvArtiesten.Name = "lstvArtiesten"
+        Me.lstvArtiesten.Size = New System.Drawing.Size(634, 369)
+        Me.lstvArtiesten.TabIndex = 1
+        Me.lstvArtiesten.UseCompatibleStateImageBehavior = False
+        Me.lstvArtiesten.View = System.Windows.Forms.View.Details
+        '
+        'cmsArtiest
+        '
+        Me.cmsArtiest.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.tsmiArtiestInfo, Me.ToolStripSeparator1, Me.tsmiAlbumsVanDezeArtiest, Me.tsmiTracksVanDezeArtiest})
+        Me.cmsArtiest.Name = "cmsArtiest"
+        Me.cmsArtiest.Size = New System.Drawing.Size(200, 76)
+        '
+        'tsmiArtiestInfo
+        '
+        Me.tsmiArtiestInfo.Image = My.Resources.Resources.artist_edit
+        Me.tsmiArtiestInfo.Name = "tsmiArtiestInfo"
+        Me.tsmiArtiestInfo.Size = New System.Drawing.Size(199, 22)
+        Me.tsmiArtiestInfo.Text = "A&rtiestinfo"
+        '
+        'ToolStripSeparator1
+        '
+        Me.ToolStripSeparator1.Name = "ToolStripSeparator1"
+        Me.ToolStripSeparator1.Size = New System.Drawing.Size(196, 6)
+        '
+        'tsmiAlbumsVanDezeArtiest
+        '
+        Me.tsmiAlbumsVanDezeArtiest.Image = My.Resources.Resources.album_edit_16
+        Me.tsmiAlbumsVanDezeArtiest.Name = "tsmiAlbumsVanDezeArtiest"
+        Me.tsmiAlbumsVanDezeArtiest.Size = New System.Drawing.Size(199, 22)
+        Me.tsmiAlbumsVanDezeArtiest.Text = "&Albums van deze artiest"
+        '
+        'tsmiTracksVanDezeArtiest
+        '
+        Me.tsmiTracksVanDezeArtiest.Image = My.Resources.Resources.track_edit_16
+        Me.tsmiTracksVanDezeArtiest.Name = "tsmiTracksVanDezeArtiest"
+        Me.tsmiTracksVanDezeArtiest.Size = New System.Drawing.Size(199, 22)
+        Me.tsmiTracksVanDezeArtiest.Text = "&Tracks van deze artiest"
+        '
+        'Frm_102
+        '
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.ClientSize = New System.Drawing.Size(634, 431)
+        Me.Controls.Add(Me.lstvArtiesten)
+        Me.Controls.Add(Me.Panel1)
+        Me.KeyPreview = True
+        Me.MinimumSize = New System.Drawing.Size(450, 250)
+        Me.Name = "Frm_102"
+        Me.Text = "Zoeken: artiest"
+        Me.Panel1.ResumeLayout(False)
+        Me.Panel1.PerformLayout()
+        Me.cmsArtiest.ResumeLayout(False)
+        Me.ResumeLayout(False)
+
+    End Sub
+    Friend WithEvents Panel1 As System.Windows.Forms.Panel
+    Friend WithEvents lblAantal As System.Windows.Forms.Label
+    Friend WithEvents btAllesWissen As System.Windows.Forms.Button
+    Friend WithEvents btZoeken As System.Windows.Forms.Button
+    Friend WithEvents chkExacteWaarden As System.Windows.Forms.CheckBox
+    Friend WithEvents chkBegintMet As System.Windows.Forms.CheckBox
+    Friend WithEvents txtZoeken As System.Windows.Forms.TextBox
+    Friend WithEvents Label_Zoeken As System.Windows.Forms.Label
+    Friend WithEvents lstvArtiesten As System.Windows.Forms.ListView
+    Friend WithEvents cmsArtiest As System.Windows.Forms.ContextMenuStrip
+    Friend WithEvents tsmiArtiestInfo As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsmiAlbumsVanDezeArtiest As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiTracksVanDezeArtiest As System.Windows.Forms.ToolStripMenuItem
+End Class
