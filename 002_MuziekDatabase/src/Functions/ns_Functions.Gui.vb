@@ -274,7 +274,20 @@ Namespace MuziekDatabase.Functions
         ''' list drops down.
         ''' </summary>
         Public Sub DoFillComboBox(ByVal cbBox As ComboBox, ByVal strSQL As String, ByVal blWhileTyping As Boolean)
-            If cbBox Is Nothing Then Exit Sub
+            ' Clearing the items or putting the typed text back raises TextChanged, whose handler
+            ' calls this again; that inner call does nothing.
+            If cbBox Is Nothing OrElse blLocalFillingComboBox Then Exit Sub
+            blLocalFillingComboBox = True
+            Try
+                subLocalFillComboBox(cbBox, strSQL, blWhileTyping)
+            Finally
+                blLocalFillingComboBox = False
+            End Try
+        End Sub
+
+        Private blLocalFillingComboBox As Boolean
+
+        Private Sub subLocalFillComboBox(ByVal cbBox As ComboBox, ByVal strSQL As String, ByVal blWhileTyping As Boolean)
             Dim strTyped As String = cbBox.Text
             Dim intCaret As Integer = cbBox.SelectionStart
             Dim dtResult As DataTable = funcLocalGetDataTable(strSQL, "DoFillComboBox")
@@ -291,7 +304,7 @@ Namespace MuziekDatabase.Functions
 
             If blWhileTyping Then
                 If cbBox.Items.Count > 0 AndAlso cbBox.Focused Then cbBox.DroppedDown = True
-                cbBox.Text = strTyped
+                If cbBox.Text <> strTyped Then cbBox.Text = strTyped
                 cbBox.SelectionStart = Math.Min(intCaret, strTyped.Length)
                 cbBox.SelectionLength = 0
                 Cursor.Current = Cursors.Default
