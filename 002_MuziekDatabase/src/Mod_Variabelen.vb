@@ -32,7 +32,11 @@ Public Module Mod_variabelen
     Public pub_DB_Host As String
     Public pub_DB_User As String
     Public pub_DB_Password As String
-    Public pub_MDB_DatabaseVerbinding As New OleDbConnection
+    ''' <summary>
+    ''' Mono has no OleDb (its constructor throws, which would stop this whole module from loading),
+    ''' so there it stays Nothing; opening an Access database creates it when it is missing.
+    ''' </summary>
+    Public pub_MDB_DatabaseVerbinding As OleDbConnection = If(Type.GetType("Mono.Runtime") Is Nothing, New OleDbConnection, Nothing)
     ''' <summary>
     ''' This is a public backing field. Writing it directly replaces the connection without the
     ''' open-state check in the property below.
