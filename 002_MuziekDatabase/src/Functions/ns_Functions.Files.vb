@@ -30,8 +30,13 @@ Namespace MuziekDatabase.Functions
             Return strResult
         End Function
 
-        Public Function CheckFileExistence(ByVal strPath As String) As Boolean
-            If String.IsNullOrEmpty(strPath) Then Return False
+        ''' <summary>
+        ''' True when the file exists. The path may come straight from a DataRow (DBNull gives
+        ''' False).
+        ''' </summary>
+        Public Function CheckFileExistence(ByVal _Path As Object) As Boolean
+            Dim strPath As String = NZ_str(_Path, "")
+            If strPath.Length = 0 Then Return False
             Try
                 Return System.IO.File.Exists(strPath)
             Catch ex As Exception
@@ -39,8 +44,13 @@ Namespace MuziekDatabase.Functions
             End Try
         End Function
 
-        Public Function CheckFolderExistence(ByVal strPath As String) As Boolean
-            If String.IsNullOrEmpty(strPath) Then Return False
+        ''' <summary>
+        ''' True when the folder exists. The path may come straight from a DataRow (DBNull gives
+        ''' False).
+        ''' </summary>
+        Public Function CheckFolderExistence(ByVal _Path As Object) As Boolean
+            Dim strPath As String = NZ_str(_Path, "")
+            If strPath.Length = 0 Then Return False
             Try
                 Return System.IO.Directory.Exists(strPath)
             Catch ex As Exception
