@@ -7,8 +7,6 @@ Namespace MuziekDatabase.Functions
     ''' </summary>
     Partial Public Module ns_Functions
 
-        Private ReadOnly culDutch As System.Globalization.CultureInfo = New System.Globalization.CultureInfo("nl-NL")
-
         ''' <summary>
         ''' "mm:ss", "h:mm:ss" or a number of seconds to whole seconds. Empty or invalid text
         ''' gives Nothing (stored as NULL).
@@ -116,7 +114,8 @@ Namespace MuziekDatabase.Functions
         Public Function ReturnAanschafPrijs(ByVal strPrice As String) As String
             Dim decPrice As Decimal
             If Not funcLocalParsePrice(strPrice, decPrice) Then Return ""
-            Return "€ " & decPrice.ToString("0.00", culDutch)
+            ' The decimal comma of the Dutch notation, whatever the culture of the machine.
+            Return "€ " & decPrice.ToString("0.00", System.Globalization.CultureInfo.InvariantCulture).Replace(".", ",")
         End Function
 
         ''' <summary>
