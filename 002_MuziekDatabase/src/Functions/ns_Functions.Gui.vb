@@ -141,7 +141,14 @@ Namespace MuziekDatabase.Functions
                         If imgOld IsNot Nothing Then imgOld.Dispose()
                     End Using
                 End Using
-                pbPicture.Tag = strPath
+                ' As the artist editor shows a photo: zoomed when larger than the box, else
+                ' centred at its own size.
+                pbPicture.BorderStyle = BorderStyle.None
+                If pbPicture.Image.Width > pbPicture.Width OrElse pbPicture.Image.Height > pbPicture.Height Then
+                    pbPicture.SizeMode = PictureBoxSizeMode.Zoom
+                Else
+                    pbPicture.SizeMode = PictureBoxSizeMode.CenterImage
+                End If
                 Return True
             Catch ex As Exception
                 WriteToLog("", "ns_Functions.PopulatePictureBox", 0, "Image not loaded: " & strPath & "; " & ex.Message, True)
