@@ -1,3 +1,5 @@
+Imports MuziekDatabase.MuziekDatabase.Functions
+
 Partial Public Class Frm_011
     Inherits System.Windows.Forms.Form
 
