@@ -48,25 +48,41 @@ Public Class StartTests
             End Sub)
     End Sub
 
-    ' Without an account on the accounts server the trial ends 30 days after installation: the
-    ' start then demands an account (Frm_998) and closes the application when none is requested.
+    ' An account that is requested but not activated keeps the 30-day trial: after it the start
+    ' demands the activation (Frm_998) and closes the application when it is not done.
     <Fact>
-    Public Sub AccountCheckAfterTrialClosesTheApplication()
+    Public Sub RequestedAccountAfterTrialClosesTheApplication()
+        Const strUser As String = "start.test@example.org"
+        Dim strAccountID As String = Guid.NewGuid().ToString()
         RunOnUiThread(
             Sub()
                 Try
+                    Using cn As New MySqlConnection(AdminConnectionString("DB_MD_MGMT"))
+                        cn.Open()
+                        Dim cmd As New MySqlCommand("INSERT INTO TBL_ACCOUNTS (ACCOUNT_ID, USER_NAME, USER_PASSWORD_HASH, REQUEST_PROCESSED, VERIFICATION_KEY_MAILED) VALUES (@ID, @User, '*STARTTEST', TRUE, TRUE)", cn)
+                        cmd.Parameters.AddWithValue("@ID", strAccountID)
+                        cmd.Parameters.AddWithValue("@User", strUser)
+                        cmd.ExecuteNonQuery()
+                    End Using
                     PrepareSettings("", Now.Date.AddDays(-31))
                     Dim s = Global.MuziekDatabase.My.MySettings.Default
                     s.db_server_type = ""
+                    s.acc_username = strUser
+                    s.acc_password_hash = "*STARTTEST"
+                    s.acc_status = "Requested"
+                    s.account_id = strAccountID
                     s.Save()
 
                     Dim frm = StartMainWindow()
                     Assert.True(frm.IsDisposed)
-                    Assert.False(blConnectStatus)
-                    Assert.Equal("Unknown", s.acc_status)
-                    ' Only an answer of the accounts server (not the fallback on a server error) sets this date.
-                    Assert.NotEqual("", s.acc_date_not_valid_timestamp)
+                    Assert.Equal("Requested", s.acc_status)
                 Finally
+                    Using cn As New MySqlConnection(AdminConnectionString("DB_MD_MGMT"))
+                        cn.Open()
+                        Dim cmd As New MySqlCommand("DELETE FROM TBL_ACCOUNTS WHERE ACCOUNT_ID = @ID", cn)
+                        cmd.Parameters.AddWithValue("@ID", strAccountID)
+                        cmd.ExecuteNonQuery()
+                    End Using
                     Global.MuziekDatabase.My.MySettings.Default.Reset()
                 End Try
             End Sub)
