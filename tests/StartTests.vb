@@ -175,7 +175,7 @@ Public Class StartTests
 
         Dim frm As Frm_000 = Global.MuziekDatabase.My.MyProject.Forms.Frm_000
         frm.Show()
-        Dim sw = Stopwatch.StartNew()
+        Dim sw = System.Diagnostics.Stopwatch.StartNew()
         Do While Not frm.IsDisposed AndAlso Not frm.tmrAppUptime.Enabled AndAlso sw.Elapsed.TotalSeconds < 120
             Application.DoEvents()
             Threading.Thread.Sleep(20)
