@@ -101,7 +101,7 @@ Partial Public Class Frm_000
 
 
         'Er is reeds een database verbinding (MDB > Database name.accdb).
-        If pub_MDB_DatabaseVerbinding.State <> ConnectionState.Broken And pub_MDB_DatabaseVerbinding.State <> ConnectionState.Closed Then
+        If pub_MDB_DatabaseVerbinding IsNot Nothing AndAlso (pub_MDB_DatabaseVerbinding.State <> ConnectionState.Broken And pub_MDB_DatabaseVerbinding.State <> ConnectionState.Closed) Then
             'Database kan worden gesloten.
             pub_MDB_DatabaseVerbinding.Close()
             ' Cleared right away so a stale True cannot survive if opening the new database fails.

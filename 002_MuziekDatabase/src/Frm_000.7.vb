@@ -49,7 +49,7 @@ Partial Public Class Frm_000
         If pub_MySQL_DatabaseVerbinding.State = ConnectionState.Open Then
             pub_MySQL_DatabaseVerbinding.Close()
         End If
-        If pub_MDB_DatabaseVerbinding.State = ConnectionState.Open Then
+        If pub_MDB_DatabaseVerbinding IsNot Nothing AndAlso pub_MDB_DatabaseVerbinding.State = ConnectionState.Open Then
             pub_MDB_DatabaseVerbinding.Close()
         End If
 

@@ -184,7 +184,7 @@ Public Class Frm_012
     End Function
 
     Private Sub subLocalCloseDatabase()
-        If pub_MDB_DatabaseVerbinding.State <> ConnectionState.Closed Then pub_MDB_DatabaseVerbinding.Close()
+        If pub_MDB_DatabaseVerbinding IsNot Nothing AndAlso pub_MDB_DatabaseVerbinding.State <> ConnectionState.Closed Then pub_MDB_DatabaseVerbinding.Close()
         If pub_MySQL_DatabaseVerbinding.State <> ConnectionState.Closed Then pub_MySQL_DatabaseVerbinding.Close()
     End Sub
 

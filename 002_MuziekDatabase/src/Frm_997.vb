@@ -44,7 +44,7 @@ Public Class Frm_997
         Frm_000.Cursor = Cursors.WaitCursor
 
         ' Een geopende database wordt eerst gesloten.
-        If pub_MDB_DatabaseVerbinding.State <> ConnectionState.Closed Then pub_MDB_DatabaseVerbinding.Close()
+        If pub_MDB_DatabaseVerbinding IsNot Nothing AndAlso pub_MDB_DatabaseVerbinding.State <> ConnectionState.Closed Then pub_MDB_DatabaseVerbinding.Close()
         If pub_MySQL_DatabaseVerbinding.State <> ConnectionState.Closed Then pub_MySQL_DatabaseVerbinding.Close()
         If blConnectStatus Then blConnectStatus = False
 
