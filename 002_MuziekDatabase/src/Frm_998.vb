@@ -28,6 +28,8 @@ Public Class Frm_998
         ' This call is required by the designer.
         InitializeComponent()
         blMustRequest = mustRequest
+        ' Aantal dagen in gebruik; Frm_000 geeft het zelf mee bij de start.
+        interface_intDaysLeft = CShort(DateDiff(DateInterval.Day, My.Settings.app_installation_date, Now.Date))
     End Sub
 
     Private Sub Frm_998_Load(sender As Object, e As EventArgs) Handles Me.Load
@@ -47,7 +49,7 @@ Public Class Frm_998
         If blMustRequest Then
             lblDagen.Text = "Zonder account kun je MuziekDatabase niet langer gebruiken."
             btnLater.Text = "Afsluiten"
-        ElseIf interface_intDaysLeft > 0 Then
+        ElseIf mdaGlobalAccountState <> MuziekDatabaseAccount.AccountState.Activated Then
             lblDagen.Text = "Je kunt MuziekDatabase nog " & Math.Max(0, 30 - interface_intDaysLeft) & " dagen gebruiken zonder geactiveerd account."
         Else
             lblDagen.Text = ""
@@ -131,7 +133,15 @@ Public Class Frm_998
         Cursor = Cursors.WaitCursor
         Dim strActivationDate As String = Format(Now(), "dd-MM-yyyy HH:mm:ss")
 
-        If FuncAccountCheckVerificationKey(My.Settings.acc_username, My.Settings.acc_password_hash, txtVerificatieSleutel.Text, My.Settings.acc_date_account_request_timestamp) = False Then
+        Dim blKeyOK As Boolean
+        Try
+            blKeyOK = FuncAccountCheckVerificationKey(My.Settings.acc_username, My.Settings.acc_password_hash, txtVerificatieSleutel.Text, My.Settings.acc_date_account_request_timestamp)
+        Catch ex As Exception
+            ' Geen (volledig) antwoord van de accountserver: de sleutel is niet bevestigd.
+            blKeyOK = False
+        End Try
+
+        If blKeyOK = False Then
             Cursor = Cursors.Arrow
             CustomMessagebox(Me.Text, Me, "De opgegeven verificatie-sleutel is onjuist.", enumButtonType.TypeOK, enumIconType.TypeWarning)
             txtVerificatieSleutel.Text = ""
