@@ -16,6 +16,29 @@ Public Class StartTests
         Assert.True(s.app_first_run)
     End Sub
 
+    ' The first start saves its settings (app_first_run); the next start must still find the
+    ' defaults it did not change, such as the sentinel installation date and the trial state.
+    <Fact>
+    Public Sub FirstSaveKeepsTheDefaultsForTheNextStart()
+        Dim s = Global.MuziekDatabase.My.MySettings.Default
+        Try
+            ' A fresh installation: the settings file that this save writes is removed again.
+            s.Save()
+            Dim fiUserConfig As IO.FileInfo = New IO.DirectoryInfo(Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData)).GetFiles("user.config", IO.SearchOption.AllDirectories).
+                Where(Function(fi) IO.File.ReadAllText(fi.FullName).Contains("MuziekDatabase.My.MySettings")).OrderByDescending(Function(fi) fi.LastWriteTimeUtc).First()
+            fiUserConfig.Delete()
+            s.Reload()
+            s.app_first_run = False
+            s.Save()
+            s.Reload()
+            Assert.False(s.app_first_run)
+            Assert.Equal(#11/1/2008#, s.app_installation_date)
+            Assert.Equal("Unknown", s.acc_status)
+        Finally
+            s.Reset()
+        End Try
+    End Sub
+
     ' The start connects the main window to the MySQL database of the settings; the next start
     ' reopens the same database.
     <Fact>
