@@ -4,7 +4,7 @@ Imports MySql.Data.MySqlClient
 ' The start of the program: what its main window and its trial rest on.
 Public Class StartTests
 
-    Private Const DbHost As String = "127.0.0.1"
+    Private Const DbHost As String = "localhost"
     Private Const DbAdmin As String = "md_app_admin"
     Private Const DbAdminPassword As String = "YOUR_MYSQL_ADMIN_PASSWORD"
 
