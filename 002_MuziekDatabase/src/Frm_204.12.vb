@@ -912,7 +912,7 @@ Partial Public Class Frm_204
     ''' </summary>
     Public Function funcLocalCheckIfExistingAlbumIsModified(intTempAlbumID As Integer) As Boolean
 
-        If blAlbumInfoModified = True Or strOldAlbumRTF <> rtxtAlbumInformatie.Rtf Then Return True
+        If blAlbumInfoModified = True Then Return True
         If lstAlbumCredits.Exists(Function(x) x.DatabaseAction <> enumDatabaseAction.NotModified) Then Return True
 
         Dim dtAlbum As DataTable = funcLocalGetDataTable("SELECT TBL_502.* FROM TBL_502 WHERE TBL_502.ALBUM_ID = @ALBUM_ID",

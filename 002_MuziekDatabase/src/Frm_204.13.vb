@@ -296,6 +296,167 @@ Partial Public Class Frm_204
 
 #End Region
 
+#Region "Artist, title and genre"
+
+    ''' <summary>
+    ''' The rule of the composer box (txtTrackComposer_Validating) for titles and genres: a change
+    ''' of letter case renames the record, a known name takes its ID, an unknown name is created
+    ''' after confirmation or, when the box held a known value, renamed or merged through Frm_703.
+    ''' </summary>
+    Private Sub subLocalValidateAttribute(txtX As TextBox, _Attribute As enumModifyAttribute, _EntityType As enumEntityType,
+                                          ByRef _ID As Integer, _TxtConvert As Int16, e As CancelEventArgs)
+        If CStr(txtX.Tag) = txtX.Text Then Exit Sub
+        If txtX.Text.Length = 0 Then
+            _ID = 0
+            Exit Sub
+        End If
+
+        Dim strOldValue As String = CStr(txtX.Tag)
+        Dim intEditingAlbumID As Integer = If(_EntityType = enumEntityType.ALBUM, intAlbumID, 0)
+        Dim intEditingTrackID As Integer = If(_EntityType = enumEntityType.TRACK, intTrackID, 0)
+
+        If strOldValue.ToUpper = txtX.Text.ToUpper And _ID <> 0 Then
+            If _Attribute = enumModifyAttribute.TITLE Then
+                funcUpdateTitle(txtX.Text, _ID)
+                subLocalUpdateCallingFormAttributeChangedTitle(strOldValue, txtX.Text, "AllAlbumsAndTracks", intEditingAlbumID, intEditingTrackID)
+            Else
+                funcUpdateGenre(txtX.Text, _ID)
+                subLocalUpdateCallingFormAttributeChangedGenre(strOldValue, txtX.Text, "AllAlbumsAndTracks", intEditingAlbumID, intEditingTrackID)
+            End If
+            txtX.Tag = "do_refresh"
+            Exit Sub
+        End If
+
+        Dim strValue As String = DoTekstConversie(DoDeleteHaakje(txtX.Text), _TxtConvert)
+        Dim intFoundID As Integer
+        Dim strFound As String
+        txtX.Text = strValue
+        If _Attribute = enumModifyAttribute.TITLE Then
+            Dim objTitle As classTextboxSuggestionListTitle = GetTitleID(strValue, pub_DB_Server_Type)
+            intFoundID = objTitle.TITEL_ID
+            strFound = objTitle.TITEL
+        Else
+            Dim objGenre As classTextboxSuggestionListGenre = GetGenreID(strValue, 0, pub_DB_Server_Type)
+            intFoundID = objGenre.GENRE_ID
+            strFound = objGenre.GENRE
+        End If
+
+        If intFoundID <> 0 Then
+            _ID = intFoundID
+            txtX.Text = strFound
+            txtX.Tag = strFound
+            txtX.ForeColor = Color.FromKnownColor(KnownColor.WindowText)
+        ElseIf strOldValue.Length > 0 And strOldValue <> "do_refresh" And _ID <> 0 Then
+            Dim frmModify As New Frm_703
+            frmModify.interface_Attribute = _Attribute
+            frmModify.interface_EntityType = _EntityType
+            frmModify.interface_AttributeOldID = _ID
+            frmModify.interface_AttributeOldValue = strOldValue
+            frmModify.interface_AttributeNewID = 0
+            frmModify.interface_AttributeNewValue = strValue
+            DoCenterPopupForm(frmModify, Me)
+            frmModify.ShowDialog()
+            If frmModify.DialogResult = DialogResult.OK Then
+                _ID = frmModify.interface_AttributeNewID
+                txtX.Tag = "do_refresh"
+                txtX.ForeColor = Color.FromKnownColor(KnownColor.WindowText)
+                If _Attribute = enumModifyAttribute.TITLE Then
+                    subLocalUpdateCallingFormAttributeChangedTitle(frmModify.interface_AttributeOldValue, frmModify.interface_AttributeNewValue,
+                                                                   frmModify.interface_ModifyMode.ToString, intEditingAlbumID, intEditingTrackID)
+                Else
+                    subLocalUpdateCallingFormAttributeChangedGenre(frmModify.interface_AttributeOldValue, frmModify.interface_AttributeNewValue,
+                                                                   frmModify.interface_ModifyMode.ToString, intEditingAlbumID, intEditingTrackID)
+                End If
+            Else
+                txtX.Text = strOldValue
+                e.Cancel = True
+            End If
+        Else
+            Dim strWhat As String = If(_Attribute = enumModifyAttribute.TITLE, "De titel ", "Het genre ")
+            If CustomMessagebox(Me.Text, Me, strWhat & vbNewLine & strValue & vbNewLine & "bestaat niet, wil je dit toevoegen?",
+                                enumButtonType.TypeYesNo, enumIconType.TypeQuestion) = True Then
+                If _Attribute = enumModifyAttribute.TITLE Then
+                    _ID = funcCreateTitle(strValue)
+                Else
+                    _ID = funcCreateGenre(strValue)
+                End If
+                txtX.Tag = "do_refresh"
+                txtX.ForeColor = Color.FromKnownColor(KnownColor.WindowText)
+            Else
+                txtX.Text = strOldValue
+                e.Cancel = True
+            End If
+        End If
+    End Sub
+
+    Private Sub txtAlbumTitle_Validating(sender As Object, e As CancelEventArgs) Handles txtAlbumTitle.Validating
+        subLocalValidateAttribute(txtAlbumTitle, enumModifyAttribute.TITLE, enumEntityType.ALBUM, intAlbumTitelID, intGlobalTxtConvert_Album_Title, e)
+    End Sub
+
+    Private Sub txtAlbumGenre_Validating(sender As Object, e As CancelEventArgs) Handles txtAlbumGenre.Validating
+        subLocalValidateAttribute(txtAlbumGenre, enumModifyAttribute.GENRE, enumEntityType.ALBUM, intAlbumGenreID, intGlobalTxtConvert_Album_Genre, e)
+    End Sub
+
+    Private Sub txtTrackTitle_Validating(sender As Object, e As CancelEventArgs) Handles txtTrackTitle.Validating
+        subLocalValidateAttribute(txtTrackTitle, enumModifyAttribute.TITLE, enumEntityType.TRACK, intTrackTitelID, intGlobalTxtConvert_Track_Title, e)
+    End Sub
+
+    Private Sub txtTrackGenre_Validating(sender As Object, e As CancelEventArgs) Handles txtTrackGenre.Validating
+        subLocalValidateAttribute(txtTrackGenre, enumModifyAttribute.GENRE, enumEntityType.TRACK, intTrackGenreID, intGlobalTxtConvert_Track_Genre, e)
+    End Sub
+
+    ''' <summary>
+    ''' Track twin of txtAlbumArtist_Validating: an unknown artist is added through Frm_325, a known
+    ''' one brings its default genre and language.
+    ''' </summary>
+    Private Sub txtTrackArtist_Validating(sender As Object, e As CancelEventArgs) Handles txtTrackArtist.Validating
+        If CStr(txtTrackArtist.Tag) = txtTrackArtist.Text Then Exit Sub
+        If txtTrackArtist.Text.Length = 0 Then
+            intTrackArtiestID = 0
+            Exit Sub
+        End If
+
+        Dim strArtist As String = DoTekstConversie(DoDeleteHaakje(txtTrackArtist.Text), intGlobalTxtConvert_Track_Artist)
+        txtTrackArtist.Text = strArtist
+        Dim objArtist As classTextboxSuggestionListArtist = GetArtistID(strArtist, pub_DB_Server_Type)
+
+        If objArtist.ARTIEST_ID <> 0 Then
+            intTrackArtiestID = objArtist.ARTIEST_ID
+            subLocalGetArtistGenreAndLanguage(strArtist, "Track")
+        ElseIf CustomMessagebox(Me.Text, Me, "De artiest " & vbCrLf & strArtist & vbCrLf & "bestaat niet, wil je deze artiest toevoegen?",
+                                enumButtonType.TypeYesNo, enumIconType.TypeQuestion) = True Then
+            Dim frmArtist As New Frm_325
+            frmArtist.interface_FormMode = enumFormMode.Add
+            frmArtist.interface_strArtistName = strArtist
+            frmArtist.ShowDialog()
+            If frmArtist.DialogResult = DialogResult.OK Then
+                intTrackArtiestID = frmArtist.interface_intArtiestID
+                txtTrackArtist.Text = frmArtist.interface_strArtistName
+                txtTrackArtist.ForeColor = Color.FromKnownColor(KnownColor.WindowText)
+                If txtTrackGenre.Text.Length = 0 Then
+                    intTrackGenreID = frmArtist.interface_intGenreID
+                    txtTrackGenre.Text = GetGenre(intTrackGenreID, pub_DB_Server_Type)
+                    txtTrackGenre.Tag = txtTrackGenre.Text
+                End If
+                If cbTrackTaal.Text.Length = 0 Then
+                    intTrackTaalID = frmArtist.interface_intTaalID
+                    cbTrackTaal.Text = GetTaalByID(intTrackTaalID, pub_DB_Server_Type)
+                    cbTrackTaal.Tag = cbTrackTaal.Text
+                End If
+                txtTrackArtist.Tag = "do_refresh"
+                txtAlbumArtist.Tag = "do_refresh"
+            Else
+                txtTrackArtist.Text = CStr(txtTrackArtist.Tag)
+                e.Cancel = True
+            End If
+        Else
+            txtTrackArtist.Text = CStr(txtTrackArtist.Tag)
+            e.Cancel = True
+        End If
+    End Sub
+
+#End Region
+
 #Region "Track details"
 
     Private Sub cbTrackKwaliteit_Enter(sender As Object, e As EventArgs) Handles cbTrackKwaliteit.Enter
