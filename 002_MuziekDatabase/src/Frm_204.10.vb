@@ -542,7 +542,7 @@ Partial Public Class Frm_204
         If lstHDAFilesSelectedByUser.Count > 0 Then
             Dim FNISections As New List(Of String)
             Dim fiTrackInfo As New System.IO.DirectoryInfo(lstHDAFilesSelectedByUser(0))
-            Dim intDiscriminatorLenght As Short = DoCountCharOccurences(fiTrackInfo.Parent.ToString, strGlobalBNI_SectionDiscriminator)
+            Dim intDiscriminatorLenght As Short = DoCountCharOccurences(fiTrackInfo.Parent.Name, strGlobalBNI_SectionDiscriminator)
             Dim shoPositionAfterDiscriminator As Short
 
             ' Zet in de variabele de naam van het Album ID
@@ -555,15 +555,15 @@ Partial Public Class Frm_204
 
                 Case 1
 
-                    shoPositionAfterDiscriminator = InStr(1, fiTrackInfo.Parent.ToString, strGlobalBNI_SectionDiscriminator)
-                    MyAlbumArtistData.strArtist = Trim(Mid(fiTrackInfo.Parent.ToString, 1, shoPositionAfterDiscriminator - 1))
-                    strAlbumTitel = Trim(Mid(fiTrackInfo.Parent.ToString, shoPositionAfterDiscriminator + strGlobalBNI_SectionDiscriminator.Length))
+                    shoPositionAfterDiscriminator = InStr(1, fiTrackInfo.Parent.Name, strGlobalBNI_SectionDiscriminator)
+                    MyAlbumArtistData.strArtist = Trim(Mid(fiTrackInfo.Parent.Name, 1, shoPositionAfterDiscriminator - 1))
+                    strAlbumTitel = Trim(Mid(fiTrackInfo.Parent.Name, shoPositionAfterDiscriminator + strGlobalBNI_SectionDiscriminator.Length))
 
                 Case Is > 1
 
-                    shoPositionAfterDiscriminator = InStr(1, fiTrackInfo.Parent.ToString, strGlobalBNI_SectionDiscriminator)
-                    MyAlbumArtistData.strArtist = Trim(Mid(fiTrackInfo.Parent.ToString, 1, shoPositionAfterDiscriminator - 1))
-                    strAlbumTitel = Trim(Mid(fiTrackInfo.Parent.ToString, shoPositionAfterDiscriminator + strGlobalBNI_SectionDiscriminator.Length))
+                    shoPositionAfterDiscriminator = InStr(1, fiTrackInfo.Parent.Name, strGlobalBNI_SectionDiscriminator)
+                    MyAlbumArtistData.strArtist = Trim(Mid(fiTrackInfo.Parent.Name, 1, shoPositionAfterDiscriminator - 1))
+                    strAlbumTitel = Trim(Mid(fiTrackInfo.Parent.Name, shoPositionAfterDiscriminator + strGlobalBNI_SectionDiscriminator.Length))
 
             End Select
 
@@ -775,6 +775,7 @@ Partial Public Class Frm_204
             If dgvFNI_PhysicalMediumtype.Rows.Count > 0 Then
 
                 blExterneGegevensSuccesvolOpgehaald = True
+                btnNext.Enabled = True
 
                 If blFilesSkipped Then
                     Call ErrorHandling(30057, Me.Text, Me, "")  ' Er werden niet alle bestanden verwerkt!
