@@ -97,7 +97,7 @@ Partial Public Class Frm_204
     End Sub
 
     Private Sub txtDiscogsReleaseCode_TextChanged(sender As Object, e As EventArgs) Handles txtDiscogsReleaseCode.TextChanged
-        OpmaakTabControlAlbum(tpgAlbumDiscogs.Name)
+        If Not IsNothing(caicX) Then OpmaakTabControlAlbum(tpgAlbumDiscogs.Name)
     End Sub
 
     Private Sub btnChangeHDALocatie_Click(sender As Object, e As EventArgs) Handles btnChangeHDALocatie.Click
@@ -697,7 +697,8 @@ Partial Public Class Frm_204
     Private Sub rtxtAlbumInformatie_TextChanged(sender As Object, e As EventArgs) Handles rtxtAlbumInformatie.TextChanged
         tsmiAlbumTextEditAllesSelecteren.Enabled = rtxtAlbumInformatie.TextLength > 0
         If blInitializingAlbumData = False Then blAlbumInfoModified = True
-        OpmaakTabControlAlbum(tpgAlbumInfo.Name)
+        ' Also raised while the designer code builds the form, before Load made the image list.
+        If Not IsNothing(caicX) Then OpmaakTabControlAlbum(tpgAlbumInfo.Name)
     End Sub
 
     Private Sub rtxtTrackInformatie_Leave(sender As Object, e As EventArgs) Handles rtxtTrackInformatie.Leave
@@ -972,13 +973,14 @@ Partial Public Class Frm_204
     End Sub
 
     ''' <summary>
-    ''' Reads the image collection of the album once (with one "new image" placeholder at the end).
-    ''' With _CollectionOnly the gallery is not filled (it may not exist yet); otherwise the picture
-    ''' boxes show the images from intImageGalleryOffset on.
+    ''' Reads the image collection of the album (with one "new image" placeholder at the end) once
+    ''' per collection ID, so edits in memory are kept. With _CollectionOnly the gallery is not
+    ''' filled (it may not exist yet); otherwise the picture boxes show the images from
+    ''' intImageGalleryOffset on.
     ''' </summary>
     Sub subLocalGetAlbumImageCollection(_CollectionOnly As Boolean)
 
-        If IsNothing(caicX) OrElse IsNothing(caicX.lstAlbumImages) Then
+        If IsNothing(caicX) OrElse IsNothing(caicX.lstAlbumImages) OrElse caicX.ImageCollectionID <> intImageCollectionID Then
             If intImageCollectionID <> 0 Then
                 caicX = funcGetAlbumImageCollection(intImageCollectionID, blConnectStatus, pub_DB_Server_Type)
             Else
