@@ -820,7 +820,6 @@ Partial Public Class Frm_204
             End If
         End If
 
-        caicX.ImageCollectionID = intImageCollectionID
         blAlbumInfoModified = False
 
     End Sub

@@ -973,14 +973,14 @@ Partial Public Class Frm_204
     End Sub
 
     ''' <summary>
-    ''' Reads the image collection of the album (with one "new image" placeholder at the end) once
-    ''' per collection ID, so edits in memory are kept. With _CollectionOnly the gallery is not
+    ''' Reads the image collection of the album (with one "new image" placeholder at the end) once,
+    ''' and again only when an album with another collection is chosen, so edits in memory are kept. With _CollectionOnly the gallery is not
     ''' filled (it may not exist yet); otherwise the picture boxes show the images from
     ''' intImageGalleryOffset on.
     ''' </summary>
     Sub subLocalGetAlbumImageCollection(_CollectionOnly As Boolean)
 
-        If IsNothing(caicX) OrElse IsNothing(caicX.lstAlbumImages) OrElse caicX.ImageCollectionID <> intImageCollectionID Then
+        If IsNothing(caicX) OrElse IsNothing(caicX.lstAlbumImages) OrElse (intImageCollectionID <> 0 AndAlso caicX.ImageCollectionID <> intImageCollectionID) Then
             If intImageCollectionID <> 0 Then
                 caicX = funcGetAlbumImageCollection(intImageCollectionID, blConnectStatus, pub_DB_Server_Type)
             Else
