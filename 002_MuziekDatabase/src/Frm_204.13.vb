@@ -135,7 +135,7 @@ Partial Public Class Frm_204
 
         If CStr(cbAlbumKwaliteit.Tag) <> cbAlbumKwaliteit.Text Then
             If cbAlbumKwaliteit.Text.Length > 0 Then
-                If CStr(cbAlbumKwaliteit.Tag).ToUpper = cbAlbumKwaliteit.Text.ToUpper Then
+                If NZ_str(cbAlbumKwaliteit.Tag, "").ToUpper = cbAlbumKwaliteit.Text.ToUpper Then
                     funcUpdateQuality(cbAlbumKwaliteit.Text, intAlbumKwaliteitID)
                     subLocalUpdateCallingFormAttributeChangedQuality(CStr(cbAlbumKwaliteit.Tag), cbAlbumKwaliteit.Text, "AllAlbumsAndTracks", intAlbumID, 0)
                     cbAlbumKwaliteit.Tag = "do_refresh"
@@ -146,7 +146,7 @@ Partial Public Class Frm_204
                     cbAlbumKwaliteit.Text = strNewQuality
                     objNewQuality = GetQualityID(strNewQuality, pub_DB_Server_Type)
 
-                    If CStr(cbAlbumKwaliteit.Tag).Length > 0 Then
+                    If NZ_str(cbAlbumKwaliteit.Tag, "").Length > 0 Then
                         If objNewQuality.QUALITY_ID = 0 Then
                             Dim objEditQuality As New Frm_703
                             objEditQuality.interface_Attribute = enumModifyAttribute.QUALITY
@@ -222,7 +222,7 @@ Partial Public Class Frm_204
 
         If CStr(cbAanschafWinkel.Tag) <> cbAanschafWinkel.Text Then
             If cbAanschafWinkel.Text.Length > 0 Then
-                If CStr(cbAanschafWinkel.Tag).ToUpper = cbAanschafWinkel.Text.ToUpper And intWinkelID <> 0 Then
+                If NZ_str(cbAanschafWinkel.Tag, "").ToUpper = cbAanschafWinkel.Text.ToUpper And intWinkelID <> 0 Then
                     subLocalRunSQLWithParameters("UPDATE TBL_109 SET TBL_109.WINKEL = @WINKEL WHERE TBL_109.WINKEL_ID = @WINKEL_ID",
                                                  New List(Of KeyValuePair(Of String, Object)) From {
                                                  New KeyValuePair(Of String, Object)("@WINKEL", cbAanschafWinkel.Text),
@@ -238,7 +238,7 @@ Partial Public Class Frm_204
                         intWinkelID = objNewShop.SHOP_ID
                         cbAanschafWinkel.Text = objNewShop.SHOP
                         cbAanschafWinkel.Tag = objNewShop.SHOP
-                    ElseIf CStr(cbAanschafWinkel.Tag).Length > 0 And intWinkelID <> 0 Then
+                    ElseIf NZ_str(cbAanschafWinkel.Tag, "").Length > 0 And intWinkelID <> 0 Then
                         Dim objEditShop As New Frm_703
                         objEditShop.interface_Attribute = enumModifyAttribute.SHOP
                         objEditShop.interface_EntityType = enumEntityType.ALBUM
@@ -311,7 +311,7 @@ Partial Public Class Frm_204
             Exit Sub
         End If
 
-        Dim strOldValue As String = CStr(txtX.Tag)
+        Dim strOldValue As String = NZ_str(txtX.Tag, "")
         Dim intEditingAlbumID As Integer = If(_EntityType = enumEntityType.ALBUM, intAlbumID, 0)
         Dim intEditingTrackID As Integer = If(_EntityType = enumEntityType.TRACK, intTrackID, 0)
 
