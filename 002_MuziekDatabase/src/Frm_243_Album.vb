@@ -32,7 +32,7 @@ Partial Public Class Frm_243
 
 #Region "  Artiest"
 
-    Private Sub tsmiArtiestInfo1_Click(sender As Object, e As EventArgs)
+    Private Sub tsmiArtiestInfo1_Click(sender As Object, e As EventArgs) Handles tsmiArtiestInfo1.Click
 
         Dim strSQL As String
         Dim qry_Results As qryOutputDataSet = New qryOutputDataSet
@@ -113,7 +113,7 @@ Partial Public Class Frm_243
 
 #Region " Trackinfo"
 
-    Private Sub tsmiTrackInfo_Click(sender As Object, e As EventArgs)
+    Private Sub tsmiTrackInfo_Click(sender As Object, e As EventArgs) Handles tsmiTrackInfo.Click
         Call subLocalOpenTrackInfo()
     End Sub
 
@@ -164,20 +164,20 @@ Partial Public Class Frm_243
 #End Region
 
 #Region " Naar Track info sheet springen"
-    Private Sub trvwAlbumInhoud_NodeMouseClick(ByVal sender As Object, ByVal e As TreeNodeMouseClickEventArgs)
+    Private Sub trvwAlbumInhoud_NodeMouseClick(ByVal sender As Object, ByVal e As TreeNodeMouseClickEventArgs) Handles trvwAlbumInhoud.NodeMouseClick
         ' A TreeView does not select a node on right-click. Selecting it here makes the
         ' context-menu actions, which read SelectedNode, work on the node that was clicked.
         trvwAlbumInhoud.SelectedNode = e.Node
     End Sub
 
-    Private Sub trvwAlbumInhoud_NodeMouseDoubleClick(ByVal sender As Object, ByVal e As TreeNodeMouseClickEventArgs)
+    Private Sub trvwAlbumInhoud_NodeMouseDoubleClick(ByVal sender As Object, ByVal e As TreeNodeMouseClickEventArgs) Handles trvwAlbumInhoud.NodeMouseDoubleClick
         Call subLocalOpenTrackInfo()
     End Sub
 #End Region
 
 #Region " Credits"
 
-    Private Sub tsmiCreditArtiestInfo_Click(sender As Object, e As EventArgs)
+    Private Sub tsmiCreditArtiestInfo_Click(sender As Object, e As EventArgs) Handles tsmiCreditArtiestInfo.Click
 
         Me.Cursor = Cursors.WaitCursor
         Frm_000.Cursor = Cursors.WaitCursor
@@ -227,7 +227,7 @@ Partial Public Class Frm_243
         End If
     End Sub
 
-    Private Sub tsmiCreditAlbumsVanDezeArtiest_Click(sender As Object, e As EventArgs)
+    Private Sub tsmiCreditAlbumsVanDezeArtiest_Click(sender As Object, e As EventArgs) Handles tsmiCreditAlbumsVanDezeArtiest.Click
 
         Me.Cursor = Cursors.WaitCursor
         Frm_000.Cursor = Cursors.WaitCursor
@@ -265,7 +265,7 @@ Partial Public Class Frm_243
 
     End Sub
 
-    Private Sub tsmiCreditTracksVanDezeArtiest_Click(sender As Object, e As EventArgs)
+    Private Sub tsmiCreditTracksVanDezeArtiest_Click(sender As Object, e As EventArgs) Handles tsmiCreditTracksVanDezeArtiest.Click
 
         Me.Cursor = Cursors.WaitCursor
         Frm_000.Cursor = Cursors.WaitCursor
@@ -303,7 +303,7 @@ Partial Public Class Frm_243
 
     End Sub
 
-    Private Sub tsmiCreditVerwijder_Click(sender As Object, e As EventArgs)
+    Private Sub tsmiCreditVerwijder_Click(sender As Object, e As EventArgs) Handles tsmiCreditVerwijder.Click
 
         ' The list view and lstAlbumCredits are passed together so both stay in step. Column
         ' widths are recalculated after the row count changes.
@@ -465,7 +465,7 @@ Partial Public Class Frm_243
         End If
     End Sub
 
-    Private Sub tsmiAlbumCreditToevoegen_Click(sender As Object, e As EventArgs)
+    Private Sub tsmiAlbumCreditToevoegen_Click(sender As Object, e As EventArgs) Handles tsmiAlbumCreditToevoegen.Click
 
         Call subCreditAddToListview(lstvwAlbumCredits, lstAlbumCredits, Me, "ALBUM", True)
         Call subAdjustColumnWidthsOfListviews(lstvwAlbumCredits)
@@ -477,7 +477,7 @@ Partial Public Class Frm_243
 
 #Region " Film/TV Info"
 
-    Private Sub cbFilmTitel_SelectedIndexChanged(sender As Object, e As EventArgs)
+    Private Sub cbFilmTitel_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cbFilmTitel.SelectedIndexChanged
 
         Dim strFilmType As String = "FILM"
         Dim film As class_FilmData = New class_FilmData
@@ -517,7 +517,7 @@ Partial Public Class Frm_243
 
 #Region " Tab drag & drop"
 
-    Private Sub TabControl1_MouseDown(ByVal sender As Object, ByVal e As MouseEventArgs)
+    Private Sub TabControl1_MouseDown(ByVal sender As Object, ByVal e As MouseEventArgs) Handles TabControl1.MouseDown
         If e.Button = System.Windows.Forms.MouseButtons.Left Then
             If Not (TabControl1.SelectedTab Is Nothing) Then
                 ' A drag starts only when the selected tab has a visible header rectangle.
@@ -528,7 +528,7 @@ Partial Public Class Frm_243
         End If
     End Sub
 
-    Private Sub TabControl1_MouseMove(ByVal sender As Object, ByVal e As MouseEventArgs)
+    Private Sub TabControl1_MouseMove(ByVal sender As Object, ByVal e As MouseEventArgs) Handles TabControl1.MouseMove
         If Not IsNothing(tpgDragNDrop) Then
             Dim currentPos As TabPage = GetTabPageFromXY(e.X, e.Y, Me.TabControl1)
 
@@ -552,7 +552,7 @@ Partial Public Class Frm_243
 
     End Sub
 
-    Private Sub TabControl1_MouseUp(ByVal sender As Object, ByVal e As MouseEventArgs)
+    Private Sub TabControl1_MouseUp(ByVal sender As Object, ByVal e As MouseEventArgs) Handles TabControl1.MouseUp
         Dim currentPos As TabPage = GetTabPageFromXY(e.X, e.Y, Me.TabControl1)
 
         Dim selectedTabRectangle As Drawing.Rectangle = Me.TabControl1.GetTabRect(Me.TabControl1.TabPages.IndexOf(Me.TabControl1.SelectedTab))
@@ -596,7 +596,7 @@ Partial Public Class Frm_243
 #Region "Star Rate"
 
 
-    Private Sub srAlbum_ValueChanged(ByVal Value As Integer, ByVal UserChanged As Boolean)
+    Private Sub srAlbum_ValueChanged(ByVal Value As Integer, ByVal UserChanged As Boolean) Handles srAlbum.ValueChanged
 
         ' The value is read from the control rather than the Value argument and stored as a 16-bit
         ' number.
@@ -607,15 +607,15 @@ Partial Public Class Frm_243
 
 #End Region
 
-    Private Sub txtAanschafDatum_TextChanged(sender As Object, e As EventArgs)
+    Private Sub txtAanschafDatum_TextChanged(sender As Object, e As EventArgs) Handles txtAanschafDatum.TextChanged
         Call OpmaakTabControl(tpgDetails.Name)
     End Sub
 
-    Private Sub txtOntvangstDatum_TextChanged(sender As Object, e As EventArgs)
+    Private Sub txtOntvangstDatum_TextChanged(sender As Object, e As EventArgs) Handles txtOntvangstDatum.TextChanged
         Call OpmaakTabControl(tpgDetails.Name)
     End Sub
 
-    Private Sub txtAanschafPrijs_TextChanged(sender As Object, e As EventArgs)
+    Private Sub txtAanschafPrijs_TextChanged(sender As Object, e As EventArgs) Handles txtAanschafPrijs.TextChanged
         Call OpmaakTabControl(tpgDetails.Name)
     End Sub
 

@@ -22,7 +22,7 @@ Partial Public Class Frm_243
     Friend WithEvents tsbItalic1 As System.Windows.Forms.ToolStripButton
     Friend WithEvents tsbUnderline1 As System.Windows.Forms.ToolStripButton
 
-    Private Sub tscbFont1_DropDownClosed(sender As Object, e As EventArgs)
+    Private Sub tscbFont1_DropDownClosed(sender As Object, e As EventArgs) Handles tscbFont1.DropDownClosed
         Dim FontSize As Single
         Cursor = Cursors.WaitCursor
         Frm_000.Cursor = Cursors.WaitCursor
@@ -42,7 +42,7 @@ Partial Public Class Frm_243
         Frm_000.Cursor = Cursors.Arrow
     End Sub
 
-    Private Sub tscbFontSize1_DropDownClosed(sender As Object, e As EventArgs)
+    Private Sub tscbFontSize1_DropDownClosed(sender As Object, e As EventArgs) Handles tscbFontSize1.DropDownClosed
         Dim FontSize As Single
         Cursor = Cursors.WaitCursor
         Frm_000.Cursor = Cursors.WaitCursor
@@ -60,23 +60,23 @@ Partial Public Class Frm_243
         Frm_000.Cursor = Cursors.Arrow
     End Sub
 
-    Private Sub ToolStripColorPicker2_SelectedColorChanged(sender As Object, e As EventArgs)
+    Private Sub ToolStripColorPicker2_SelectedColorChanged(sender As Object, e As EventArgs) Handles ToolStripColorPicker2.SelectedColorChanged
         rtxtAlbumInformatie.SelectionColor = ToolStripColorPicker2.Color
     End Sub
 
-    Private Sub tsbBold1_Click(sender As Object, e As EventArgs)
+    Private Sub tsbBold1_Click(sender As Object, e As EventArgs) Handles tsbBold1.Click
         DoRTFChangeFontStyle(rtxtAlbumInformatie, tsbBold1, tscbFontSize1.Text, "ToBold")
     End Sub
 
-    Private Sub tsbItalic1_Click(sender As Object, e As EventArgs)
+    Private Sub tsbItalic1_Click(sender As Object, e As EventArgs) Handles tsbItalic1.Click
         DoRTFChangeFontStyle(rtxtAlbumInformatie, tsbItalic1, tscbFontSize1.Text, "ToItalic")
     End Sub
 
-    Private Sub tsbUnderline1_Click(sender As Object, e As EventArgs)
+    Private Sub tsbUnderline1_Click(sender As Object, e As EventArgs) Handles tsbUnderline1.Click
         DoRTFChangeFontStyle(rtxtAlbumInformatie, tsbUnderline1, tscbFontSize1.Text, "ToUnderline")
     End Sub
 
-    Private Sub tsbBullets_Click(sender As Object, e As EventArgs)
+    Private Sub tsbBullets_Click(sender As Object, e As EventArgs) Handles tsbBullets.Click
 
         ' The bullet indent is reset to 20 on every toggle.
         rtxtAlbumInformatie.BulletIndent = 20
@@ -88,7 +88,7 @@ Partial Public Class Frm_243
 
     End Sub
 
-    Private Sub tsbCut_Click(sender As Object, e As EventArgs)
+    Private Sub tsbCut_Click(sender As Object, e As EventArgs) Handles tsbCut.Click
         rtxtAlbumInformatie.Cut()
     End Sub
 
@@ -110,7 +110,7 @@ Partial Public Class Frm_243
     End Sub
 
     Private Sub tsbRedo1_Click(sender As Object, e As EventArgs) Handles tsbRedo1.Click
-        ns_Functions.DoRTFUndo(rtxtAlbumInformatie)
+        ns_Functions.DoRTFRedo(rtxtAlbumInformatie)
         subReInitalizeRTF(rtxtAlbumInformatie, tscbFont1, tscbFontSize1, tsbBold1, tsbItalic1, tsbUnderline1, ToolStripColorPicker2)
         tsbUndo1.Enabled = rtxtAlbumInformatie.CanUndo
         tsbRedo1.Enabled = rtxtAlbumInformatie.CanRedo
@@ -288,7 +288,6 @@ Partial Public Class Frm_243
                     cbFilmType.Text = "(Rock)opera"
             End Select
 
-            cbFilmType.Text = frmFilmEvent.interface_strFilmType
             cbFilmTitel.Text = frmFilmEvent.interface_strFilmNaam
             txtFilmJaar.Text = frmFilmEvent.interface_strFilmJaar
             cbFilmType.Enabled = True
@@ -439,9 +438,9 @@ Partial Public Class Frm_243
         ' label.
         _stuLabel = funcGetImageCollectionLabel(CType(_PictureBox.Name, Int16), tpgImages)
         _classAlbumImage.IsMainImage = True
-        ' An image that is still Added must stay Added, so that saving inserts it rather than
+        ' An image that is still Created must stay Created, so that saving inserts it rather than
         ' updating a row.
-        If _classAlbumImage.DatabaseAction <> enumDatabaseAction.Added Then
+        If _classAlbumImage.DatabaseAction <> enumDatabaseAction.Created Then
             _classAlbumImage.DatabaseAction = enumDatabaseAction.Updated
         End If
         subSetImageCollectionTextbox(_stuLabel, True)

@@ -180,7 +180,7 @@ Partial Public Class Frm_243
             lbl.Text = DoDeleteHaakje(lbl.Text)
             ami = lbl.Tag
             ami.Label = lbl.Text
-            If ami.DatabaseAction <> enumDatabaseAction.NotModified Then
+            If ami.DatabaseAction = enumDatabaseAction.NotModified Then
                 ami.DatabaseAction = enumDatabaseAction.Updated
             End If
             lbl.TextOld = lbl.Text
@@ -192,7 +192,7 @@ Partial Public Class Frm_243
     ''' The galleries are rebuilt in this order because filling them counts the picture boxes, so it
     ''' must run after they are recreated.
     ''' </summary>
-    Private Sub Frm_243_ResizeEnd(sender As Object, e As EventArgs)
+    Private Sub Frm_243_ResizeEnd(sender As Object, e As EventArgs) Handles Me.ResizeEnd
         Me.Tag = Me.WindowState.ToString
 
         subLocalDisposeImageGalleryContainers()
