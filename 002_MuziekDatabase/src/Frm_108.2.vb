@@ -39,7 +39,7 @@ Partial Public Class Frm_108
 	''' Choosing a field marks the current rule as not yet added and, per field, picks the value
 	''' control, its position, the allowed conditions and a starting value.
 	''' </summary>
-	Private Sub cbFieldTrack_SelectedValueChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+	Private Sub cbFieldTrack_SelectedValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cbFieldTrack.SelectedValueChanged
 		blRuleTrackAdded = False
 		Select Case cbFieldTrack.Text
 			Case "Tijd"
@@ -263,7 +263,7 @@ Partial Public Class Frm_108
 				chkTrack.Text = strUserCheckboxLabelTrack4
 				strValueTrack = "FALSE"
 			Case strUserCheckboxLabelTrack5 ' collage
-				subObjectVisibilityTrack("TEXTBOX")
+				subObjectVisibilityTrack("CHECKBOX")
 				subObjectLocationTrack(cbFieldTrack.Text)
 				cbConditionTrack.Items.Clear()
 				cbConditionTrack.Items.AddRange(New String() {"Is gelijk aan"})
@@ -297,18 +297,18 @@ Partial Public Class Frm_108
 		End Select
 	End Sub
 
-	Private Sub btnRulesTrackAdd_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+	Private Sub btnRulesTrackAdd_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnRulesTrackAdd.Click
 		funcAddRuleTrack()
 	End Sub
 
 	''' <summary>
 	''' The album value is taken when focus leaves the box, as the text of the Boolean.
 	''' </summary>
-	Private Sub chkAlbum_Leave(ByVal sender As Object, ByVal e As System.EventArgs)
+	Private Sub chkAlbum_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles chkAlbum.Leave
 		strValueAlbum = CStr(chkAlbum.Checked)
 	End Sub
 
-	Private Sub dtpAlbum_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+	Private Sub dtpAlbum_ValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles dtpAlbum.ValueChanged
 		' The date text depends on the server type. MDB gets day-month-year without leading zeros,
 		' MySQL gets year-month-day with two-digit month and day. Any other type leaves
 		' strValueAlbum unchanged.
@@ -324,7 +324,7 @@ Partial Public Class Frm_108
 	''' text is reformatted in the box first and only then converted, so strValueTrack holds the
 	''' integer duration while the box shows the reformatted form.
 	''' </summary>
-	Private Sub txtValueTrack_Leave(ByVal sender As Object, ByVal e As System.EventArgs)
+	Private Sub txtValueTrack_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtValueTrack.Leave
 		If cbFieldTrack.Text = "Tijd" Then
 			If txtValueTrack.Text.Length = 0 Then
 				txtValueTrack.Text = "0"
@@ -340,7 +340,7 @@ Partial Public Class Frm_108
 	''' <summary>
 	''' Focus moves to the text box only when it is the visible value control.
 	''' </summary>
-	Private Sub cbConditionTrack_SelectedValueChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+	Private Sub cbConditionTrack_SelectedValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cbConditionTrack.SelectedValueChanged
 		If txtValueTrack.Visible = True Then
 			txtValueTrack.Focus()
 		End If
@@ -364,7 +364,7 @@ Partial Public Class Frm_108
 	''' succeeded. Choosing another field resets the flag, so a rule for the new field is added
 	''' first as well.
 	''' </summary>
-	Private Sub btnSearchTrack_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+	Private Sub btnSearchTrack_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnSearchTrack.Click
 		Dim blOK As Boolean
 		If blRuleTrackAdded = False Then
 			blOK = funcAddRuleTrack()
@@ -377,7 +377,7 @@ Partial Public Class Frm_108
 		End If
 	End Sub
 
-	Private Sub cbValueTrack_SelectedValueChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+	Private Sub cbValueTrack_SelectedValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cbValueTrack.SelectedValueChanged
 		If cbFieldTrack.Text = "" Then
 			Select Case cbValueTrack.Text
 				Case "Film"
@@ -398,7 +398,7 @@ Partial Public Class Frm_108
 	''' <summary>
 	''' Deleting all rules resets the whole form, not only the rule list.
 	''' </summary>
-	Private Sub btnRulesDeleteAllTrack_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+	Private Sub btnRulesDeleteAllTrack_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnRulesDeleteAllTrack.Click
 		SetFormToInitialState()
 	End Sub
 
@@ -406,7 +406,7 @@ Partial Public Class Frm_108
 	''' Removes a rule only when exactly one is selected. The operator visibility check and the
 	''' first-row rewrite below run even when nothing was removed.
 	''' </summary>
-	Private Sub btnRulesDeleteTrack_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+	Private Sub btnRulesDeleteTrack_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnRulesDeleteTrack.Click
 		If lstvRulesTrack.SelectedItems.Count = 1 Then
 			lstvRulesTrack.SelectedItems(0).Remove()
 		End If
@@ -431,7 +431,7 @@ Partial Public Class Frm_108
 	''' <summary>
 	''' Stores the Boolean as text, so the value follows the box on every change.
 	''' </summary>
-	Private Sub chkTrack_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+	Private Sub chkTrack_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles chkTrack.CheckedChanged
 		strValueTrack = CStr(chkTrack.Checked)
 	End Sub
 

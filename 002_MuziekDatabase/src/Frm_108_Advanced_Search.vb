@@ -360,8 +360,33 @@ Partial Public Class Frm_108
                 objItemValidatedRule.Query = "SELECT TBL_503.TRACK_ID FROM TBL_503 WHERE TBL_503.CHECK_2 = " & CBool(strValueTrack)
             ElseIf cbFieldTrack.Text = strUserCheckboxLabelTrack3 Then
                 objItemValidatedRule.Query = "SELECT TBL_503.TRACK_ID FROM TBL_503 WHERE TBL_503.CHECK_3 = " & CBool(strValueTrack)
+            ElseIf cbFieldTrack.Text = strUserCheckboxLabelTrack4 Then
+                objItemValidatedRule.Query = "SELECT TBL_503.TRACK_ID FROM TBL_503 WHERE TBL_503.CHECK_4 = " & CBool(strValueTrack)
+            ElseIf cbFieldTrack.Text = strUserCheckboxLabelTrack5 Then
+                objItemValidatedRule.Query = "SELECT TBL_503.TRACK_ID FROM TBL_503 WHERE TBL_503.CHECK_5 = " & CBool(strValueTrack)
+            ElseIf cbFieldTrack.Text = "Nummer 1" Then
+                objItemValidatedRule.Query = "SELECT TBL_503.TRACK_ID FROM TBL_503 WHERE TBL_503.NUMMER1 = " & CBool(strValueTrack)
+            ElseIf cbFieldTrack.Text = "Single versie" Then
+                objItemValidatedRule.Query = "SELECT TBL_503.TRACK_ID FROM TBL_503 WHERE TBL_503.SINGLEVERSIE = " & CBool(strValueTrack)
+            ElseIf cbFieldTrack.Text = "Nieuwe versie" Then
+                objItemValidatedRule.Query = "SELECT TBL_503.TRACK_ID FROM TBL_503 WHERE TBL_503.ORIGINELE_UITVOERING = " & CBool(strValueTrack)
+            ElseIf cbFieldTrack.Text = strEigenSchijfLabel Then
+                objItemValidatedRule.Query = "SELECT TBL_503.TRACK_ID FROM TBL_503 WHERE TBL_503.REMSCHIJF " & If(cbConditionTrack.Text = "Is niet gelijk aan", "<> ", "= ") & CBool(strValueTrack)
+            ElseIf cbFieldTrack.Text = strEigenSchijfLabel & " - datum" Then
+                Dim strDate As String = If(pub_DB_Server_Type = "MDB", "#" & dtpTrack.Value.ToString("MM/dd/yyyy", Globalization.CultureInfo.InvariantCulture) & "#", "'" & dtpTrack.Value.ToString("yyyy-MM-dd") & "'")
+                Select Case cbConditionTrack.Text
+                    Case "Is gelijk aan"
+                        objItemValidatedRule.Query = "SELECT TBL_503.TRACK_ID FROM TBL_503 WHERE TBL_503.REMSCHIJFDATUM_SYS = " & strDate
+                    Case "Is niet gelijk aan"
+                        objItemValidatedRule.Query = "SELECT TBL_503.TRACK_ID FROM TBL_503 WHERE TBL_503.REMSCHIJFDATUM_SYS <> " & strDate
+                    Case "Ligt voor"
+                        objItemValidatedRule.Query = "SELECT TBL_503.TRACK_ID FROM TBL_503 WHERE TBL_503.REMSCHIJFDATUM_SYS < " & strDate
+                    Case "Ligt na"
+                        objItemValidatedRule.Query = "SELECT TBL_503.TRACK_ID FROM TBL_503 WHERE TBL_503.REMSCHIJFDATUM_SYS > " & strDate
+                End Select
             Else
                 CustomMessagebox("Geavanceerd zoeken", Me, "Deze zoekopdracht is niet gedefinieerd!", Mod_Foutafhandeling.enumButtonType.TypeOK, Mod_Foutafhandeling.enumIconType.TypeWarning)
+                Return False
             End If
 
 

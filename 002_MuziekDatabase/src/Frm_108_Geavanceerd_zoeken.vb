@@ -72,12 +72,12 @@ Partial Public Class Frm_108
         End If
     End Sub
 
-    Private Sub chkArtiest_Leave(sender As System.Object, e As System.EventArgs)
+    Private Sub chkArtiest_Leave(sender As System.Object, e As System.EventArgs) Handles chkArtiest.Leave
         ' Stored as the text "True" or "False".
         strValueArtiest = CStr(chkArtiest.Checked)
     End Sub
 
-    Private Sub dtpTrack_ValueChanged(sender As System.Object, e As System.EventArgs)
+    Private Sub dtpTrack_ValueChanged(sender As System.Object, e As System.EventArgs) Handles dtpTrack.ValueChanged
         If pub_DB_Server_Type = "MDB" Then
             ' The date text depends on the backend. 5 March 2021 becomes "5-3-2021" for MDB and
             ' "2021-03-05" for MySQL. In a custom format "-" is a literal, so the culture's
@@ -93,7 +93,7 @@ Partial Public Class Frm_108
     ''' everything is on, and verify/replace are on only when the artist is not yet verified. With 2
     ''' to 5 selected, export, select all and delete are on. With 6 or more, delete is off as well.
     ''' </summary>
-    Private Sub cmsArtiest_Opening(sender As System.Object, e As System.ComponentModel.CancelEventArgs)
+    Private Sub cmsArtiest_Opening(sender As System.Object, e As System.ComponentModel.CancelEventArgs) Handles cmsArtiest.Opening
         If lstvSearchResultsArtiest.SelectedItems.Count = 0 Then
             tsmiArtiestArtiestInfo.Enabled = False
             tsmiArtiestArtiestVerifieren.Enabled = False
@@ -267,7 +267,7 @@ Partial Public Class Frm_108
         End If
     End Sub
 
-    Private Sub btnRulesSaveArtist_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub btnRulesSaveArtist_Click(sender As System.Object, e As System.EventArgs) Handles btnRulesSaveArtist.Click
         StoredSearchSave()
     End Sub
 
@@ -380,14 +380,14 @@ Partial Public Class Frm_108
         End If
     End Sub
 
-    Private Sub btnRulesOpenArtist_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub btnRulesOpenArtist_Click(sender As System.Object, e As System.EventArgs) Handles btnRulesOpenArtist.Click
         StoredSearchOpen()
     End Sub
 
     ''' <summary>
     ''' The title shows the stored search name only when this tab has a stored ID above 0.
     ''' </summary>
-    Private Sub tbcMain_SelectedIndexChanged(sender As System.Object, e As System.EventArgs)
+    Private Sub tbcMain_SelectedIndexChanged(sender As System.Object, e As System.EventArgs) Handles tbcMain.SelectedIndexChanged
         CheckIfOperatorIsVisible()
         Select Case tbcMain.SelectedTab.Name
             Case "tbpArtiest"
@@ -411,19 +411,19 @@ Partial Public Class Frm_108
         End Select
     End Sub
 
-    Private Sub btnRulesOpenAlbum_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub btnRulesOpenAlbum_Click(sender As System.Object, e As System.EventArgs) Handles btnRulesOpenAlbum.Click
         StoredSearchOpen()
     End Sub
 
-    Private Sub btnRulesSaveAlbum_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub btnRulesSaveAlbum_Click(sender As System.Object, e As System.EventArgs) Handles btnRulesSaveAlbum.Click
         StoredSearchSave()
     End Sub
 
-    Private Sub btnRulesOpenTrack_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub btnRulesOpenTrack_Click(sender As System.Object, e As System.EventArgs) Handles btnRulesOpenTrack.Click
         StoredSearchOpen()
     End Sub
 
-    Private Sub btnRulesSaveTrack_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub btnRulesSaveTrack_Click(sender As System.Object, e As System.EventArgs) Handles btnRulesSaveTrack.Click
         StoredSearchSave()
     End Sub
 
@@ -431,7 +431,7 @@ Partial Public Class Frm_108
     ''' If no rule is pending, the current input is first added as a rule. The search runs only when
     ''' that succeeds or rules were already added or loaded.
     ''' </summary>
-    Private Sub btnSearchArtist_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub btnSearchArtist_Click(sender As System.Object, e As System.EventArgs) Handles btnSearchArtist.Click
         Dim blReturn As Boolean
         If blRuleArtiestAdded = False Then
             blReturn = funcAddRuleArtiest()
@@ -446,7 +446,7 @@ Partial Public Class Frm_108
         End If
     End Sub
 
-    Private Sub cmsTrack_Opening(sender As System.Object, e As System.ComponentModel.CancelEventArgs)
+    Private Sub cmsTrack_Opening(sender As System.Object, e As System.ComponentModel.CancelEventArgs) Handles cmsTrack.Opening
         ' Select all depends on the number of results, not on the selection. It is off for a
         ' single result.
         If lstvSearchResultsTrack.Items.Count > 1 Then
@@ -492,7 +492,7 @@ Partial Public Class Frm_108
         End If
     End Sub
 
-    Private Sub cmsAlbum_Opening(sender As System.Object, e As System.ComponentModel.CancelEventArgs)
+    Private Sub cmsAlbum_Opening(sender As System.Object, e As System.ComponentModel.CancelEventArgs) Handles cmsAlbum.Opening
         If lstvSearchResultsAlbum.Items.Count > 1 Then
             tsmiAlbumAllesSelecteren.Enabled = True
         Else

@@ -195,7 +195,7 @@ Partial Public Class Frm_203
 
         sw.Stop()
 
-        WriteToLog("", "Frm_203.ToonUserCheckBoxes", sw.ElapsedMilliseconds, "Subroutine executed.")
+        WriteToLog("", "Frm_203.ToonUserCheckBoxes", sw.ElapsedMilliseconds, "Subroutine executed.", False)
 
 
     End Sub
