@@ -120,4 +120,11 @@ Public Class classAlbumOrTrackCredit
         ALBUM
         TRACK
     End Enum
+
+    ''' <summary>
+    ''' Predicate for List.Find: the credit of the same album or track and the same main artist.
+    ''' </summary>
+    Public Function CheckIdentityByAlbumOrTrackArtistID(ByVal _Item As classAlbumOrTrackCredit) As Boolean
+        Return _Item.AlbumOrTrackID = _AlbumOrTrackID And _Item.MainArtistID = _MainArtistID
+    End Function
 End Class

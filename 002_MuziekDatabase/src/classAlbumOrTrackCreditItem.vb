@@ -76,4 +76,11 @@ Public Class classAlbumOrTrackCreditItem
         End Set
     End Property
 
+
+    ''' <summary>
+    ''' Predicate for List.Find/FindAll: the same role of the credited artist.
+    ''' </summary>
+    Public Function CheckIdentityByID(ByVal _Item As classAlbumOrTrackCreditItem) As Boolean
+        Return _Item.RoleID = _RoleID
+    End Function
 End Class

@@ -34,4 +34,18 @@ Public Class classRoleCollectionItem
             _DatabaseAction = value
         End Set
     End Property
+
+    ''' <summary>
+    ''' Predicate for List.Find/FindAll: the same role (RoleID) as this item.
+    ''' </summary>
+    Public Function CheckIfToBeCreatedOrToBedeleted(ByVal _Item As classRoleCollectionItem) As Boolean
+        Return _Item.RoleID = _RoleID
+    End Function
+
+    ''' <summary>
+    ''' Predicate for List.Find/FindAll: roles match by ID only.
+    ''' </summary>
+    Public Function CheckIdentityByID(ByVal _Item As classRoleCollectionItem) As Boolean
+        Return _Item.RoleID = _RoleID
+    End Function
 End Class

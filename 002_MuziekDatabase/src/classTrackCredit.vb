@@ -4,6 +4,17 @@ Public Class classTrackCreditRoleItem
     Public Property Role As String
     Public Property DatabaseAction As enumDatabaseAction
     Public Property IsInitialitem As Boolean
+    ''' <summary>
+    ''' The name the track/album editor uses for RoleID.
+    ''' </summary>
+    Public Property Role_ID As Integer
+        Get
+            Return RoleID
+        End Get
+        Set(value As Integer)
+            RoleID = value
+        End Set
+    End Property
 End Class
 
 ''' <summary>
