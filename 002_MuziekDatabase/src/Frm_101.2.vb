@@ -263,10 +263,10 @@ Partial Public Class Frm_101
         _Info.KWALITEIT = NZ_str(dr("KWALITEIT"), "")
         _Info.COUNT = 1
         _Info.CLASS_MEDIUMTYPE = New ClassOfMediumType
-        Select Case NZ_str(dr("MEDIUM_TYPE"), If(NZ_bl(dr("IS_HDA"), False), enumMediumType.Harddisk.ToString, ""))
-            Case enumMediumType.Analoog.ToString : _Info.CLASS_MEDIUMTYPE.Type = enumMediumType.Analoog
-            Case enumMediumType.Digitaal.ToString : _Info.CLASS_MEDIUMTYPE.Type = enumMediumType.Digitaal
-            Case enumMediumType.Harddisk.ToString : _Info.CLASS_MEDIUMTYPE.Type = enumMediumType.Harddisk
+        Select Case NZ_str(dr("MEDIUM_TYPE"), If(NZ_bl(dr("IS_HDA"), False), enumMediumType.Harddisk.ToString, "")).Trim.ToUpper
+            Case "ANALOOG" : _Info.CLASS_MEDIUMTYPE.Type = enumMediumType.Analoog
+            Case "DIGITAAL" : _Info.CLASS_MEDIUMTYPE.Type = enumMediumType.Digitaal
+            Case "HARDDISK" : _Info.CLASS_MEDIUMTYPE.Type = enumMediumType.Harddisk
             Case Else : _Info.CLASS_MEDIUMTYPE.Type = enumMediumType.Unknown
         End Select
         _Info.CLASS_MEDIUMTYPE.CountOfDiscsOrSides = NZ_int(dr("COUNT_OF_DISCS_OR_SIDES"), 0)

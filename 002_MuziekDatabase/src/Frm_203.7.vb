@@ -150,11 +150,11 @@ Partial Public Class Frm_203
         strMediumType_Type = If(blTrackIsHDA, enumMediumType.Harddisk.ToString, enumMediumType.Digitaal.ToString)
         intMediumType_CountOfDiscsOrSides = 1
         If intMediumtype_ID <> 0 Then
-            Dim dtMedium As DataTable = funcTrackGetDataTable("SELECT TBL_014.NAME, TBL_014.MEDIUM_TYPE, TBL_014.COUNT_OF_DISCS_OR_SIDES FROM TBL_014 WHERE TBL_014.MEDIUMTYPE_ID = @MEDIUMTYPE_ID", intMediumtype_ID)
-            If Not IsNothing(dtMedium) AndAlso dtMedium.Rows.Count > 0 Then
-                LabelMediumType.Text = NZ_str(dtMedium.Rows(0)("NAME"), "")
-                If NZ_str(dtMedium.Rows(0)("MEDIUM_TYPE"), "").Length > 0 Then strMediumType_Type = NZ_str(dtMedium.Rows(0)("MEDIUM_TYPE"), "")
-                intMediumType_CountOfDiscsOrSides = CShort(NZ_int(dtMedium.Rows(0)("COUNT_OF_DISCS_OR_SIDES"), 0))
+            Dim _MediumType As ClassOfMediumType = GetMediumtypePropertiesNEW(intMediumtype_ID)
+            If Not IsNothing(_MediumType) Then
+                LabelMediumType.Text = _MediumType.Name
+                If _MediumType.Type <> enumMediumType.Unknown Then strMediumType_Type = _MediumType.Type.ToString
+                intMediumType_CountOfDiscsOrSides = CShort(_MediumType.CountOfDiscsOrSides)
             End If
         ElseIf blTrackIsHDA Then
             LabelMediumType.Text = enumMediumType.Harddisk.ToString
