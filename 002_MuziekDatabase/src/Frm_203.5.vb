@@ -64,12 +64,12 @@ Partial Public Class Frm_203
 
     Private Sub txtIntro_TextChanged(sender As Object, e As EventArgs) Handles txtIntro.TextChanged
         'Change tab header
-        Call OpmaakTabControl(tpgTrackinfo.Name)
+        Call OpmaakTabControl(tpgDetails1.Name)
     End Sub
 
     Private Sub txtEinde_TextChanged(sender As Object, e As EventArgs) Handles txtEinde.TextChanged
         'Change tab header
-        Call OpmaakTabControl(tpgTrackinfo.Name)
+        Call OpmaakTabControl(tpgDetails1.Name)
     End Sub
 
 

@@ -456,6 +456,90 @@ Partial Public Class Frm_203
 
     End Sub
 
+    Private Sub cbKwaliteit_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles cbKwaliteit.Validating
+        If cbKwaliteit.Tag = cbKwaliteit.Text Then Exit Sub
+        If cbKwaliteit.Text.Length = 0 Then
+            intKwaliteitID = 0
+            Exit Sub
+        End If
+        If cbKwaliteit.Tag.ToString.ToUpper = cbKwaliteit.Text.ToUpper Then
+            funcUpdateQuality(cbKwaliteit.Text, intKwaliteitID)
+            subLocalUpdateCallingFormAttributeChangedQuality(CStr(cbKwaliteit.Tag), cbKwaliteit.Text, "AllAlbumsAndTracks", intEditingTrackID)
+            cbKwaliteit.Tag = "do_refresh"
+            Exit Sub
+        End If
+        Dim strNewQuality As String = DoTekstConversie(DoDeleteHaakje(cbKwaliteit.Text), intGlobalTxtConvert_Track_Quality)
+        cbKwaliteit.Text = strNewQuality
+        Dim objNewQuality As classTextboxSuggestionListQuality = GetQualityID(strNewQuality, pub_DB_Server_Type)
+        If objNewQuality.QUALITY_ID <> 0 Then
+            intKwaliteitID = objNewQuality.QUALITY_ID
+            cbKwaliteit.Text = objNewQuality.QUALITY
+        ElseIf cbKwaliteit.Tag.ToString.Length > 0 Then
+            Dim x As New Frm_703
+            x.interface_Attribute = enumModifyAttribute.QUALITY
+            x.interface_EntityType = enumEntityType.TRACK
+            x.interface_AttributeOldID = intKwaliteitID
+            x.interface_AttributeOldValue = CStr(cbKwaliteit.Tag)
+            x.interface_AttributeNewID = 0
+            x.interface_AttributeNewValue = strNewQuality
+            DoCenterPopupForm(x, Me)
+            x.ShowDialog()
+            If x.DialogResult = DialogResult.OK Then
+                intKwaliteitID = x.interface_AttributeNewID
+                cbKwaliteit.Tag = "do_refresh"
+                subLocalUpdateCallingFormAttributeChangedQuality(x.interface_AttributeOldValue, x.interface_AttributeNewValue, x.interface_ModifyMode.ToString, intEditingTrackID)
+            Else
+                cbKwaliteit.Text = CStr(cbKwaliteit.Tag)
+                e.Cancel = True
+            End If
+        ElseIf CustomMessagebox(Me.Text, Me, "De kwaliteit " & vbNewLine & strNewQuality & vbNewLine & "bestaat niet, wil je deze kwaliteit toevoegen?", enumButtonType.TypeYesNo, enumIconType.TypeQuestion) = True Then
+            intKwaliteitID = funcCreateQuality(strNewQuality)
+            cbKwaliteit.Tag = "do_refresh"
+        Else
+            cbKwaliteit.Text = CStr(cbKwaliteit.Tag)
+            e.Cancel = True
+        End If
+    End Sub
+
+    Private Sub cbTaal_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles cbTaal.Validating
+        If cbTaal.Tag = cbTaal.Text Then Exit Sub
+        If cbTaal.Text.Length = 0 Then
+            intTaalID = 0
+            Exit Sub
+        End If
+        Dim strNewLanguage As String = DoTekstConversie(DoDeleteHaakje(cbTaal.Text), intGlobalTxtConvert_Track_Language)
+        cbTaal.Text = strNewLanguage
+        Dim objNewLanguage As classTextboxSuggestionListLanguage = GetLanguageID(strNewLanguage, pub_DB_Server_Type)
+        If objNewLanguage.LANGUAGE_ID <> 0 Then
+            intTaalID = objNewLanguage.LANGUAGE_ID
+            cbTaal.Text = objNewLanguage.LANGUAGE
+        ElseIf cbTaal.Tag.ToString.Length > 0 Then
+            Dim x As New Frm_703
+            x.interface_Attribute = enumModifyAttribute.LANGUAGE
+            x.interface_EntityType = enumEntityType.TRACK
+            x.interface_AttributeOldID = intTaalID
+            x.interface_AttributeOldValue = CStr(cbTaal.Tag)
+            x.interface_AttributeNewID = 0
+            x.interface_AttributeNewValue = strNewLanguage
+            DoCenterPopupForm(x, Me)
+            x.ShowDialog()
+            If x.DialogResult = DialogResult.OK Then
+                intTaalID = x.interface_AttributeNewID
+                cbTaal.Tag = "do_refresh"
+                subLocalUpdateCallingFormAttributeChangedLanguage(x.interface_AttributeOldValue, x.interface_AttributeNewValue, x.interface_ModifyMode.ToString, intEditingTrackID)
+            Else
+                cbTaal.Text = CStr(cbTaal.Tag)
+                e.Cancel = True
+            End If
+        ElseIf CustomMessagebox(Me.Text, Me, "De taal " & vbNewLine & strNewLanguage & vbNewLine & "bestaat niet, wil je deze taal toevoegen?", enumButtonType.TypeYesNo, enumIconType.TypeQuestion) = True Then
+            intTaalID = funcCreateLanguage(strNewLanguage)
+            cbTaal.Tag = "do_refresh"
+        Else
+            cbTaal.Text = CStr(cbTaal.Tag)
+            e.Cancel = True
+        End If
+    End Sub
+
     Private Sub txtCoverTitle_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txtCoverTitle.Validating
 
         Dim autTitle As New classTextboxSuggestionListTitle

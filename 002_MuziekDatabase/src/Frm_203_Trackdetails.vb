@@ -249,7 +249,6 @@ Partial Public Class Frm_203
                     blConnectStatus = False
                     ErrorHandling(30301, Me.Text, Me, "")
                 End If  'om te kijken of de connectie nog intact is
-                blSaveSQL = True
             End If
             '******************************************************************************************************************************************************
 
