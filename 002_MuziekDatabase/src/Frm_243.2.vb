@@ -500,6 +500,31 @@ Partial Public Class Frm_243
 
 #End Region
 
+#Region "Contextmenu's"
+
+    ''' <summary>
+    ''' Add is always possible; the artist actions need exactly one selected credit, delete at least one.
+    ''' </summary>
+    Private Sub cmsAlbumCredits_Opening(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles cmsAlbumCredits.Opening
+        Dim intSelected As Integer = lstvwAlbumCredits.SelectedItems.Count
+        tsmiAlbumCreditToevoegen.Enabled = True
+        tsmiCreditArtiestInfo.Enabled = (intSelected = 1)
+        tsmiCreditAlbumsVanDezeArtiest.Enabled = (intSelected = 1)
+        tsmiCreditTracksVanDezeArtiest.Enabled = (intSelected = 1)
+        tsmiCreditVerwijder.Enabled = (intSelected >= 1)
+    End Sub
+
+    ''' <summary>
+    ''' Track and artist info need a track node.
+    ''' </summary>
+    Private Sub cmsAlbumInhoud_Opening(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles cmsAlbumInhoud.Opening
+        Dim blTrack As Boolean = TypeOf trvwAlbumInhoud.SelectedNode Is cstmTreenode_243 AndAlso DirectCast(trvwAlbumInhoud.SelectedNode, cstmTreenode_243).TrackID <> 0
+        tsmiTrackInfo.Enabled = blTrack
+        tsmiArtiestInfo1.Enabled = blTrack
+    End Sub
+
+#End Region
+
 #Region "Film"
 
     Private Sub btnFilmEdit_Click(sender As Object, e As EventArgs) Handles btnFilmEdit.Click
