@@ -223,7 +223,9 @@ Public Class TrackTests
                                 If dlg.interface_strMethod = "Save" Then
                                     dlg.txtName.Text = "Queen radio"
                                 Else
-                                    dlg.lstvStoredSearches.Items.Cast(Of ListViewItem).First(Function(x) x.Text = "Queen radio").Selected = True
+                                    Dim itm = dlg.lstvStoredSearches.Items.Cast(Of ListViewItem).FirstOrDefault(Function(x) x.Text = "Queen radio")
+                                    If itm Is Nothing Then Continue For
+                                    itm.Selected = True
                                 End If
                                 dlg.btnOK.PerformClick()
                             ElseIf f.Modal Then
