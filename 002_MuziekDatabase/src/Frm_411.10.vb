@@ -262,15 +262,15 @@ Partial Public Class Frm_411
         subLocalNavigateThroughFoldersNext()
     End Sub
 
-    Private Sub tsbtnNavBack_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub tsbtnNavBack_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles tsbtnNavBack.MouseEnter
         tsbtnNavBack.ForeColor = Color.DodgerBlue
     End Sub
 
-    Private Sub tsbtnNavBack_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub tsbtnNavBack_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles tsbtnNavBack.MouseLeave
         tsbtnNavBack.ForeColor = Color.FromKnownColor(KnownColor.WindowText)
     End Sub
 
-    Private Sub tsbtnddNavFolders_DropDownItemClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.ToolStripItemClickedEventArgs)
+    Private Sub tsbtnddNavFolders_DropDownItemClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.ToolStripItemClickedEventArgs) Handles tsbtnddNavFolders.DropDownItemClicked
 
         Dim strPath As String
 
@@ -390,35 +390,35 @@ Partial Public Class Frm_411
 
     End Sub
 
-    Private Sub tsbtnNavBack_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub tsbtnNavBack_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles tsbtnNavBack.Click
         subLocalNavigateThroughFoldersBack()
     End Sub
 
-    Private Sub tsbtnNavNext_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub tsbtnNavNext_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles tsbtnNavNext.Click
         subLocalNavigateThroughFoldersNext()
     End Sub
 
-    Private Sub tsbtnNavParent_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub tsbtnNavParent_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles tsbtnNavParent.Click
         subLocalNavigateThroughFoldersParent()
     End Sub
 
-    Private Sub tsbtnNavNext_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub tsbtnNavNext_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles tsbtnNavNext.MouseLeave
         tsbtnNavNext.ForeColor = Color.FromKnownColor(KnownColor.WindowText)
     End Sub
 
-    Private Sub tsbtnNavParent_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub tsbtnNavParent_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles tsbtnNavParent.MouseLeave
         tsbtnNavParent.ForeColor = Color.FromKnownColor(KnownColor.WindowText)
     End Sub
 
-    Private Sub tsbtnNavNext_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub tsbtnNavNext_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles tsbtnNavNext.MouseEnter
         tsbtnNavNext.ForeColor = Color.DodgerBlue
     End Sub
 
-    Private Sub tsbtnNavParent_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub tsbtnNavParent_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles tsbtnNavParent.MouseEnter
         tsbtnNavParent.ForeColor = Color.DodgerBlue
     End Sub
 
-    Private Sub tsbtnddNavFolders_DropDownOpened(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub tsbtnddNavFolders_DropDownOpened(ByVal sender As Object, ByVal e As System.EventArgs) Handles tsbtnddNavFolders.DropDownOpened
 
         Dim fntBoldMenuItem As New Font(tsbtnddNavFolders.Font.Name, tsbtnddNavFolders.Font.Size, FontStyle.Bold)
         Dim fntNormalMenuItem As New Font(tsbtnddNavFolders.Font.Name, tsbtnddNavFolders.Font.Size, FontStyle.Regular)
@@ -442,7 +442,7 @@ Partial Public Class Frm_411
 
     End Sub
 
-    Private Sub tsmiAddHarddiskaudioTrack_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub tsmiAddHarddiskaudioTrack_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles tsmiAddHarddiskaudioTrack.Click
 
         Dim lstHarddiskaudioTracks As New List(Of String)
 

@@ -14,7 +14,7 @@ Partial Public Class Frm_411
 	''' source folder. Folders that do not exist on disk are left out of the tree, lstBronMappen and
 	''' the watchers.
 	''' </summary>
-	Private Sub Frm_411_Shown(sender As Object, e As System.EventArgs)    'Needs Frm_000 to be visible
+	Private Sub Frm_411_Shown(sender As Object, e As System.EventArgs) Handles Me.Shown    'Needs Frm_000 to be visible
 		Me.Cursor = Cursors.WaitCursor
 		Frm_000.Cursor = Cursors.WaitCursor
 		Threading.Thread.Sleep(50)
@@ -351,7 +351,7 @@ Partial Public Class Frm_411
 #End Region
 
 #Region "Event to handle the layout"
-	Private Sub Frm_411_Resize(sender As Object, e As EventArgs)
+	Private Sub Frm_411_Resize(sender As Object, e As EventArgs) Handles Me.Resize
 		Dim i As Int16 = 5
 		' Panel1 keeps the same margin on both sides and leaves room below for the status strip
 		' plus 5 pixels. With a client width of 1000 and Panel1.Left 8, the width is 984.

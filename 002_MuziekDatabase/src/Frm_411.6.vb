@@ -175,7 +175,7 @@ Partial Public Class Frm_411
         subLocalOpenFormTrackInfo(DirectCast(lstvwFolderContents.SelectedItems(0), CustomListviewItem_A))
     End Sub
 
-    Private Sub bgwSyncStatus_RunWorkerCompleted(sender As Object, e As RunWorkerCompletedEventArgs)
+    Private Sub bgwSyncStatus_RunWorkerCompleted(sender As Object, e As RunWorkerCompletedEventArgs) Handles bgwGetFolderSyncStatus.RunWorkerCompleted
         tsslAction.Text = ""
     End Sub
 

@@ -211,12 +211,12 @@ Partial Public Class Frm_411
 
         lstvwFolderContents.SelectedItems(0).BeginEdit()
     End Sub
-    Private Sub tsmiFolderArtistInfo_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub tsmiFolderArtistInfo_Click(sender As System.Object, e As System.EventArgs) Handles tsmiFolderArtistInfo.Click
 
         subLocalOpenFormArtistInfo(Nothing, CType(trvwFolders.SelectedNode, CustomTreeNode_A))
 
     End Sub
-    Private Sub tsmiFolderAlbumInfo_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub tsmiFolderAlbumInfo_Click(sender As System.Object, e As System.EventArgs) Handles tsmiFolderAlbumInfo.Click
         '********************************************************************************************
         ' Description:  The function displays the form with album details.
         '
@@ -285,7 +285,7 @@ Partial Public Class Frm_411
 
         End If
     End Sub
-    Private Sub tsmiFileAlbumInfo_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub tsmiFileAlbumInfo_Click(sender As System.Object, e As System.EventArgs) Handles tsmiFileAlbumInfo.Click
         '********************************************************************************************
         ' Description:  The function displays the album information, for a selected album track, in Frm_243.
         '
@@ -374,12 +374,12 @@ Partial Public Class Frm_411
         End If
     End Sub
 
-    Private Sub tsmiFolderAfspelen_Click(sender As System.Object, e As EventArgs)
+    Private Sub tsmiFolderAfspelen_Click(sender As System.Object, e As EventArgs) Handles tsmiFolderAfspelen.Click
 
         subLocalPlayAlbum(trvwFolders.SelectedNode)
 
     End Sub
-    Private Sub tmrShiftTab_Tick(sender As Object, e As EventArgs)
+    Private Sub tmrShiftTab_Tick(sender As Object, e As EventArgs) Handles tmrShiftTab.Tick
         Dim objSender As CustomListviewItem_A
 
         tmrShiftTab.Enabled = False
@@ -399,7 +399,7 @@ Partial Public Class Frm_411
         objSender.BeginEdit()
 
     End Sub
-    Private Sub tmrTab_Tick(sender As Object, e As EventArgs)
+    Private Sub tmrTab_Tick(sender As Object, e As EventArgs) Handles tmrTab.Tick
         Dim objSender As CustomListviewItem_A
 
         tmrTab.Enabled = False

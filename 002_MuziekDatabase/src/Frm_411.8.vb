@@ -338,11 +338,11 @@ Partial Public Class Frm_411
         End Try
     End Sub
 
-    Private Sub tsmiOpenInExternalAudioEditor_Click(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub tsmiOpenInExternalAudioEditor_Click(ByVal sender As Object, ByVal e As EventArgs) Handles tsmiOpenInExternalAudioEditor.Click
         subLocalOpenAudioFileInExternalAudioEditor()
     End Sub
 
-    Private Sub tsbtnNewFolder_Click(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub tsbtnNewFolder_Click(ByVal sender As Object, ByVal e As EventArgs) Handles tsbtnNewFolder.Click
         ' The watchers are switched off while the folder is created so this form's own change is
         ' not handled as an outside change. They are switched back on afterwards.
         subLocalEnableOrDisableFileSystemWatchers(False)
@@ -393,11 +393,11 @@ Partial Public Class Frm_411
         If Me.Focused Then tsbtnNewFolder.Enabled = False
     End Sub
 
-    Private Sub tsbtnRefresh_Click(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub tsbtnRefresh_Click(ByVal sender As Object, ByVal e As EventArgs) Handles tsbtnRefresh.Click
         subRefreshFolderContents()
     End Sub
 
-    Private Sub tsbtnRenameFileOrFolder_Click(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub tsbtnRenameFileOrFolder_Click(ByVal sender As Object, ByVal e As EventArgs) Handles tsbtnRenameFileOrFolder.Click
         If lstvwFolderContents.Focused Then
             StartEditModeListviewItem()
         ElseIf trvwFolders.Focused Then
@@ -409,19 +409,19 @@ Partial Public Class Frm_411
         End If
     End Sub
 
-    Private Sub tsmiSelectNothing_Click(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub tsmiSelectNothing_Click(ByVal sender As Object, ByVal e As EventArgs) Handles tsmiSelectNothing.Click
         subLocalSelectNothing()
     End Sub
 
-    Private Sub tsbtnSelectAll_Click(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub tsbtnSelectAll_Click(ByVal sender As Object, ByVal e As EventArgs) Handles tsbtnSelectAll.Click
         subLocalSelectAll()
     End Sub
 
-    Private Sub tsbtnSelectNothing_Click(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub tsbtnSelectNothing_Click(ByVal sender As Object, ByVal e As EventArgs) Handles tsbtnSelectNothing.Click
         subLocalSelectNothing()
     End Sub
 
-    Private Sub tsbtnDeleteFile_Click(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub tsbtnDeleteFile_Click(ByVal sender As Object, ByVal e As EventArgs) Handles tsbtnDeleteFile.Click
         If lstvwFolderContents.Focused Then
             subLocalDeleteListviewItem(False, False)
             subUpdateStatusTrip()
@@ -430,7 +430,7 @@ Partial Public Class Frm_411
         End If
     End Sub
 
-    Private Sub tsbtnArtiestInfo_Click(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub tsbtnArtiestInfo_Click(ByVal sender As Object, ByVal e As EventArgs) Handles tsbtnArtiestInfo.Click
         If lstvwFolderContents.Focused Then
             subLocalOpenFormArtistInfo(CType(lstvwFolderContents.SelectedItems.Item(0), CustomListviewItem_A), Nothing)
         ElseIf trvwFolders.Focused Then
@@ -438,7 +438,7 @@ Partial Public Class Frm_411
         End If
     End Sub
 
-    Private Sub tsbtnAlbumInfo_Click(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub tsbtnAlbumInfo_Click(ByVal sender As Object, ByVal e As EventArgs) Handles tsbtnAlbumInfo.Click
         If lstvwFolderContents.Focused Then
             subLocalOpenFormAlbumInfo(CType(lstvwFolderContents.SelectedItems.Item(0), CustomListviewItem_A), Nothing)
         ElseIf trvwFolders.Focused Then
@@ -446,11 +446,11 @@ Partial Public Class Frm_411
         End If
     End Sub
 
-    Private Sub tsbtnTrackInfo_Click(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub tsbtnTrackInfo_Click(ByVal sender As Object, ByVal e As EventArgs) Handles tsbtnTrackInfo.Click
         subLocalOpenFormTrackInfo(CType(lstvwFolderContents.SelectedItems.Item(0), CustomListviewItem_A))
     End Sub
 
-    Private Sub tsbtnAudioPlayer_Click(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub tsbtnAudioPlayer_Click(ByVal sender As Object, ByVal e As EventArgs) Handles tsbtnAudioPlayer.Click
         If lstvwFolderContents.Focused Then
             subLocalPlayTracks(lstvwFolderContents.SelectedItems)
         ElseIf trvwFolders.Focused Then
@@ -462,19 +462,19 @@ Partial Public Class Frm_411
 
     End Sub
 
-    Private Sub tsbtnCut_Click(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub tsbtnCut_Click(ByVal sender As Object, ByVal e As EventArgs) Handles tsbtnCut.Click
         If lstvwFolderContents.Focused Then
             subLocalActionCut(lstvwFolderContents.SelectedItems, Nothing)
         End If
     End Sub
 
-    Private Sub tsbtnCopy_Click(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub tsbtnCopy_Click(ByVal sender As Object, ByVal e As EventArgs) Handles tsbtnCopy.Click
         If lstvwFolderContents.Focused Then
             subLocalActionCopy(lstvwFolderContents.SelectedItems, Nothing)
         End If
     End Sub
 
-    Private Sub tsbtnPaste_Click(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub tsbtnPaste_Click(ByVal sender As Object, ByVal e As EventArgs) Handles tsbtnPaste.Click
         Dim lstviCurrentItem As CustomListviewItem_A = CType(lstvwFolderContents.SelectedItems.Item(0), CustomListviewItem_A)
         Dim strDestinationFolderpath As String = lstviCurrentItem.FilePath
         Dim blSourceFolderIsPartOfListview As Boolean
@@ -496,11 +496,11 @@ Partial Public Class Frm_411
         End If
     End Sub
 
-    Private Sub tsbtnExternalAudioEditor_Click(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub tsbtnExternalAudioEditor_Click(ByVal sender As Object, ByVal e As EventArgs) Handles tsbtnExternalAudioEditor.Click
         subLocalOpenAudioFileInExternalAudioEditor()
     End Sub
 
-    Private Sub tsmiTrvwPaste_Click(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub tsmiTrvwPaste_Click(ByVal sender As Object, ByVal e As EventArgs) Handles tsmiTrvwPaste.Click
         Dim trnCurrentNode As CustomTreeNode_A = CType(trvwFolders.SelectedNode, CustomTreeNode_A)
         ' Pasting onto the root node is refused, as in the listview.
         If trnCurrentNode.IsRootNode = False Then
@@ -518,7 +518,7 @@ Partial Public Class Frm_411
         End If
     End Sub
 
-    Private Sub Frm_411_GotFocus(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub Frm_411_GotFocus(ByVal sender As Object, ByVal e As EventArgs) Handles Me.GotFocus
 
         ' Focus returns to whichever of the two views was focused last.
         If strFocusedObject = "listview" Then
@@ -528,7 +528,7 @@ Partial Public Class Frm_411
         End If
     End Sub
 
-    Private Sub FSW_listview_Renamed(sender As Object, e As RenamedEventArgs)
+    Private Sub FSW_listview_Renamed(sender As Object, e As RenamedEventArgs) Handles FSW_listview.Renamed
 
         Dim lstviLocalItem As CustomListviewItem_A
         ' strFileSystemItemListview holds a path this form has just changed itself. An event on
@@ -572,7 +572,7 @@ Partial Public Class Frm_411
         End If
     End Sub
 
-    Private Sub FSW_listview_Changed(sender As Object, e As FileSystemEventArgs)
+    Private Sub FSW_listview_Changed(sender As Object, e As FileSystemEventArgs) Handles FSW_listview.Changed
 
         Dim lstviLocalItem As CustomListviewItem_A
         ' An event on the path in strFileSystemItemListview is skipped and the marker is cleared,
@@ -623,7 +623,7 @@ Partial Public Class Frm_411
         End If
     End Sub
 
-    Private Sub FSW_listview_Deleted(sender As Object, e As FileSystemEventArgs)
+    Private Sub FSW_listview_Deleted(sender As Object, e As FileSystemEventArgs) Handles FSW_listview.Deleted
 
         Dim lstviLocalItem As CustomListviewItem_A
         ' As with the other watcher events, a delete on the marked path leaves the listview alone

@@ -152,7 +152,7 @@ Partial Public Class Frm_411
         Return intReturnValue
     End Function
 
-    Private Sub FSW_listview_Created(sender As Object, e As FileSystemEventArgs)
+    Private Sub FSW_listview_Created(sender As Object, e As FileSystemEventArgs) Handles FSW_listview.Created
         Dim lstitmListviewItem As New CustomListviewItem_A
 
         Dim _direc As New DirectoryInfo(e.FullPath)
@@ -441,74 +441,74 @@ Partial Public Class Frm_411
     ''' The five treeview watchers share one handler each for rename, delete and create; only the
     ''' name passed along differs.
     ''' </summary>
-    Private Sub FSW_treeview_1_Renamed(sender As Object, e As RenamedEventArgs)
+    Private Sub FSW_treeview_1_Renamed(sender As Object, e As RenamedEventArgs) Handles FSW_treeview_1.Renamed
         subLocalFileSystemWatcherTreeviewRenamed(e.OldFullPath, e.FullPath, e.Name, "FSW_treeview_1")
     End Sub
 
-    Private Sub FSW_treeview_2_Renamed(sender As Object, e As RenamedEventArgs)
+    Private Sub FSW_treeview_2_Renamed(sender As Object, e As RenamedEventArgs) Handles FSW_treeview_2.Renamed
         subLocalFileSystemWatcherTreeviewRenamed(e.OldFullPath, e.FullPath, e.Name, "FSW_treeview_2")
     End Sub
 
-    Private Sub FSW_treeview_3_Renamed(sender As Object, e As RenamedEventArgs)
+    Private Sub FSW_treeview_3_Renamed(sender As Object, e As RenamedEventArgs) Handles FSW_treeview_3.Renamed
         subLocalFileSystemWatcherTreeviewRenamed(e.OldFullPath, e.FullPath, e.Name, "FSW_treeview_3")
     End Sub
 
-    Private Sub FSW_treeview_4_Renamed(sender As Object, e As RenamedEventArgs)
+    Private Sub FSW_treeview_4_Renamed(sender As Object, e As RenamedEventArgs) Handles FSW_treeview_4.Renamed
         subLocalFileSystemWatcherTreeviewRenamed(e.OldFullPath, e.FullPath, e.Name, "FSW_treeview_4")
     End Sub
 
-    Private Sub FSW_treeview_5_Renamed(sender As Object, e As RenamedEventArgs)
+    Private Sub FSW_treeview_5_Renamed(sender As Object, e As RenamedEventArgs) Handles FSW_treeview_5.Renamed
         subLocalFileSystemWatcherTreeviewRenamed(e.OldFullPath, e.FullPath, e.Name, "FSW_treeview_5")
     End Sub
 
-    Private Sub FSW_treeview_1_Deleted(sender As Object, e As FileSystemEventArgs)
+    Private Sub FSW_treeview_1_Deleted(sender As Object, e As FileSystemEventArgs) Handles FSW_treeview_1.Deleted
         subLocalFileSystemWatcherTreeviewDeleted(e.FullPath, "FSW_treeview_1")
     End Sub
 
-    Private Sub FSW_treeview_2_Deleted(sender As Object, e As FileSystemEventArgs)
+    Private Sub FSW_treeview_2_Deleted(sender As Object, e As FileSystemEventArgs) Handles FSW_treeview_2.Deleted
         subLocalFileSystemWatcherTreeviewDeleted(e.FullPath, "FSW_treeview_2")
     End Sub
 
-    Private Sub FSW_treeview_3_Deleted(sender As Object, e As FileSystemEventArgs)
+    Private Sub FSW_treeview_3_Deleted(sender As Object, e As FileSystemEventArgs) Handles FSW_treeview_3.Deleted
         subLocalFileSystemWatcherTreeviewDeleted(e.FullPath, "FSW_treeview_3")
     End Sub
 
-    Private Sub FSW_treeview_4_Deleted(sender As Object, e As FileSystemEventArgs)
+    Private Sub FSW_treeview_4_Deleted(sender As Object, e As FileSystemEventArgs) Handles FSW_treeview_4.Deleted
         subLocalFileSystemWatcherTreeviewDeleted(e.FullPath, "FSW_treeview_4")
     End Sub
 
-    Private Sub FSW_treeview_5_Deleted(sender As Object, e As FileSystemEventArgs)
+    Private Sub FSW_treeview_5_Deleted(sender As Object, e As FileSystemEventArgs) Handles FSW_treeview_5.Deleted
         subLocalFileSystemWatcherTreeviewDeleted(e.FullPath, "FSW_treeview_5")
     End Sub
 
-    Private Sub FSW_treeview_1_Created(sender As Object, e As FileSystemEventArgs)
+    Private Sub FSW_treeview_1_Created(sender As Object, e As FileSystemEventArgs) Handles FSW_treeview_1.Created
         subLocalFileSystemWatcherTreeviewCreated(e.FullPath, e.Name, "FSW_treeview_1")
     End Sub
 
-    Private Sub FSW_treeview_2_Created(sender As Object, e As FileSystemEventArgs)
+    Private Sub FSW_treeview_2_Created(sender As Object, e As FileSystemEventArgs) Handles FSW_treeview_2.Created
         subLocalFileSystemWatcherTreeviewCreated(e.FullPath, e.Name, "FSW_treeview_2")
     End Sub
 
-    Private Sub FSW_treeview_3_Created(sender As Object, e As FileSystemEventArgs)
+    Private Sub FSW_treeview_3_Created(sender As Object, e As FileSystemEventArgs) Handles FSW_treeview_3.Created
         subLocalFileSystemWatcherTreeviewCreated(e.FullPath, e.Name, "FSW_treeview_3")
     End Sub
 
-    Private Sub FSW_treeview_4_Created(sender As Object, e As FileSystemEventArgs)
+    Private Sub FSW_treeview_4_Created(sender As Object, e As FileSystemEventArgs) Handles FSW_treeview_4.Created
         subLocalFileSystemWatcherTreeviewCreated(e.FullPath, e.Name, "FSW_treeview_4")
     End Sub
 
-    Private Sub FSW_treeview_5_Created(sender As Object, e As FileSystemEventArgs)
+    Private Sub FSW_treeview_5_Created(sender As Object, e As FileSystemEventArgs) Handles FSW_treeview_5.Created
         subLocalFileSystemWatcherTreeviewCreated(e.FullPath, e.Name, "FSW_treeview_5")
     End Sub
 
     ''' <summary>
     ''' DoWork runs on a BackgroundWorker thread, not on the UI thread.
     ''' </summary>
-    Private Sub bgwGetFileSyncStatus_DoWork(sender As Object, e As System.ComponentModel.DoWorkEventArgs)
+    Private Sub bgwGetFileSyncStatus_DoWork(sender As Object, e As System.ComponentModel.DoWorkEventArgs) Handles bgwGetFileSyncStatus.DoWork
         subLocalGetFileSyncStatusParallel(Nothing)
     End Sub
 
-    Private Sub bgwGetFolderSyncStatus_DoWork(sender As Object, e As System.ComponentModel.DoWorkEventArgs)
+    Private Sub bgwGetFolderSyncStatus_DoWork(sender As Object, e As System.ComponentModel.DoWorkEventArgs) Handles bgwGetFolderSyncStatus.DoWork
         ' e.Argument must be a CustomTreeNode_A or Nothing; anything else makes CType throw.
         Dim _ctn As CustomTreeNode_A = CType(e.Argument, CustomTreeNode_A)
 
@@ -708,12 +708,12 @@ Partial Public Class Frm_411
         Frm_000.Cursor = Cursors.Arrow
     End Sub
 
-    Private Sub tsmiSelectMatchedFiles_Click(sender As Object, e As EventArgs)
+    Private Sub tsmiSelectMatchedFiles_Click(sender As Object, e As EventArgs) Handles tsmiShowMatchedFiles.Click
         ' When tsmiShowMatchedFiles is checked the list goes back to all files. Otherwise every
         ' other filter is cleared and only matched files are shown.
         If tsmiShowMatchedFiles.Checked = True Then
-            tsbtnShowMatchedFiles.Checked = True
-            tsmiShowMatchedFiles.Checked = True
+            tsbtnShowMatchedFiles.Checked = False
+            tsmiShowMatchedFiles.Checked = False
 
             tsbtnShowUnmatchedFiles.Checked = False
             tsmiShowUnmatchedFiles.Checked = False
@@ -721,8 +721,8 @@ Partial Public Class Frm_411
             tsbtnShowMissingAudioFiles.Checked = False
             tsmiShowMissingAudioFiles.Checked = False
 
-            tsbtnShowUnmatchedAndMissingFiles.Checked = True
-            tsmiShowUnmatchedAndMissingFiles.Checked = True
+            tsbtnShowUnmatchedAndMissingFiles.Checked = False
+            tsmiShowUnmatchedAndMissingFiles.Checked = False
 
             subLocalSelectMatchedOrUnmatchedFiles("all")
 
@@ -744,7 +744,7 @@ Partial Public Class Frm_411
         End If
     End Sub
 
-    Private Sub tsbtnUnmatchedFiles_Click(sender As Object, e As EventArgs)
+    Private Sub tsbtnUnmatchedFiles_Click(sender As Object, e As EventArgs) Handles tsbtnShowUnmatchedFiles.Click
         ' The button acts as a toggle. When checked, all filters are cleared and all files come
         ' back; otherwise the selection is cleared and only unmatched files are shown.
         If tsbtnShowUnmatchedFiles.Checked = True Then

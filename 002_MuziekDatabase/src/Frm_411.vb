@@ -60,7 +60,7 @@ Partial Public Class Frm_411
                             Dim _class_HDA_File_Item As New class_HDA_File_Item
                             ' This is an exact, case-sensitive comparison on the full path.
                             ' lstHDAItems must be loaded first, or every file turns red.
-                            _class_HDA_File_Item = lstHDAItems.Find(Function(_txt) _txt.LOCATION = _item.Name)
+                            _class_HDA_File_Item = lstHDAItems.Find(Function(_txt) _txt.LOCATION & _txt.NAME = _item.Name)
 
                             If IsNothing(_class_HDA_File_Item) = False Then
                                 _item.ForeColor = Color.Green

@@ -11,7 +11,7 @@ Partial Public Class Frm_411
     ''' four button and menu pairs and shows all files. Otherwise only this filter's button and menu
     ''' item end up checked, so button and menu always agree.
     ''' </summary>
-    Private Sub tsmiSelectUnmatchedFiles_Click(sender As Object, e As EventArgs)
+    Private Sub tsmiSelectUnmatchedFiles_Click(sender As Object, e As EventArgs) Handles tsmiShowUnmatchedFiles.Click
         If tsmiShowUnmatchedFiles.Checked Then
             tsbtnShowMatchedFiles.Checked = False
             tsmiShowMatchedFiles.Checked = False
@@ -37,7 +37,7 @@ Partial Public Class Frm_411
         End If
     End Sub
 
-    Private Sub tsbtnSelectMatchedFiles_Click(sender As Object, e As EventArgs)
+    Private Sub tsbtnSelectMatchedFiles_Click(sender As Object, e As EventArgs) Handles tsbtnShowMatchedFiles.Click
         If tsbtnShowMatchedFiles.Checked Then
             tsbtnShowMatchedFiles.Checked = False
             tsmiShowMatchedFiles.Checked = False
@@ -65,7 +65,7 @@ Partial Public Class Frm_411
         End If
     End Sub
 
-    Private Sub tmrUpdateFolderName_B_Tick(sender As Object, e As EventArgs)
+    Private Sub tmrUpdateFolderName_B_Tick(sender As Object, e As EventArgs) Handles tmrUpdateFolderName_B.Tick
         ' The timer is switched off before anything else, so one arming gives at most one reorder,
         ' even when the handler returns early.
         tmrUpdateFolderName_B.Enabled = False
@@ -123,7 +123,7 @@ Partial Public Class Frm_411
     ''' The timer is switched off first, so one arming gives one run. The Tag carries the node to
     ''' select; with no Tag nothing happens.
     ''' </summary>
-    Private Sub tmrUpdateFolderName_A_Tick(sender As Object, e As EventArgs)
+    Private Sub tmrUpdateFolderName_A_Tick(sender As Object, e As EventArgs) Handles tmrUpdateFolderName_A.Tick
         tmrUpdateFolderName_A.Enabled = False
 
         Dim customSelectedNode As CustomTreeNode_A
@@ -188,7 +188,7 @@ Partial Public Class Frm_411
 
     End Sub
 
-    Private Sub FSW_listview_Error(sender As Object, e As System.IO.ErrorEventArgs)
+    Private Sub FSW_listview_Error(sender As Object, e As System.IO.ErrorEventArgs) Handles FSW_listview.Error
         If TypeOf e.GetException Is InternalBufferOverflowException Then
             'Buffer Overflow
         Else
@@ -196,7 +196,7 @@ Partial Public Class Frm_411
         End If
     End Sub
 
-    Private Sub bgwGetFileSyncStatus_RunWorkerCompleted(sender As Object, e As RunWorkerCompletedEventArgs)
+    Private Sub bgwGetFileSyncStatus_RunWorkerCompleted(sender As Object, e As RunWorkerCompletedEventArgs) Handles bgwGetFileSyncStatus.RunWorkerCompleted
         ' RunWorkerCompleted is raised on the UI thread, so the list and tree can be touched here.
         subLocalHandleListviewClick()
     End Sub
@@ -350,7 +350,7 @@ Partial Public Class Frm_411
         Frm_000.Cursor = Cursors.Arrow
     End Sub
 
-    Private Sub tsbtnShowMissingAudioFiles_Click(sender As Object, e As EventArgs)
+    Private Sub tsbtnShowMissingAudioFiles_Click(sender As Object, e As EventArgs) Handles tsbtnShowMissingAudioFiles.Click
         If tsbtnShowMissingAudioFiles.Checked = True Then
             tsbtnShowMatchedFiles.Checked = False
             tsmiShowMatchedFiles.Checked = False
@@ -379,7 +379,7 @@ Partial Public Class Frm_411
         End If
     End Sub
 
-    Private Sub tsmiShowMissingAudioFiles_Click(sender As Object, e As EventArgs)
+    Private Sub tsmiShowMissingAudioFiles_Click(sender As Object, e As EventArgs) Handles tsmiShowMissingAudioFiles.Click
         If tsmiShowMissingAudioFiles.Checked = True Then
             tsbtnShowMatchedFiles.Checked = False
             tsmiShowMatchedFiles.Checked = False
@@ -406,7 +406,7 @@ Partial Public Class Frm_411
         End If
     End Sub
 
-    Private Sub tsbtnShowUnmatchedAndMissingFiles_Click(sender As Object, e As EventArgs)
+    Private Sub tsbtnShowUnmatchedAndMissingFiles_Click(sender As Object, e As EventArgs) Handles tsbtnShowUnmatchedAndMissingFiles.Click
         If tsbtnShowUnmatchedAndMissingFiles.Checked = True Then
             tsbtnShowMatchedFiles.Checked = False
             tsmiShowMatchedFiles.Checked = False
@@ -435,7 +435,7 @@ Partial Public Class Frm_411
         End If
     End Sub
 
-    Private Sub tsmiShowUnmatchedAndMissingFiles_Click(sender As Object, e As EventArgs)
+    Private Sub tsmiShowUnmatchedAndMissingFiles_Click(sender As Object, e As EventArgs) Handles tsmiShowUnmatchedAndMissingFiles.Click
         If tsmiShowUnmatchedAndMissingFiles.Checked = True Then
             tsbtnShowMatchedFiles.Checked = False
             tsmiShowMatchedFiles.Checked = False
@@ -619,7 +619,7 @@ Partial Public Class Frm_411
         lstvwFolderContents.ListViewItemSorter = New ListviewItemSorter(e.Column, lstvwFolderContents.Sorting)
     End Sub
 
-    Private Sub Frm_411_KeyDown(sender As Object, e As KeyEventArgs)
+    Private Sub Frm_411_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
         ' Escape first cancels a pending cut; only when nothing is cut does it close the window.
         If e.KeyCode = Keys.Escape And lstOfCutItems.Count > 0 Then
             For Each cutItemIndex As Integer In lstOfCutItems
