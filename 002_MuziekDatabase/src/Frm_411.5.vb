@@ -143,7 +143,7 @@ Partial Public Class Frm_411
             Dim lviNewFolder As New CustomListviewItem_A
 
             '# DETERMINE WHICH NAME TO GIVE TO THE NEW FOLDER
-            strIncrementalFolderName = subLocalDetermineNewFolderName(txtFullPath.Text)
+            strIncrementalFolderName = subLocalDetermineNewFolderName(ReturnUniformPad(txtFullPath.Text))
 
             '# ALTER THE PROPERTIES OF THE NEW LISTVIEWITEM
             lviNewFolder.Tag = ReturnUniformPad(txtFullPath.Text) & strIncrementalFolderName
