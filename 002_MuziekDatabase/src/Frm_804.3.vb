@@ -153,6 +153,7 @@ Partial Public Class Frm_804
         End If
 
         chkConcatArtistTitleVersionTrack.Checked = blGlobalConcatArtistTitleVersionTrack
+        chkConcatArtistTitleVersionAlbum.Checked = blGlobalConcatArtistTitleVersionAlbum
 
         ' No items are added to this combo here, so the stored index must lie within its existing
         ' item count.

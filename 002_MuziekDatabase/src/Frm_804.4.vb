@@ -466,7 +466,7 @@ Partial Public Class Frm_804
         Return blnResult
     End Function
 
-    Private Sub txtJaarAanvullenChar_Leave(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub txtJaarAanvullenChar_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtJaarAanvullenChar.Leave
         txtJaarAanvullenChar.Text = DoDeleteHaakje(txtJaarAanvullenChar.Text)
     End Sub
 

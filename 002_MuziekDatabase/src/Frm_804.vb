@@ -143,7 +143,7 @@ Partial Public Class Frm_804
         End Select
 
         If MuziekDatabase.Functions.ns_Functions.CheckIfFormIsOpened("Frm_005") = True Then
-            With Frm_005.tmrRefreshGallery
+            With DirectCast(My.Application.OpenForms("Frm_005"), Frm_005).tmrRefreshGallery
                 .Enabled = blEnableTimerGallery
                 .Interval = intIntervalTimerGallery
             End With

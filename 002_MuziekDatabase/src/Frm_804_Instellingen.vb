@@ -963,11 +963,11 @@ Partial Public Class Frm_804
         End If
 
         'FONT COLOR
-        If strGlobalTxtEditor_FontSize = "" Then
+        If strGlobalTxtEditor_FontColor = "" Then
             ' "Black" matches the name shown for KnownColor.Black in the colour list.
             cbFontColor.Text = "Black"
         Else
-            cbFontColor.Text = strGlobalTxtEditor_FontSize
+            cbFontColor.Text = strGlobalTxtEditor_FontColor
         End If
 
 

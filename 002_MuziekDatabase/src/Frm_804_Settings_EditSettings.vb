@@ -387,7 +387,7 @@ Partial Public Class Frm_804
         End If
     End Sub
 
-    Private Sub chkJaarAanvullen_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub chkJaarAanvullen_CheckedChanged(sender As Object, e As EventArgs) Handles chkJaarAanvullen.CheckedChanged
         If chkJaarAanvullen.Checked = True Then
             txtJaarAanvullenChar.Text = ""
             txtJaarAanvullenChar.Enabled = True
