@@ -79,6 +79,7 @@ Public Module DiscogsServer
             ctx.Response.OutputStream.Write(bytOut, 0, bytOut.Length)
             ctx.Response.Close()
         Catch ex As Exception
+            Console.Error.WriteLine(ctx.Request.HttpMethod & " " & ctx.Request.Url.AbsolutePath & ": " & ex.ToString)
             Try
                 ctx.Response.StatusCode = 500
                 ctx.Response.Close()
@@ -373,7 +374,7 @@ Public Module DiscogsServer
                 intNextFolder += 1
                 jFolders.Add(New JObject(New JProperty("id", intNextFolder), New JProperty("name", funcBodyJson(req)("name"))))
                 intStatus = 201
-                Return funcFolders(u).First(Function(f) CInt(f("id")) = intNextFolder)
+                Return funcFolders(u).FirstOrDefault(Function(f) CInt(f("id")) = intNextFolder)
             End If
             Return New JObject(New JProperty("folders", funcFolders(u)))
         End If
@@ -393,7 +394,7 @@ Public Module DiscogsServer
                 intStatus = 204 : Return Nothing
             End If
             jf("name") = funcBodyJson(req)("name")
-            Return funcFolders(u).First(Function(f) CInt(f("id")) = intFolder)
+            Return funcFolders(u).FirstOrDefault(Function(f) CInt(f("id")) = intFolder)
         End If
         m = Regex.Match(strRest, "^/collection/folders/(\d+)/releases$")
         If m.Success Then
