@@ -76,7 +76,7 @@ Partial Public Class Frm_402
             If Not IsNothing(myLanguage) Then
                 myTrack.TAAL_ID = myLanguage.TAAL_ID
             Else
-                _ListOfTracks(myTrack.ID).TAAL_ID = 0
+                myTrack.TAAL_ID = 0
             End If
             _Progressbar.PerformStep()
             _Progressbar.Invalidate()
@@ -225,7 +225,7 @@ Partial Public Class Frm_402
                     Dim myTrack As strucTrack
                     myTrack = _ListOfTracks.Item(teller)
                     myTrack.TRACK_ID = intTrackID
-                    strTrackData = "( " & myTrack.TRACK_ID & ", " & myTrack.TITEL_ID & ", " & myTrack.ARTIEST_ID & ", " & NZ_str(ReturnNullWaarde(myTrack.ALBUM_ID), "null") & ", " & myTrack.GENRE_ID & ", FALSE, FALSE, FALSE, FALSE, FALSE, FALSE, FALSE, FALSE, FALSE, FALSE, FALSE, FALSE, FALSE, " & intHarddiskMediumtypeID & ", TRUE, """ & EscapeMySqlText(myTrack.HDA_BESTAND_LOCATIE) & """, """ & EscapeMySqlText(myTrack.HDA_BESTAND_NAAM) & """, " & NZ_str(ReturnNullWaarde(myTrack.TRACKNUMMER), "null") & ", " & WriteIntegerToDatabase(ConvertTrackDurationFromStringToInteger(myTrack.TIJD)) & ", " & """" & EscapeMySqlText(NZ_str(myTrack.TRACKJAAR, "")) & """" & ", """ & EscapeMySqlText(myTrack.TRACKINFO) & """, """ & strDatumInWijzig & """, """ & strDatumInWijzig & """, " & NZ_str(ReturnNullWaarde(myTrack.UITVOERING_ID), "null") & ", " & NZ_str(ReturnNullWaarde(myTrack.TAAL_ID), "null") & ", " & NZ_str(ReturnNullWaarde(myTrack.KWALITEIT_ID), "null") & " )"
+                    strTrackData = "( " & myTrack.TRACK_ID & ", " & myTrack.TITEL_ID & ", " & myTrack.ARTIEST_ID & ", " & NZ_str(ReturnNullWaarde(myTrack.ALBUM_ID), "null") & ", " & myTrack.GENRE_ID & ", FALSE, FALSE, FALSE, FALSE, TRUE, FALSE, FALSE, FALSE, FALSE, FALSE, FALSE, FALSE, FALSE, " & intHarddiskMediumtypeID & ", TRUE, """ & EscapeMySqlText(myTrack.HDA_BESTAND_LOCATIE) & """, """ & EscapeMySqlText(myTrack.HDA_BESTAND_NAAM) & """, " & NZ_str(ReturnNullWaarde(myTrack.TRACKNUMMER), "null") & ", " & WriteIntegerToDatabase(ConvertTrackDurationFromStringToInteger(myTrack.TIJD)) & ", " & """" & EscapeMySqlText(NZ_str(myTrack.TRACKJAAR, "")) & """" & ", """ & EscapeMySqlText(myTrack.TRACKINFO) & """, """ & strDatumInWijzig & """, """ & strDatumInWijzig & """, " & NZ_str(ReturnNullWaarde(myTrack.UITVOERING_ID), "null") & ", " & NZ_str(ReturnNullWaarde(myTrack.TAAL_ID), "null") & ", " & NZ_str(ReturnNullWaarde(myTrack.KWALITEIT_ID), "null") & " )"
                     If strActionQueryValues.Length = 0 Then
                         strActionQueryValues = strTrackData
                     Else

@@ -14,7 +14,7 @@ Partial Public Class Frm_402
     ''' Runs the whole import on the UI thread when the progress panel appears. Every label change
     ''' therefore needs Refresh, or nothing repaints until the handler returns.
     ''' </summary>
-    Private Sub pnlProgress_VisibleChanged(sender As Object, e As EventArgs)
+    Private Sub pnlProgress_VisibleChanged(sender As Object, e As EventArgs) Handles pnlProgress.VisibleChanged
         If pnlProgress.Visible Then
 
             swY.Reset()
@@ -679,7 +679,7 @@ Partial Public Class Frm_402
     ''' <summary>
     ''' The wizard step is chosen by which panel is visible, checked in this order.
     ''' </summary>
-    Private Sub btnCancelOrNext_Click(sender As Object, e As EventArgs)
+    Private Sub btnCancelOrNext_Click(sender As Object, e As EventArgs) Handles btnCancelOrNext.Click
 
 
         If pnlTrackStep1.Visible Then

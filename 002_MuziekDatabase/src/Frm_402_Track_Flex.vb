@@ -9,7 +9,7 @@ Imports MuziekDatabase.MuziekDatabase.Functions
 Partial Public Class Frm_402
     Inherits System.Windows.Forms.Form
 
-    Private Sub cbSourceFolder_TextChanged(sender As Object, e As EventArgs)
+    Private Sub cbSourceFolder_TextChanged(sender As Object, e As EventArgs) Handles cbSourceFolder.TextChanged
         Dim _pntNodeKey As TreeNode
         trvwFolders.Nodes.Clear()
         Dim _intCounter As Integer = 0
@@ -39,7 +39,7 @@ Partial Public Class Frm_402
         Return
     End Sub
 
-    Private Sub trvwFolders_AfterCheck(sender As Object, e As TreeViewEventArgs)
+    Private Sub trvwFolders_AfterCheck(sender As Object, e As TreeViewEventArgs) Handles trvwFolders.AfterCheck
         If e.Node.Checked Then
             ' The node Tag holds the uniform folder path, and that collection is what the
             ' folder scan reads when the summary panel opens.
@@ -115,7 +115,7 @@ Partial Public Class Frm_402
     ''' passed in shows the drop hint. Folder mode scans the checked folders. Otherwise the
     ''' files passed from Frm_411 are processed.
     ''' </summary>
-    Private Sub pnlFileNameImportSummary_VisibleChanged(sender As Object, e As EventArgs)
+    Private Sub pnlFileNameImportSummary_VisibleChanged(sender As Object, e As EventArgs) Handles pnlFileNameImportSummary.VisibleChanged
         If pnlFileNameImportSummary.Visible = True Then
             subLocalInitializeLayout()
             Me.btnBack.Visible = True
@@ -464,7 +464,7 @@ Partial Public Class Frm_402
     ''' Accepts paths dropped from Explorer, or selected items dragged from a list. From a list,
     ''' only items of FILE type are taken, with their Tag as the path.
     ''' </summary>
-    Private Sub lblFileNameImportHint_DragDrop(sender As Object, e As DragEventArgs)
+    Private Sub lblFileNameImportHint_DragDrop(sender As Object, e As DragEventArgs) Handles lblFileNameImportHint.DragDrop
         Dim _blSelectFolder As Boolean = False
         Dim _lstFoldersToCheck As New List(Of String)
         lstMainSelectedFiles.Clear()
@@ -495,7 +495,7 @@ Partial Public Class Frm_402
         End If
     End Sub
 
-    Private Sub lblFileNameImportHint_DragEnter(sender As Object, e As DragEventArgs)
+    Private Sub lblFileNameImportHint_DragEnter(sender As Object, e As DragEventArgs) Handles lblFileNameImportHint.DragEnter
         If e.Data.GetDataPresent(DataFormats.FileDrop) Then
             e.Effect = DragDropEffects.All
         ElseIf e.Data.GetDataPresent(GetType(ListView.SelectedListViewItemCollection)) Then
@@ -511,7 +511,7 @@ Partial Public Class Frm_402
         End If
     End Sub
 
-    Private Sub tsmiArtiestInfo_Click(sender As Object, e As EventArgs)
+    Private Sub tsmiArtiestInfo_Click(sender As Object, e As EventArgs) Handles tsmiArtiestInfo.Click
         Me.Cursor = Cursors.WaitCursor
         Frm_000.Cursor = Cursors.WaitCursor
         ' This needs a selected result row.
@@ -555,7 +555,7 @@ Partial Public Class Frm_402
         End If
     End Sub
 
-    Private Sub lblFileNameImportHint_DoubleClick(sender As Object, e As EventArgs)
+    Private Sub lblFileNameImportHint_DoubleClick(sender As Object, e As EventArgs) Handles lblFileNameImportHint.DoubleClick
         Dim _blSelectFolder As Boolean = False
         Dim _lstFoldersToCheck As New List(Of String)
         lstMainSelectedFiles.Clear()
@@ -588,7 +588,7 @@ Partial Public Class Frm_402
             subLocalProcesSelectedFiles()
         End If
     End Sub
-    Private Sub Frm_402_FormClosing(sender As Object, e As FormClosingEventArgs)
+    Private Sub Frm_402_FormClosing(sender As Object, e As FormClosingEventArgs) Handles Me.FormClosing
     End Sub
 
 End Class

@@ -1,5 +1,21 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class Frm_402
     Inherits System.Windows.Forms.Form
+
+    'Form overrides dispose to clean up the component list.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
+    'Required by the Windows Form Designer
+    Private components As System.ComponentModel.IContainer
 
     'NOTE: The following procedure is required by the Windows Form Designer
     'It can be modified using the Windows Form Designer.  
@@ -501,5 +517,39 @@ Partial Class Frm_402
     Friend WithEvents ContextMenuStrip1 As System.Windows.Forms.ContextMenuStrip
     Friend WithEvents tsmiTrackRaadplegenWijzigen As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents tsmiArtiestVerifiëren As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents gbDataRetrievalTracks As System.Windows.Forms.GroupBox
+    Friend WithEvents LinkLabel1 As System.Windows.Forms.LinkLabel
+    Friend WithEvents rbHDATrackTags As System.Windows.Forms.RadioButton
+    Friend WithEvents rbHDATrackBNI As System.Windows.Forms.RadioButton
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents gbSelectionMethodTracks As System.Windows.Forms.GroupBox
+    Friend WithEvents rbHDATracksSelectFolder As System.Windows.Forms.RadioButton
+    Friend WithEvents rbHDATracksSelectFiles As System.Windows.Forms.RadioButton
+    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsmiArtiestInfo As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiDezeArtiestVerifieren As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsmiDezeArtiestVervangen As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ImageList1 As System.Windows.Forms.ImageList
+    Friend WithEvents lblResult As System.Windows.Forms.Label
+    Friend WithEvents lstvwResults As System.Windows.Forms.ListView
+    Friend WithEvents clmnFileName As System.Windows.Forms.ColumnHeader
+    Friend WithEvents clmnStatus As System.Windows.Forms.ColumnHeader
+    Friend WithEvents pnlProgress As System.Windows.Forms.Panel
+    Friend WithEvents pgbTotal As System.Windows.Forms.ProgressBar
+    Friend WithEvents pgbr1 As System.Windows.Forms.ProgressBar
+    Friend WithEvents btnCancelOrNext As System.Windows.Forms.Button
+    Friend WithEvents btnBack As System.Windows.Forms.Button
+    Friend WithEvents pnlScanAudiofiles As System.Windows.Forms.Panel
+    Friend WithEvents Label10 As System.Windows.Forms.Label
+    Friend WithEvents cbSourceFolder As System.Windows.Forms.ComboBox
+    Friend WithEvents trvwFolders As System.Windows.Forms.TreeView
+    Friend WithEvents ImageList3 As System.Windows.Forms.ImageList
+    Friend WithEvents pnlFileNameImportSummary As System.Windows.Forms.Panel
+    Friend WithEvents pgb2 As System.Windows.Forms.ProgressBar
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents lblFileNameImportHint As System.Windows.Forms.Label
+    Friend WithEvents lstvSelectedFiles As System.Windows.Forms.ListView
+    Friend WithEvents ColumnHeader8 As System.Windows.Forms.ColumnHeader
+    Friend WithEvents ColumnHeader1 As System.Windows.Forms.ColumnHeader
 
 End Class
