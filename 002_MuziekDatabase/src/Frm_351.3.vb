@@ -166,7 +166,7 @@ Partial Public Class Frm_351
         End If
 
     End Sub
-    Private Sub btnOK_Click(sender As Object, e As EventArgs)
+    Private Sub btnOK_Click(sender As Object, e As EventArgs) Handles btnOK.Click
 
         Me.Close()
     End Sub
@@ -205,7 +205,7 @@ Partial Public Class Frm_351
         process.WaitForExit()
 
     End Sub
-    Private Sub btnBackupMaken_Click(sender As Object, e As EventArgs)
+    Private Sub btnBackupMaken_Click(sender As Object, e As EventArgs) Handles btnBackupMaken.Click
         'Backup maken
         Me.Cursor = Cursors.WaitCursor
         ' The main form gets the wait cursor too, because the dump and zip steps block the UI
@@ -273,7 +273,7 @@ Partial Public Class Frm_351
         CustomMessagebox(Me.Text, Me, "De back-up is succesvol gemaakt!", enumButtonType.TypeOK, enumIconType.TypeInformation)
 
     End Sub
-    Private Sub btnMakenLocatie_Click(sender As Object, e As EventArgs)
+    Private Sub btnMakenLocatie_Click(sender As Object, e As EventArgs) Handles btnMakenLocatie.Click
 
         'Backup-locatie instellen
         ' Lees naar de geselecteerde map.

@@ -65,7 +65,7 @@ Partial Public Class Frm_351
 #End Region
 
 #Region "Tab database statistieken"
-    Private Sub btnVernieuwDatabaseStatistieken_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnVernieuwDatabaseStatistieken_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnVernieuwDatabaseStatistieken.Click
         'Statistieken van de database ophalen
         Call GetDatabaseStatistieken()
 
@@ -73,7 +73,7 @@ Partial Public Class Frm_351
         Call Opmaak_LstvStatistieken()
     End Sub
 
-    Private Sub TabControl1_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub TabControl1_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TabControl1.SelectedIndexChanged
         If TabControl1.SelectedTab.Name = "tpgDatabaseStatistics" Then
             ' Statistics are fetched only the first time this tab is shown. The refresh button
             ' reloads them on demand.
@@ -167,7 +167,7 @@ Partial Public Class Frm_351
     ''' (blPrinted flags, LastPrintedItem, blNextPage, intLastH, siCurrentPageNumber), so these must
     ''' be reset before every new job.
     ''' </summary>
-    Private Sub PrintDocument1_PrintPage(ByVal sender As System.Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs)
+    Private Sub PrintDocument1_PrintPage(ByVal sender As System.Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs) Handles PrintDocument1.PrintPage
         Dim lfl As New fl
         Dim intLetterBreedte As Single
 
@@ -448,7 +448,7 @@ Partial Public Class Frm_351
         GetTextWidth = TextWidth
     End Function
 
-    Private Sub btnPrintPreview_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnPrintPreview_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPrintPreview.Click
         If PrinterSettings.InstalledPrinters.Count > 0 Then
             Dim result As DialogResult
 
@@ -466,7 +466,7 @@ Partial Public Class Frm_351
         End If
     End Sub
 
-    Private Sub btnPrint_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnPrint_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPrint.Click
         If PrinterSettings.InstalledPrinters.Count > 0 Then
             'Initialiseer de prints
             lstPrintArray.Clear()
@@ -569,7 +569,7 @@ Partial Public Class Frm_351
     ''' Deletes one hosted database that is not in use, after confirmation. Nothing happens unless
     ''' exactly one item is selected.
     ''' </summary>
-    Private Sub btnHostedDatabaseDrop_Click_1(sender As Object, e As EventArgs)
+    Private Sub btnHostedDatabaseDrop_Click_1(sender As Object, e As EventArgs) Handles btnHostedDatabaseDrop.Click
 
         Dim SelectedDatabaseItem As ListViewItem
         Dim strMySQLConnectionString As String
@@ -637,7 +637,7 @@ Partial Public Class Frm_351
 #End Region
 
 #Region "QUERY"
-    Private Sub btmExecuteSQL_Click(sender As Object, e As EventArgs)
+    Private Sub btmExecuteSQL_Click(sender As Object, e As EventArgs) Handles btnExecuteSQL.Click
 
         ' The statement type comes from the first six characters only, so text with leading spaces
         ' or a comment before the keyword is rejected.

@@ -17,7 +17,7 @@ Partial Public Class Frm_351
     ''' appended directly to strTemlBackUpLocation, so that folder value must end with a path
     ''' separator.
     ''' </summary>
-    Private Sub btnVerwijderen_Click(sender As Object, e As EventArgs)
+    Private Sub btnVerwijderen_Click(sender As Object, e As EventArgs) Handles btnBackUpAccessDeleteBackup.Click
         Dim strSelectedBackUp As String
         For Each lviListviewitem As ListViewItem In lstvBackups.SelectedItems
             strSelectedBackUp = lviListviewitem.SubItems(1).Text
@@ -345,8 +345,8 @@ Partial Public Class Frm_351
 
             ' The password is wrapped in double quotes within the connection string. Pooling=false
             ' keeps this connection out of the connection pool.
-            MySQLConnection.ConnectionString = "Database=" & pub_DB_DatabaseName & ";Data Source=" & strGlobalHostedMySQLHostName & ";User Id=" & strGlobalHostedMySQLSysAdminUserName & ";Password=" &
-                                      Chr(34) & strGlobalHostedMySQLSysAdminPassword & Chr(34) & ";Port=" & strGlobalHostedMySQLPort & ";Pooling=false;"
+            MySQLConnection.ConnectionString = "Database=" & pub_DB_DatabaseName & ";Data Source=" & pub_DB_Host & ";User Id=" & strGlobalHostedMySQLSysAdminUserName & ";Password=" &
+                                      Chr(34) & strGlobalHostedMySQLSysAdminPassword & Chr(34) & ";Port=" & pub_DB_Port & ";Pooling=false;"
             If (MySQLConnection.State = ConnectionState.Open) Then
                 MySQLConnection.Close()
             End If
@@ -468,7 +468,7 @@ Partial Public Class Frm_351
     ''' server type, because that restore switches to Access. A MySQL backup is refused while an
     ''' Access database is active.
     ''' </summary>
-    Private Sub btnTerugzetten_Click(sender As Object, e As EventArgs)
+    Private Sub btnTerugzetten_Click(sender As Object, e As EventArgs) Handles btnBackUpAccessRestoreBackup.Click
         Dim lviBackupListViewItem As New cstmListviewItemBackup
         ' SelectedItems(0) must be a cstmListviewItemBackup. Exactly one item is selected whenever
         ' the restore button is enabled.
@@ -489,7 +489,7 @@ Partial Public Class Frm_351
     ''' <summary>
     ''' Delete works on any number of selected backups. Restore needs exactly one.
     ''' </summary>
-    Private Sub lstvBackups_SelectedIndexChanged(sender As Object, e As EventArgs)
+    Private Sub lstvBackups_SelectedIndexChanged(sender As Object, e As EventArgs) Handles lstvBackups.SelectedIndexChanged
         If lstvBackups.SelectedItems.Count = 0 Then
             btnBackUpAccessDeleteBackup.Enabled = False
             btnBackUpAccessRestoreBackup.Enabled = False
@@ -515,13 +515,13 @@ Partial Public Class Frm_351
         btnExecuteSQL.Enabled = False
     End Sub
 
-    Private Sub llUploadenDatabase_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs)
+    Private Sub llUploadenDatabase_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles llUploadenDatabase.LinkClicked
         ' The link text itself is started as a process, so it opens with the system's default
         ' handler.
         System.Diagnostics.Process.Start(llUploadenDatabase.Text)
     End Sub
 
-    Private Sub lstvHostedDatabases_SelectedIndexChanged(sender As Object, e As EventArgs)
+    Private Sub lstvHostedDatabases_SelectedIndexChanged(sender As Object, e As EventArgs) Handles lstvHostedDatabases.SelectedIndexChanged
         If lstvHostedDatabases.SelectedItems.Count > 0 Then
             btnHostedDatabaseDrop.Enabled = True
         Else
@@ -548,7 +548,7 @@ Partial Public Class Frm_351
     ''' six characters, ignoring case. For example, "update x" enables the button, while " UPDATE x"
     ''' with a leading space and anything shorter than six characters do not.
     ''' </summary>
-    Private Sub txtSQL_TextChanged(sender As Object, e As EventArgs)
+    Private Sub txtSQL_TextChanged(sender As Object, e As EventArgs) Handles txtSQL.TextChanged
         Dim strLeft6 As String
         If txtSQL.Text.Length >= 6 Then
             strLeft6 = Strings.Left(txtSQL.Text, 6).ToUpper
