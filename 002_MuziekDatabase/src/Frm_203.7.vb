@@ -150,11 +150,11 @@ Partial Public Class Frm_203
         strMediumType_Type = If(blTrackIsHDA, enumMediumType.Harddisk.ToString, enumMediumType.Digitaal.ToString)
         intMediumType_CountOfDiscsOrSides = 1
         If intMediumtype_ID <> 0 Then
-            Dim dtMedium As DataTable = funcTrackGetDataTable("SELECT TBL_014.NAME, TBL_014.MEDIUM_TYPE, TBL_014.COUNT_OF_DISCS_OR_SIDES FROM TBL_014 WHERE TBL_014.MEDIUMTYPE_ID = @MEDIUMTYPE_ID", intMediumtype_ID)
-            If Not IsNothing(dtMedium) AndAlso dtMedium.Rows.Count > 0 Then
-                LabelMediumType.Text = NZ_str(dtMedium.Rows(0)("NAME"), "")
-                If NZ_str(dtMedium.Rows(0)("MEDIUM_TYPE"), "").Length > 0 Then strMediumType_Type = NZ_str(dtMedium.Rows(0)("MEDIUM_TYPE"), "")
-                intMediumType_CountOfDiscsOrSides = CShort(NZ_int(dtMedium.Rows(0)("COUNT_OF_DISCS_OR_SIDES"), 0))
+            Dim _MediumType As ClassOfMediumType = GetMediumtypePropertiesNEW(intMediumtype_ID)
+            If Not IsNothing(_MediumType) Then
+                LabelMediumType.Text = _MediumType.Name
+                If _MediumType.Type <> enumMediumType.Unknown Then strMediumType_Type = _MediumType.Type.ToString
+                intMediumType_CountOfDiscsOrSides = CShort(_MediumType.CountOfDiscsOrSides)
             End If
         ElseIf blTrackIsHDA Then
             LabelMediumType.Text = enumMediumType.Harddisk.ToString
@@ -454,6 +454,90 @@ Partial Public Class Frm_203
             End If
         End If
 
+    End Sub
+
+    Private Sub cbKwaliteit_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles cbKwaliteit.Validating
+        If cbKwaliteit.Tag = cbKwaliteit.Text Then Exit Sub
+        If cbKwaliteit.Text.Length = 0 Then
+            intKwaliteitID = 0
+            Exit Sub
+        End If
+        If cbKwaliteit.Tag.ToString.ToUpper = cbKwaliteit.Text.ToUpper Then
+            funcUpdateQuality(cbKwaliteit.Text, intKwaliteitID)
+            subLocalUpdateCallingFormAttributeChangedQuality(CStr(cbKwaliteit.Tag), cbKwaliteit.Text, "AllAlbumsAndTracks", intEditingTrackID)
+            cbKwaliteit.Tag = "do_refresh"
+            Exit Sub
+        End If
+        Dim strNewQuality As String = DoTekstConversie(DoDeleteHaakje(cbKwaliteit.Text), intGlobalTxtConvert_Track_Quality)
+        cbKwaliteit.Text = strNewQuality
+        Dim objNewQuality As classTextboxSuggestionListQuality = GetQualityID(strNewQuality, pub_DB_Server_Type)
+        If objNewQuality.QUALITY_ID <> 0 Then
+            intKwaliteitID = objNewQuality.QUALITY_ID
+            cbKwaliteit.Text = objNewQuality.QUALITY
+        ElseIf cbKwaliteit.Tag.ToString.Length > 0 Then
+            Dim x As New Frm_703
+            x.interface_Attribute = enumModifyAttribute.QUALITY
+            x.interface_EntityType = enumEntityType.TRACK
+            x.interface_AttributeOldID = intKwaliteitID
+            x.interface_AttributeOldValue = CStr(cbKwaliteit.Tag)
+            x.interface_AttributeNewID = 0
+            x.interface_AttributeNewValue = strNewQuality
+            DoCenterPopupForm(x, Me)
+            x.ShowDialog()
+            If x.DialogResult = DialogResult.OK Then
+                intKwaliteitID = x.interface_AttributeNewID
+                cbKwaliteit.Tag = "do_refresh"
+                subLocalUpdateCallingFormAttributeChangedQuality(x.interface_AttributeOldValue, x.interface_AttributeNewValue, x.interface_ModifyMode.ToString, intEditingTrackID)
+            Else
+                cbKwaliteit.Text = CStr(cbKwaliteit.Tag)
+                e.Cancel = True
+            End If
+        ElseIf CustomMessagebox(Me.Text, Me, "De kwaliteit " & vbNewLine & strNewQuality & vbNewLine & "bestaat niet, wil je deze kwaliteit toevoegen?", enumButtonType.TypeYesNo, enumIconType.TypeQuestion) = True Then
+            intKwaliteitID = funcCreateQuality(strNewQuality)
+            cbKwaliteit.Tag = "do_refresh"
+        Else
+            cbKwaliteit.Text = CStr(cbKwaliteit.Tag)
+            e.Cancel = True
+        End If
+    End Sub
+
+    Private Sub cbTaal_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles cbTaal.Validating
+        If cbTaal.Tag = cbTaal.Text Then Exit Sub
+        If cbTaal.Text.Length = 0 Then
+            intTaalID = 0
+            Exit Sub
+        End If
+        Dim strNewLanguage As String = DoTekstConversie(DoDeleteHaakje(cbTaal.Text), intGlobalTxtConvert_Track_Language)
+        cbTaal.Text = strNewLanguage
+        Dim objNewLanguage As classTextboxSuggestionListLanguage = GetLanguageID(strNewLanguage, pub_DB_Server_Type)
+        If objNewLanguage.LANGUAGE_ID <> 0 Then
+            intTaalID = objNewLanguage.LANGUAGE_ID
+            cbTaal.Text = objNewLanguage.LANGUAGE
+        ElseIf cbTaal.Tag.ToString.Length > 0 Then
+            Dim x As New Frm_703
+            x.interface_Attribute = enumModifyAttribute.LANGUAGE
+            x.interface_EntityType = enumEntityType.TRACK
+            x.interface_AttributeOldID = intTaalID
+            x.interface_AttributeOldValue = CStr(cbTaal.Tag)
+            x.interface_AttributeNewID = 0
+            x.interface_AttributeNewValue = strNewLanguage
+            DoCenterPopupForm(x, Me)
+            x.ShowDialog()
+            If x.DialogResult = DialogResult.OK Then
+                intTaalID = x.interface_AttributeNewID
+                cbTaal.Tag = "do_refresh"
+                subLocalUpdateCallingFormAttributeChangedLanguage(x.interface_AttributeOldValue, x.interface_AttributeNewValue, x.interface_ModifyMode.ToString, intEditingTrackID)
+            Else
+                cbTaal.Text = CStr(cbTaal.Tag)
+                e.Cancel = True
+            End If
+        ElseIf CustomMessagebox(Me.Text, Me, "De taal " & vbNewLine & strNewLanguage & vbNewLine & "bestaat niet, wil je deze taal toevoegen?", enumButtonType.TypeYesNo, enumIconType.TypeQuestion) = True Then
+            intTaalID = funcCreateLanguage(strNewLanguage)
+            cbTaal.Tag = "do_refresh"
+        Else
+            cbTaal.Text = CStr(cbTaal.Tag)
+            e.Cancel = True
+        End If
     End Sub
 
     Private Sub txtCoverTitle_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txtCoverTitle.Validating
