@@ -52,6 +52,27 @@ Public Class SearchTests
     End Sub
 
     <Fact>
+    Public Sub ArtistRenamedInTheArtistWindowIsRenamedInTheSearchList()
+        RunOnUiThread(
+            Sub()
+                CreateArtist("Hernoembare Artiest")
+                Dim frm As New Frm_102
+                ShowAndWait(frm)
+                frm.txtZoeken.Text = "hernoembare"
+                frm.btZoeken.PerformClick()
+                frm.lstvArtiesten.Items(0).Selected = True
+                frm.tsmiArtiestInfo.PerformClick()
+                Dim frmArtist As Frm_325 = Application.OpenForms.OfType(Of Frm_325).Single()
+                frmArtist.txtArtiest.Text = "Hernoemde Artiest"
+                frmArtist.ActiveControl = frmArtist.btnOK
+                frmArtist.btnOK.PerformClick()
+                Assert.True(frmArtist.IsDisposed)
+                Assert.Equal("Hernoemde Artiest", frm.lstvArtiesten.Items(0).Text)
+                frm.Close()
+            End Sub)
+    End Sub
+
+    <Fact>
     Public Sub LabelSearchFindsTheLabelAndListsTheTracksOnItsAlbums()
         RunOnUiThread(
             Sub()
@@ -144,7 +165,9 @@ Public Class SearchTests
 
     Private Function CreateArtist(strName As String) As Integer
         DatabaseTestServer.OpenAsCurrent(db.Name)
-        Dim objData As New class_ArtistData With {.strArtist = strName, .blIsPerson = True, .strState = "GECONTROLEERD"}
+        Dim objGenre = GetGenreID("Pop", 0, pub_DB_Server_Type)
+        Dim objData As New class_ArtistData With {.strArtist = strName, .blIsPerson = True, .strState = "GECONTROLEERD",
+                                                  .intGenreID = If(objGenre.GENRE_ID <> 0, objGenre.GENRE_ID, funcCreateGenre("Pop"))}
         ModDatabaseActions.funcArtistCreate(objData)
         Return CInt(objData.intArtistID)
     End Function
