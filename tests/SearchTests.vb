@@ -115,6 +115,26 @@ Public Class SearchTests
     End Sub
 
     <Fact>
+    Public Sub AlbumContentsListsTheTracksBySideAndSelectsTheGivenOne()
+        RunOnUiThread(
+            Sub()
+                Dim intArtistID As Integer = CreateArtist("Elpee Artiest")
+                Dim intAlbumID As Integer = CreateAlbum(intArtistID, "Elpee", 0)
+                DoRunSQL("INSERT INTO TBL_014 ( MEDIUMTYPE_ID, NAME, MEDIUM_TYPE, COUNT_OF_DISCS_OR_SIDES ) VALUES ( 901, 'Elpee', 'Analoog', 2 )", pub_DB_Server_Type)
+                DoRunSQL("UPDATE TBL_502 SET MEDIUMTYPE_ID = 901 WHERE ALBUM_ID = " & intAlbumID, pub_DB_Server_Type)
+                DoRunSQL("INSERT INTO TBL_503 ( TRACK_ID, TITEL_ID, ARTIEST_ID, ALBUM_ID, TRACKNUMMER, DISC_OR_SIDE ) SELECT 9101, TITEL_ID, ARTIEST_ID, ALBUM_ID, 1, 2 FROM TBL_502 WHERE ALBUM_ID = " & intAlbumID, pub_DB_Server_Type)
+                DoRunSQL("INSERT INTO TBL_503 ( TRACK_ID, TITEL_ID, ARTIEST_ID, ALBUM_ID, TRACKNUMMER, DISC_OR_SIDE ) SELECT 9102, TITEL_ID, ARTIEST_ID, ALBUM_ID, 1, 1 FROM TBL_502 WHERE ALBUM_ID = " & intAlbumID, pub_DB_Server_Type)
+
+                Dim frm As New Frm_104(intAlbumID, 9101, False)
+                ShowAndWait(frm)
+                Assert.Equal(New List(Of String) From {"A", "B"}, frm.lstvTracks.Items.Cast(Of ListViewItem).Select(Function(x) x.Text).ToList())
+                Assert.Equal("B", frm.lstvTracks.SelectedItems(0).Text)
+                Assert.Equal("Albuminhoud: Elpee Artiest - Elpee", frm.Text)
+                frm.Close()
+            End Sub)
+    End Sub
+
+    <Fact>
     Public Sub AddedLabelIsSavedAndItsNameCanBeEdited()
         RunOnUiThread(
             Sub()
