@@ -386,8 +386,9 @@ Partial Class Frm_804
         Me.TabControl1.Anchor = CType((((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) Or System.Windows.Forms.AnchorStyles.Left) Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.TabControl1.Location = New System.Drawing.Point(8, 8)
         Me.TabControl1.Name = "TabControl1"
+        Me.TabControl1.Multiline = True
         Me.TabControl1.SelectedIndex = 0
-        Me.TabControl1.Size = New System.Drawing.Size(784, 500)
+        Me.TabControl1.Size = New System.Drawing.Size(784, 526)
         Me.TabControl1.TabIndex = 0
         '
         'tpInstellingen1
@@ -401,10 +402,10 @@ Partial Class Frm_804
         Me.tpInstellingen1.Controls.Add(Me.gbExternalAudioEditor)
         Me.tpInstellingen1.Controls.Add(Me.chkConfirmOnClosingApp)
         Me.tpInstellingen1.Controls.Add(Me.gbFolders)
-        Me.tpInstellingen1.Location = New System.Drawing.Point(4, 22)
+        Me.tpInstellingen1.Location = New System.Drawing.Point(4, 40)
         Me.tpInstellingen1.Name = "tpInstellingen1"
         Me.tpInstellingen1.Padding = New System.Windows.Forms.Padding(3)
-        Me.tpInstellingen1.Size = New System.Drawing.Size(776, 474)
+        Me.tpInstellingen1.Size = New System.Drawing.Size(776, 482)
         Me.tpInstellingen1.TabIndex = 0
         Me.tpInstellingen1.Text = "Algemeen"
         Me.tpInstellingen1.UseVisualStyleBackColor = True
@@ -415,10 +416,10 @@ Partial Class Frm_804
         Me.tpGebruikerInstellingen.Controls.Add(Me.gbAlbum)
         Me.tpGebruikerInstellingen.Controls.Add(Me.gbTrack)
         Me.tpGebruikerInstellingen.Controls.Add(Me.gbEigenSchijf)
-        Me.tpGebruikerInstellingen.Location = New System.Drawing.Point(4, 22)
+        Me.tpGebruikerInstellingen.Location = New System.Drawing.Point(4, 40)
         Me.tpGebruikerInstellingen.Name = "tpGebruikerInstellingen"
         Me.tpGebruikerInstellingen.Padding = New System.Windows.Forms.Padding(3)
-        Me.tpGebruikerInstellingen.Size = New System.Drawing.Size(776, 474)
+        Me.tpGebruikerInstellingen.Size = New System.Drawing.Size(776, 482)
         Me.tpGebruikerInstellingen.TabIndex = 1
         Me.tpGebruikerInstellingen.Text = "Gebruikersvelden"
         Me.tpGebruikerInstellingen.UseVisualStyleBackColor = True
@@ -428,10 +429,10 @@ Partial Class Frm_804
         Me.tpHarddiskAudio.Controls.Add(Me.gbBronMappen)
         Me.tpHarddiskAudio.Controls.Add(Me.gbStandaardGenres)
         Me.tpHarddiskAudio.Controls.Add(Me.GroupBox1)
-        Me.tpHarddiskAudio.Location = New System.Drawing.Point(4, 22)
+        Me.tpHarddiskAudio.Location = New System.Drawing.Point(4, 40)
         Me.tpHarddiskAudio.Name = "tpHarddiskAudio"
         Me.tpHarddiskAudio.Padding = New System.Windows.Forms.Padding(3)
-        Me.tpHarddiskAudio.Size = New System.Drawing.Size(776, 474)
+        Me.tpHarddiskAudio.Size = New System.Drawing.Size(776, 482)
         Me.tpHarddiskAudio.TabIndex = 2
         Me.tpHarddiskAudio.Text = "Harddiskaudio"
         Me.tpHarddiskAudio.UseVisualStyleBackColor = True
@@ -444,10 +445,10 @@ Partial Class Frm_804
         Me.tpLettertype.Controls.Add(Me.cbFontSize)
         Me.tpLettertype.Controls.Add(Me.Label18)
         Me.tpLettertype.Controls.Add(Me.cbFontColor)
-        Me.tpLettertype.Location = New System.Drawing.Point(4, 22)
+        Me.tpLettertype.Location = New System.Drawing.Point(4, 40)
         Me.tpLettertype.Name = "tpLettertype"
         Me.tpLettertype.Padding = New System.Windows.Forms.Padding(3)
-        Me.tpLettertype.Size = New System.Drawing.Size(776, 474)
+        Me.tpLettertype.Size = New System.Drawing.Size(776, 482)
         Me.tpLettertype.TabIndex = 3
         Me.tpLettertype.Text = "Teksteditor"
         Me.tpLettertype.UseVisualStyleBackColor = True
@@ -457,12 +458,12 @@ Partial Class Frm_804
         Me.tpInstellingen2.Controls.Add(Me.gbWizardToevoegen)
         Me.tpInstellingen2.Controls.Add(Me.gbZoeken)
         Me.tpInstellingen2.Controls.Add(Me.gbSearchMethod)
-        Me.tpInstellingen2.Location = New System.Drawing.Point(4, 22)
+        Me.tpInstellingen2.Location = New System.Drawing.Point(4, 40)
         Me.tpInstellingen2.Name = "tpInstellingen2"
         Me.tpInstellingen2.Padding = New System.Windows.Forms.Padding(3)
-        Me.tpInstellingen2.Size = New System.Drawing.Size(776, 474)
+        Me.tpInstellingen2.Size = New System.Drawing.Size(776, 482)
         Me.tpInstellingen2.TabIndex = 4
-        Me.tpInstellingen2.Text = "Wizard en zoeken"
+        Me.tpInstellingen2.Text = "Wizard, zoeken"
         Me.tpInstellingen2.UseVisualStyleBackColor = True
         '
         'tpModifyMultipleTracks
@@ -522,12 +523,12 @@ Partial Class Frm_804
         Me.tpModifyMultipleTracks.Controls.Add(Me.cbModifyMultipleTracks_CHECK5)
         Me.tpModifyMultipleTracks.Controls.Add(Me.lblModifyMultipleTracks_EIGENSCHIJF)
         Me.tpModifyMultipleTracks.Controls.Add(Me.cbModifyMultipleTracks_EIGENSCHIJF)
-        Me.tpModifyMultipleTracks.Location = New System.Drawing.Point(4, 22)
+        Me.tpModifyMultipleTracks.Location = New System.Drawing.Point(4, 40)
         Me.tpModifyMultipleTracks.Name = "tpModifyMultipleTracks"
         Me.tpModifyMultipleTracks.Padding = New System.Windows.Forms.Padding(3)
-        Me.tpModifyMultipleTracks.Size = New System.Drawing.Size(776, 474)
+        Me.tpModifyMultipleTracks.Size = New System.Drawing.Size(776, 482)
         Me.tpModifyMultipleTracks.TabIndex = 5
-        Me.tpModifyMultipleTracks.Text = "Meerdere tracks wijzigen"
+        Me.tpModifyMultipleTracks.Text = "Meerdere tracks"
         Me.tpModifyMultipleTracks.UseVisualStyleBackColor = True
         '
         'tpgFileNameImport
@@ -537,12 +538,12 @@ Partial Class Frm_804
         Me.tpgFileNameImport.Controls.Add(Me.gbOffset)
         Me.tpgFileNameImport.Controls.Add(Me.gbVolgorde)
         Me.tpgFileNameImport.Controls.Add(Me.gbLocation)
-        Me.tpgFileNameImport.Location = New System.Drawing.Point(4, 22)
+        Me.tpgFileNameImport.Location = New System.Drawing.Point(4, 40)
         Me.tpgFileNameImport.Name = "tpgFileNameImport"
         Me.tpgFileNameImport.Padding = New System.Windows.Forms.Padding(3)
-        Me.tpgFileNameImport.Size = New System.Drawing.Size(776, 474)
+        Me.tpgFileNameImport.Size = New System.Drawing.Size(776, 482)
         Me.tpgFileNameImport.TabIndex = 6
-        Me.tpgFileNameImport.Text = "Bestandsnaamimport"
+        Me.tpgFileNameImport.Text = "Bestandsnamen"
         Me.tpgFileNameImport.UseVisualStyleBackColor = True
         '
         'tpgLayOut
@@ -550,10 +551,10 @@ Partial Class Frm_804
         Me.tpgLayOut.Controls.Add(Me.gbTrackNotation)
         Me.tpgLayOut.Controls.Add(Me.chkConcatArtistTitleVersionTrack)
         Me.tpgLayOut.Controls.Add(Me.chkConcatArtistTitleVersionAlbum)
-        Me.tpgLayOut.Location = New System.Drawing.Point(4, 22)
+        Me.tpgLayOut.Location = New System.Drawing.Point(4, 40)
         Me.tpgLayOut.Name = "tpgLayOut"
         Me.tpgLayOut.Padding = New System.Windows.Forms.Padding(3)
-        Me.tpgLayOut.Size = New System.Drawing.Size(776, 474)
+        Me.tpgLayOut.Size = New System.Drawing.Size(776, 482)
         Me.tpgLayOut.TabIndex = 7
         Me.tpgLayOut.Text = "Weergave"
         Me.tpgLayOut.UseVisualStyleBackColor = True
@@ -571,10 +572,10 @@ Partial Class Frm_804
         Me.tpgBureaublad.Controls.Add(Me.Label33)
         Me.tpgBureaublad.Controls.Add(Me.cbRefreshIntervalGallery)
         Me.tpgBureaublad.Controls.Add(Me.GroupBox2)
-        Me.tpgBureaublad.Location = New System.Drawing.Point(4, 22)
+        Me.tpgBureaublad.Location = New System.Drawing.Point(4, 40)
         Me.tpgBureaublad.Name = "tpgBureaublad"
         Me.tpgBureaublad.Padding = New System.Windows.Forms.Padding(3)
-        Me.tpgBureaublad.Size = New System.Drawing.Size(776, 474)
+        Me.tpgBureaublad.Size = New System.Drawing.Size(776, 482)
         Me.tpgBureaublad.TabIndex = 8
         Me.tpgBureaublad.Text = "Bureaublad"
         Me.tpgBureaublad.UseVisualStyleBackColor = True
@@ -585,10 +586,10 @@ Partial Class Frm_804
         Me.tpgDiscogs.Controls.Add(Me.pnlDiscogsIdentity)
         Me.tpgDiscogs.Controls.Add(Me.Label9)
         Me.tpgDiscogs.Controls.Add(Me.cbDiscogsDownloadImages)
-        Me.tpgDiscogs.Location = New System.Drawing.Point(4, 22)
+        Me.tpgDiscogs.Location = New System.Drawing.Point(4, 40)
         Me.tpgDiscogs.Name = "tpgDiscogs"
         Me.tpgDiscogs.Padding = New System.Windows.Forms.Padding(3)
-        Me.tpgDiscogs.Size = New System.Drawing.Size(776, 474)
+        Me.tpgDiscogs.Size = New System.Drawing.Size(776, 482)
         Me.tpgDiscogs.TabIndex = 9
         Me.tpgDiscogs.Text = "Discogs"
         Me.tpgDiscogs.UseVisualStyleBackColor = True
@@ -596,7 +597,7 @@ Partial Class Frm_804
         'btnOpslaan
         '
         Me.btnOpslaan.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.btnOpslaan.Location = New System.Drawing.Point(608, 518)
+        Me.btnOpslaan.Location = New System.Drawing.Point(608, 542)
         Me.btnOpslaan.Name = "btnOpslaan"
         Me.btnOpslaan.Size = New System.Drawing.Size(88, 28)
         Me.btnOpslaan.TabIndex = 1
@@ -606,7 +607,7 @@ Partial Class Frm_804
         'btnAnnuleren
         '
         Me.btnAnnuleren.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.btnAnnuleren.Location = New System.Drawing.Point(704, 518)
+        Me.btnAnnuleren.Location = New System.Drawing.Point(704, 542)
         Me.btnAnnuleren.Name = "btnAnnuleren"
         Me.btnAnnuleren.Size = New System.Drawing.Size(88, 28)
         Me.btnAnnuleren.TabIndex = 2
@@ -854,6 +855,7 @@ Partial Class Frm_804
         '
         Me.txtAlbumFoto.Location = New System.Drawing.Point(140, 22)
         Me.txtAlbumFoto.Name = "txtAlbumFoto"
+        Me.txtAlbumFoto.ReadOnly = True
         Me.txtAlbumFoto.Size = New System.Drawing.Size(560, 20)
         Me.txtAlbumFoto.TabIndex = 1
         '
@@ -878,6 +880,7 @@ Partial Class Frm_804
         '
         Me.txtArtiestFoto.Location = New System.Drawing.Point(140, 49)
         Me.txtArtiestFoto.Name = "txtArtiestFoto"
+        Me.txtArtiestFoto.ReadOnly = True
         Me.txtArtiestFoto.Size = New System.Drawing.Size(560, 20)
         Me.txtArtiestFoto.TabIndex = 4
         '
@@ -2935,14 +2938,14 @@ Partial Class Frm_804
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.CancelButton = Me.btnAnnuleren
-        Me.ClientSize = New System.Drawing.Size(800, 554)
+        Me.ClientSize = New System.Drawing.Size(800, 578)
         Me.Controls.Add(Me.TabControl1)
         Me.Controls.Add(Me.btnOpslaan)
         Me.Controls.Add(Me.btnAnnuleren)
         Me.KeyPreview = True
         Me.MaximizeBox = False
         Me.MinimizeBox = False
-        Me.MinimumSize = New System.Drawing.Size(816, 593)
+        Me.MinimumSize = New System.Drawing.Size(816, 617)
         Me.Name = "Frm_804"
         Me.ShowInTaskbar = False
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterParent
