@@ -58,6 +58,9 @@ Partial Public Class Frm_804
 
         strDiscogsUserToken = dradNewAccount.strDiscogsDefToken
         strDiscogsUserTokenSecret = dradNewAccount.strDiscogsDefTokenSecret
+        ' As at start (Frm_000): catalogue requests go with the account's token from now on.
+        strMuziekDatabaseToken = strDiscogsUserToken
+        strMuziekDatabaseTokenSecret = strDiscogsUserTokenSecret
         strGlobalDiscogsUserName = strUserName
         blGlobalDiscogsAuthorizedForAccount = True
         My.Settings.discogs_account_token = strDiscogsUserToken
