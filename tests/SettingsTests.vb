@@ -52,6 +52,7 @@ Public Class SettingsTests
         Assert.True(fx.Created)
         DatabaseTestServer.OpenAsCurrent(fx.Name)
         Global.MuziekDatabase.My.MySettings.Default.discogs_api_url = fx.BaseUrl
+        Environment.SetEnvironmentVariable("MUZIEKDATABASE_DISCOGS_API_URL", fx.BaseUrl)
         blGlobalMDV_Gallery_IsShown_Birthday = False : blGlobalMDV_Gallery_IsShown_Deceased = False : blGlobalMDV_Gallery_IsShown_QuickSearch = False
         blGlobalMDV_Gallery_IsShown_Artist = False : blGlobalMDV_Gallery_IsShown_Album = False
     End Sub
