@@ -53,6 +53,7 @@ Public Class SettingsTests
         DatabaseTestServer.OpenAsCurrent(fx.Name)
         Global.MuziekDatabase.My.MySettings.Default.discogs_api_url = fx.BaseUrl
         Environment.SetEnvironmentVariable("MUZIEKDATABASE_DISCOGS_API_URL", fx.BaseUrl)
+        blGlobalDiscogsAuthorizedForAccount = False
         blGlobalMDV_Gallery_IsShown_Birthday = False : blGlobalMDV_Gallery_IsShown_Deceased = False : blGlobalMDV_Gallery_IsShown_QuickSearch = False
         blGlobalMDV_Gallery_IsShown_Artist = False : blGlobalMDV_Gallery_IsShown_Album = False
     End Sub
@@ -89,6 +90,7 @@ Public Class SettingsTests
     ' The authorisation as the Discogs tab does it: request a code, approve on the stand-in's page,
     ' enter the code, check it.
     Private Function Authorise(frm As Frm_804) As String
+        frm.TabControl1.SelectedTab = frm.tpgDiscogs
         frm.btnDiscogsGetCode.PerformClick()
         Dim drad = CType(GetType(Frm_804).GetField("dradNewAccount", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(frm), class_DiscogsRequestAccountData)
         Assert.StartsWith(fx.BaseUrl & "/oauth/authorize?oauth_token=", drad.strGetPinCodeURL)
@@ -142,7 +144,6 @@ Public Class SettingsTests
             Sub()
                 Using frm As New Frm_804
                     frm.Show()
-                    frm.txtScheidingsTekenReeks.Text = "-" : frm.txtSectionSeparator.Text = "-"
                     frm.txtBackups.Text = IO.Path.Combine(strFolder, "bestaat-niet")
                     Assert.False(frm.ValidateChildren())
                     Assert.Equal("", strGlobalBackUp_Location)

@@ -232,8 +232,8 @@ Partial Public Class Frm_804
 
 #Region "File-name import"
     ''' <summary>
-    ''' The section separator may not be empty (the import needs it) and may not be one of the
-    ''' start or end characters of the special sections.
+    ''' The section separator may not contain a start or end character of a special section. An
+    ''' empty separator is allowed: the hard-disk audio settings then stay incomplete (SaveSettings3).
     ''' </summary>
     Private Sub txtSeparator_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txtScheidingsTekenReeks.Validating, txtSectionSeparator.Validating
         Dim txtSeparator As TextBox = DirectCast(sender, TextBox)
@@ -246,8 +246,8 @@ Partial Public Class Frm_804
                 Next
             End If
         Next
-        If txtSeparator.Text = "" Or blClash Then
-            CustomMessagebox(Me.Text, Me, "Het scheidingsteken mag niet leeg zijn en geen begin- of eindteken van een speciale sectie bevatten.", enumButtonType.TypeOK, enumIconType.TypeError)
+        If blClash Then
+            CustomMessagebox(Me.Text, Me, "Het scheidingsteken mag geen begin- of eindteken van een speciale sectie bevatten.", enumButtonType.TypeOK, enumIconType.TypeError)
             e.Cancel = True
         Else
             ' Both boxes show the same separator.

@@ -607,6 +607,7 @@ Partial Class Frm_804
         'btnAnnuleren
         '
         Me.btnAnnuleren.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.btnAnnuleren.CausesValidation = False
         Me.btnAnnuleren.Location = New System.Drawing.Point(704, 542)
         Me.btnAnnuleren.Name = "btnAnnuleren"
         Me.btnAnnuleren.Size = New System.Drawing.Size(88, 28)
