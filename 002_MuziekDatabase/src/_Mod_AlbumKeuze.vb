@@ -7,8 +7,9 @@ Imports MuziekDatabase.MuziekDatabase.Functions
 ''' </summary>
 Friend Module _Mod_AlbumKeuze
 
-    Friend Class classAlbumKeuze
-        Friend Property AlbumID As Integer
+    ''' <summary>An item of a choice list: the ID of a row and the text shown for it.</summary>
+    Friend Class classKeuze
+        Friend Property ID As Integer
         Friend Property Omschrijving As String = ""
         Public Overrides Function ToString() As String
             Return Omschrijving
@@ -30,11 +31,11 @@ Friend Module _Mod_AlbumKeuze
             For Each drAlbum As DataRow In dtAlbums.Rows
                 Dim strExtra As String = NZ_str(drAlbum("MEDIUMJAAR"), "")
                 If NZ_str(drAlbum("NAME"), "") <> "" Then strExtra &= If(strExtra = "", "", ", ") & NZ_str(drAlbum("NAME"), "")
-                Dim objAlbum As New classAlbumKeuze With {.AlbumID = NZ_int(drAlbum("ALBUM_ID"), 0),
+                Dim objAlbum As New classKeuze With {.ID = NZ_int(drAlbum("ALBUM_ID"), 0),
                                                           .Omschrijving = NZ_str(drAlbum("ARTIEST"), "") & " - " & NZ_str(drAlbum("TITEL"), "") &
                                                                           If(strExtra = "", "", " (" & strExtra & ")")}
                 cbAlbum.Items.Add(objAlbum)
-                If objAlbum.AlbumID = intAlbumID And intAlbumID <> 0 Then cbAlbum.SelectedItem = objAlbum
+                If objAlbum.ID = intAlbumID And intAlbumID <> 0 Then cbAlbum.SelectedItem = objAlbum
             Next
         End If
         cbAlbum.EndUpdate()
@@ -44,9 +45,30 @@ Friend Module _Mod_AlbumKeuze
     ''' The ALBUM_ID of the album chosen in cbAlbum; 0 when none is chosen.
     ''' </summary>
     Friend Function funcSelectedAlbumID(ByVal cbAlbum As ComboBox) As Integer
-        Dim objAlbum As classAlbumKeuze = TryCast(cbAlbum.SelectedItem, classAlbumKeuze)
-        If objAlbum Is Nothing Then Return 0
-        Return objAlbum.AlbumID
+        Return funcSelectedID(cbAlbum)
     End Function
+
+    ''' <summary>
+    ''' The ID of the classKeuze item chosen in cbList; 0 when none is chosen.
+    ''' </summary>
+    Friend Function funcSelectedID(ByVal cbList As ComboBox) As Integer
+        Dim objItem As classKeuze = TryCast(cbList.SelectedItem, classKeuze)
+        If objItem Is Nothing Then Return 0
+        Return objItem.ID
+    End Function
+
+    ''' <summary>
+    ''' Fills cbMediumtype with the medium types of TBL_014 by name and selects intMediumTypeID.
+    ''' </summary>
+    Friend Sub subFillMediumTypeComboBox(ByVal cbMediumtype As ComboBox, ByVal intMediumTypeID As Integer)
+        cbMediumtype.Items.Clear()
+        Dim dtTypes As DataTable = funcDialogSelect("SELECT TBL_014.MEDIUMTYPE_ID, TBL_014.NAME FROM TBL_014 ORDER BY TBL_014.NAME", "_Mod_AlbumKeuze.subFillMediumTypeComboBox")
+        If dtTypes Is Nothing Then Exit Sub
+        For Each drType As DataRow In dtTypes.Rows
+            Dim objType As New classKeuze With {.ID = NZ_int(drType("MEDIUMTYPE_ID"), 0), .Omschrijving = NZ_str(drType("NAME"), "")}
+            cbMediumtype.Items.Add(objType)
+            If objType.ID = intMediumTypeID Then cbMediumtype.SelectedItem = objType
+        Next
+    End Sub
 
 End Module
