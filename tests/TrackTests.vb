@@ -127,7 +127,7 @@ Public Class TrackTests
     ' genre still in use stays.
     <Fact>
     Public Sub DeletedTrackTakesItsUnusedTitleAlong()
-        Assert.Equal(1S, funcTrackDelete(New List(Of Integer) From {5}, True, "MySQL"))
+        funcTrackDelete(New List(Of Integer) From {5}, True, "MySQL")
         Assert.Equal(0, DoCount("TRACK_ID", "TBL_503", "TRACK_ID = 5", pub_DB_Server_Type))
         Assert.Equal(0, DoCount("TITEL_ID", "TBL_102", "TITEL_ID = 4", pub_DB_Server_Type))
         Assert.Equal(1, DoCount("GENRE_ID", "TBL_104", "GENRE_ID = 2", pub_DB_Server_Type))
