@@ -820,7 +820,6 @@ Partial Public Class Frm_204
             End If
         End If
 
-        caicX.ImageCollectionID = intImageCollectionID
         blAlbumInfoModified = False
 
     End Sub
@@ -912,7 +911,7 @@ Partial Public Class Frm_204
     ''' </summary>
     Public Function funcLocalCheckIfExistingAlbumIsModified(intTempAlbumID As Integer) As Boolean
 
-        If blAlbumInfoModified = True Or strOldAlbumRTF <> rtxtAlbumInformatie.Rtf Then Return True
+        If blAlbumInfoModified = True Then Return True
         If lstAlbumCredits.Exists(Function(x) x.DatabaseAction <> enumDatabaseAction.NotModified) Then Return True
 
         Dim dtAlbum As DataTable = funcLocalGetDataTable("SELECT TBL_502.* FROM TBL_502 WHERE TBL_502.ALBUM_ID = @ALBUM_ID",
@@ -966,81 +965,6 @@ Partial Public Class Frm_204
                 pnlDiscogsWanted.Dock = DockStyle.Fill
         End Select
     End Sub
-
-#End Region
-
-#Region "Medium type"
-
-    ''' <summary>
-    ''' Name, kind and number of discs or sides of a medium type of TBL_014; Nothing when the ID is
-    ''' unknown.
-    ''' </summary>
-    Private Function GetMediumtypePropertiesNEW(_MediumTypeID As Integer) As ClassOfMediumType
-        Dim dtMedium As DataTable = funcLocalGetDataTable("SELECT TBL_014.MEDIUMTYPE_ID, TBL_014.NAME, TBL_014.MEDIUM_TYPE, TBL_014.COUNT_OF_DISCS_OR_SIDES FROM TBL_014 WHERE TBL_014.MEDIUMTYPE_ID = @MEDIUMTYPE_ID",
-                                                          New List(Of KeyValuePair(Of String, Object)) From {
-                                                          New KeyValuePair(Of String, Object)("@MEDIUMTYPE_ID", _MediumTypeID)})
-        If dtMedium.Rows.Count = 0 Then Return Nothing
-
-        Dim dr As DataRow = dtMedium.Rows(0)
-        Dim comX As New ClassOfMediumType
-        comX.ID = NZ_int(dr.Item("MEDIUMTYPE_ID"), 0)
-        comX.Name = NZ_str(dr.Item("NAME"), "")
-        Select Case NZ_str(dr.Item("MEDIUM_TYPE"), "")
-            Case "Analoog"
-                comX.Type = enumMediumType.Analoog
-            Case "Digitaal"
-                comX.Type = enumMediumType.Digitaal
-            Case "Harddisk"
-                comX.Type = enumMediumType.Harddisk
-            Case Else
-                comX.Type = enumMediumType.Unknown
-        End Select
-        comX.CountOfDiscsOrSides = Math.Max(NZ_int(dr.Item("COUNT_OF_DISCS_OR_SIDES"), 1), 1)
-        Return comX
-    End Function
-
-    ''' <summary>
-    ''' The highest disc number among the stored tracks of a hard-disk album (at least 1).
-    ''' </summary>
-    Private Function funcGetHarddiskAudioAlbumCountOfDiscs(_AlbumID As Integer) As Integer
-        Dim dtDiscs As DataTable = funcLocalGetDataTable("SELECT MAX(TBL_503.DISC_OR_SIDE) AS MAX_DISC FROM TBL_503 WHERE TBL_503.ALBUM_ID = @ALBUM_ID",
-                                                         New List(Of KeyValuePair(Of String, Object)) From {
-                                                         New KeyValuePair(Of String, Object)("@ALBUM_ID", _AlbumID)})
-        If dtDiscs.Rows.Count = 0 Then Return 1
-        Return Math.Max(NZ_int(dtDiscs.Rows(0).Item("MAX_DISC"), 1), 1)
-    End Function
-
-    ''' <summary>
-    ''' The highest disc or side number in a list of tracks.
-    ''' </summary>
-    Private Function GetAmountOfDiscs(_ListOfTracks As List(Of ClassFileNameImport)) As Short
-        Dim shtMax As Short = 0
-        If IsNothing(_ListOfTracks) Then Return 0
-        For Each clsTrack As ClassFileNameImport In _ListOfTracks
-            If clsTrack.intDiscNumber > shtMax Then shtMax = clsTrack.intDiscNumber
-        Next
-        Return shtMax
-    End Function
-
-    ''' <summary>
-    ''' The number of stored tracks of an album.
-    ''' </summary>
-    Private Function GetCountOfTrackOfAlbum(_AlbumID As Integer, _DB_ServerType As String) As Integer
-        Dim dtCount As DataTable = funcLocalGetDataTable("SELECT COUNT(TBL_503.TRACK_ID) AS AANTAL FROM TBL_503 WHERE TBL_503.ALBUM_ID = @ALBUM_ID",
-                                                         New List(Of KeyValuePair(Of String, Object)) From {
-                                                         New KeyValuePair(Of String, Object)("@ALBUM_ID", _AlbumID)})
-        If dtCount.Rows.Count = 0 Then Return 0
-        Return NZ_int(dtCount.Rows(0).Item("AANTAL"), 0)
-    End Function
-
-    ''' <summary>
-    ''' The number of different moods given to tracks (the items cbTrackMood can hold).
-    ''' </summary>
-    Private Function DoCountMood() As Integer
-        Dim dtMoods As DataTable = funcLocalGetDataTable("SELECT TBL_503.MOOD FROM TBL_503 WHERE TBL_503.MOOD IS NOT NULL AND TBL_503.MOOD <> '' GROUP BY TBL_503.MOOD",
-                                                         New List(Of KeyValuePair(Of String, Object)))
-        Return dtMoods.Rows.Count
-    End Function
 
 #End Region
 
