@@ -167,8 +167,13 @@ Partial Public Class Frm_204
             Me.Left = objClassFormSizeAndPosition.Left
         End If
 
+        ' Reordering empties the tab controls for a moment; the tab handlers expect a selected tab.
+        RemoveHandler TabControlAlbum.SelectedIndexChanged, AddressOf TabControlAlbum_SelectedIndexChanged
+        RemoveHandler TabControlTrack.SelectedIndexChanged, AddressOf TabControlTrack_SelectedIndexChanged
         GetArtiestTabPagesOrder(Me.Name, False, TabControlAlbum)
         GetArtiestTabPagesOrder(Me.Name, False, TabControlTrack)
+        AddHandler TabControlAlbum.SelectedIndexChanged, AddressOf TabControlAlbum_SelectedIndexChanged
+        AddHandler TabControlTrack.SelectedIndexChanged, AddressOf TabControlTrack_SelectedIndexChanged
 
         'Posities van de trackcollectie zoals in de designer
         lc_lblTijdLocation = lblTijd.Location

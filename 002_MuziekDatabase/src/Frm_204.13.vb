@@ -13,12 +13,25 @@ Partial Public Class Frm_204
     ''' </summary>
     Private Sub rbInCollectionTrue_CheckedChanged(sender As Object, e As EventArgs) Handles rbInCollectionTrue.CheckedChanged
         If rbInCollectionTrue.Checked = True Then
-            cbMediumType.Items.Clear()
-            DoFillComboBox(cbMediumType, "SELECT TBL_014.NAME FROM TBL_014 WHERE TBL_014.SYS_MEDIUMTYPE = False ORDER BY TBL_014.NAME", False)
+            subLocalFillMediumTypes()
             cbMediumType.Enabled = True
             txtMediumNummer.Enabled = True
             btnNext.Enabled = Not IsNothing(comMediumtype) AndAlso intMediumNummer <> 0
         End If
+    End Sub
+
+    ''' <summary>
+    ''' The medium types a user can choose (not the system type of hard-disk albums).
+    ''' </summary>
+    Sub subLocalFillMediumTypes()
+        DoFillComboBox(cbMediumType, "SELECT TBL_014.NAME FROM TBL_014 WHERE TBL_014.SYS_MEDIUMTYPE = False ORDER BY TBL_014.NAME", False)
+    End Sub
+
+    ''' <summary>
+    ''' The list is emptied each time the collection question is shown again.
+    ''' </summary>
+    Private Sub cbMediumType_DropDown(sender As Object, e As EventArgs) Handles cbMediumType.DropDown
+        If cbMediumType.Items.Count = 0 Then subLocalFillMediumTypes()
     End Sub
 
     ''' <summary>
