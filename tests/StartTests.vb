@@ -4,7 +4,7 @@ Imports MySql.Data.MySqlClient
 ' The start of the program: what its main window and its trial rest on.
 Public Class StartTests
 
-    Private Const DbHost As String = "127.0.0.1"
+    Private Const DbHost As String = "localhost"
     Private Const DbAdmin As String = "md_app_admin"
     Private Const DbAdminPassword As String = "YOUR_MYSQL_ADMIN_PASSWORD"
 
@@ -14,6 +14,29 @@ Public Class StartTests
         Assert.Equal("Unknown", s.acc_status)
         Assert.Equal(#11/1/2008#, s.app_installation_date)
         Assert.True(s.app_first_run)
+    End Sub
+
+    ' The first start saves its settings (app_first_run); the next start must still find the
+    ' defaults it did not change, such as the sentinel installation date and the trial state.
+    <Fact>
+    Public Sub FirstSaveKeepsTheDefaultsForTheNextStart()
+        Dim s = Global.MuziekDatabase.My.MySettings.Default
+        Try
+            ' A fresh installation: the settings file that this save writes is removed again.
+            s.Save()
+            Dim fiUserConfig As IO.FileInfo = New IO.DirectoryInfo(Environment.GetFolderPath(Environment.SpecialFolder.LocalApplicationData)).GetFiles("user.config", IO.SearchOption.AllDirectories).
+                Where(Function(fi) IO.File.ReadAllText(fi.FullName).Contains("MuziekDatabase.My.MySettings")).OrderByDescending(Function(fi) fi.LastWriteTimeUtc).First()
+            fiUserConfig.Delete()
+            s.Reload()
+            s.app_first_run = False
+            s.Save()
+            s.Reload()
+            Assert.False(s.app_first_run)
+            Assert.Equal(#11/1/2008#, s.app_installation_date)
+            Assert.Equal("Unknown", s.acc_status)
+        Finally
+            s.Reset()
+        End Try
     End Sub
 
     ' The start connects the main window to the MySQL database of the settings; the next start
@@ -48,25 +71,41 @@ Public Class StartTests
             End Sub)
     End Sub
 
-    ' Without an account on the accounts server the trial ends 30 days after installation: the
-    ' start then demands an account (Frm_998) and closes the application when none is requested.
+    ' An account that is requested but not activated keeps the 30-day trial: after it the start
+    ' demands the activation (Frm_998) and closes the application when it is not done.
     <Fact>
-    Public Sub AccountCheckAfterTrialClosesTheApplication()
+    Public Sub RequestedAccountAfterTrialClosesTheApplication()
+        Const strUser As String = "start.test@example.org"
+        Dim strAccountID As String = Guid.NewGuid().ToString()
         RunOnUiThread(
             Sub()
                 Try
+                    Using cn As New MySqlConnection(AdminConnectionString("DB_MD_MGMT"))
+                        cn.Open()
+                        Dim cmd As New MySqlCommand("INSERT INTO TBL_ACCOUNTS (ACCOUNT_ID, USER_NAME, USER_PASSWORD_HASH, REQUEST_PROCESSED, VERIFICATION_KEY_MAILED) VALUES (@ID, @User, '*STARTTEST', TRUE, TRUE)", cn)
+                        cmd.Parameters.AddWithValue("@ID", strAccountID)
+                        cmd.Parameters.AddWithValue("@User", strUser)
+                        cmd.ExecuteNonQuery()
+                    End Using
                     PrepareSettings("", Now.Date.AddDays(-31))
                     Dim s = Global.MuziekDatabase.My.MySettings.Default
                     s.db_server_type = ""
+                    s.acc_username = strUser
+                    s.acc_password_hash = "*STARTTEST"
+                    s.acc_status = "Requested"
+                    s.account_id = strAccountID
                     s.Save()
 
                     Dim frm = StartMainWindow()
                     Assert.True(frm.IsDisposed)
-                    Assert.False(blConnectStatus)
-                    Assert.Equal("Unknown", s.acc_status)
-                    ' Only an answer of the accounts server (not the fallback on a server error) sets this date.
-                    Assert.NotEqual("", s.acc_date_not_valid_timestamp)
+                    Assert.Equal("Requested", s.acc_status)
                 Finally
+                    Using cn As New MySqlConnection(AdminConnectionString("DB_MD_MGMT"))
+                        cn.Open()
+                        Dim cmd As New MySqlCommand("DELETE FROM TBL_ACCOUNTS WHERE ACCOUNT_ID = @ID", cn)
+                        cmd.Parameters.AddWithValue("@ID", strAccountID)
+                        cmd.ExecuteNonQuery()
+                    End Using
                     Global.MuziekDatabase.My.MySettings.Default.Reset()
                 End Try
             End Sub)
@@ -159,7 +198,7 @@ Public Class StartTests
 
         Dim frm As Frm_000 = Global.MuziekDatabase.My.MyProject.Forms.Frm_000
         frm.Show()
-        Dim sw = Stopwatch.StartNew()
+        Dim sw = System.Diagnostics.Stopwatch.StartNew()
         Do While Not frm.IsDisposed AndAlso Not frm.tmrAppUptime.Enabled AndAlso sw.Elapsed.TotalSeconds < 120
             Application.DoEvents()
             Threading.Thread.Sleep(20)
