@@ -298,7 +298,7 @@ Partial Public Class Frm_204
 
     Private Sub tsmiDeleteSelectedAudioFile_Click(sender As System.Object, e As System.EventArgs) Handles tsmiDeleteSelectedAudioFile.Click
         For Each lviSelected As ListViewItem In lstvSelectedAudioFiles.SelectedItems.Cast(Of ListViewItem).ToList
-            Dim intDeleteID As Integer = lstOfTracks.FindIndex(Function(lst) lst.strAudioFilePath = Replace(lviSelected.Tag, strGlobalHDAFolder_Audio, "") AndAlso lst.strAudioFileName = lviSelected.Text)
+            Dim intDeleteID As Integer = lstOfTracks.FindIndex(Function(lst) lst.strAudioFilePath = ReturnUniformPad(System.IO.Path.GetDirectoryName(lviSelected.Tag)) AndAlso lst.strAudioFileName = lviSelected.Text)
             If intDeleteID >= 0 Then lstOfTracks.RemoveAt(intDeleteID)
             lstvSelectedAudioFiles.Items.Remove(lviSelected)
         Next
