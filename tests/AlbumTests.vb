@@ -42,8 +42,7 @@ Public Class AlbumDatabaseFixture
         intGlobalHDA_ArtiestGenreID = 1
         intGlobalHDA_TrackGenreID = 1
         ' The audio engine is started as the program's start does.
-        Un4seen.Bass.Bass.BASS_Init(-1, 44100, Un4seen.Bass.BASSInit.BASS_DEVICE_DEFAULT, IntPtr.Zero)
-        bnphGlobalBassNetPluginHandles = funcBassNetPluginsLoad()
+        subAudioStartUp()
         strHostnameCurrentSystem = "frm204-test"
         strWindowsUser = "frm204"
         Directory.CreateDirectory(Folder)
