@@ -762,7 +762,7 @@ Partial Public Class Frm_204
         txtAlbumJaar.Text = strAlbumJaar
         txtAlbumBestelNummer.Text = NZ_str(dr.Item("BESTELNUMMER"), "")
         txtAlbumLocatie.Text = NZ_str(dr.Item("LOCATIE"), "")
-        If IsDBNull(dr.Item("AANSCHAFPRIJS")) Then txtAlbumAanschafPrijs.Text = "" Else txtAlbumAanschafPrijs.Text = Format(CDec(dr.Item("AANSCHAFPRIJS")), "0.00")
+        txtAlbumAanschafPrijs.Text = funcLocalPriceText(dr.Item("AANSCHAFPRIJS"))
         txtAlbumAanschafDatum.Text = funcLocalDateText(dr.Item("AANSCHAFDATUM_SYS"))
         txtAlbumOntvangstDatum.Text = funcLocalDateText(dr.Item("ONTVANGSTDATUM_SYS"))
         txtAlbumOpnameDatum.Text = funcLocalDateText(dr.Item("OPNAME_DATUM_SYS"))
@@ -858,12 +858,7 @@ Partial Public Class Frm_204
         lstParameters.Add(New KeyValuePair(Of String, Object)("@MEDIUMJAAR", txtAlbumJaar.Text))
         lstParameters.Add(New KeyValuePair(Of String, Object)("@BESTELNUMMER", txtAlbumBestelNummer.Text))
         lstParameters.Add(New KeyValuePair(Of String, Object)("@LOCATIE", txtAlbumLocatie.Text))
-        Dim decPrijs As Decimal
-        If Decimal.TryParse(txtAlbumAanschafPrijs.Text, decPrijs) Then
-            lstParameters.Add(New KeyValuePair(Of String, Object)("@AANSCHAFPRIJS", decPrijs))
-        Else
-            lstParameters.Add(New KeyValuePair(Of String, Object)("@AANSCHAFPRIJS", DBNull.Value))
-        End If
+        lstParameters.Add(New KeyValuePair(Of String, Object)("@AANSCHAFPRIJS", funcLocalPriceOrNull(txtAlbumAanschafPrijs.Text)))
         lstParameters.Add(New KeyValuePair(Of String, Object)("@AANSCHAFDATUM_SYS", funcLocalDateOrNull(txtAlbumAanschafDatum.Text)))
         lstParameters.Add(New KeyValuePair(Of String, Object)("@ONTVANGSTDATUM_SYS", funcLocalDateOrNull(txtAlbumOntvangstDatum.Text)))
         lstParameters.Add(New KeyValuePair(Of String, Object)("@OPNAME_DATUM_SYS", funcLocalDateOrNull(txtAlbumOpnameDatum.Text)))
@@ -946,8 +941,7 @@ Partial Public Class Frm_204
         If NZ_bl(dr.Item("CHECK_1"), False) <> chkAlbum1.Checked Then Return True
         If NZ_bl(dr.Item("CHECK_2"), False) <> chkAlbum2.Checked Then Return True
         If NZ_bl(dr.Item("CHECK_3"), False) <> chkAlbum3.Checked Then Return True
-        Dim strPrijs As String = If(IsDBNull(dr.Item("AANSCHAFPRIJS")), "", Format(CDec(dr.Item("AANSCHAFPRIJS")), "0.00"))
-        If strPrijs <> txtAlbumAanschafPrijs.Text Then Return True
+        If funcLocalPriceText(dr.Item("AANSCHAFPRIJS")) <> ReturnAanschafPrijs(txtAlbumAanschafPrijs.Text) Then Return True
 
         Return False
     End Function
@@ -1028,6 +1022,20 @@ Partial Public Class Frm_204
             Return dtX
         End If
         Return DBNull.Value
+    End Function
+
+    ''' <summary>
+    ''' A price in the notation of the price box ("€ 12,50", see ReturnAanschafPrijs).
+    ''' </summary>
+    Private Function funcLocalPriceText(_Value As Object) As String
+        If IsNothing(_Value) OrElse IsDBNull(_Value) Then Return ""
+        Return ReturnAanschafPrijs(CDec(_Value).ToString("0.00", Globalization.CultureInfo.InvariantCulture))
+    End Function
+
+    Private Function funcLocalPriceOrNull(_Text As String) As Object
+        Dim strPrice As String = ReturnAanschafPrijs(_Text)
+        If strPrice.Length = 0 Then Return DBNull.Value
+        Return Decimal.Parse(strPrice.Replace("€", "").Trim.Replace(",", "."), Globalization.CultureInfo.InvariantCulture)
     End Function
 
     Private Function funcLocalDateText(_Value As Object) As String
