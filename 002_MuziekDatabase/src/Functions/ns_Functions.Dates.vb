@@ -108,14 +108,15 @@ Namespace MuziekDatabase.Functions
         End Function
 
         ''' <summary>
-        ''' A price ("12,5", "12.50", "€ 12,5") to the shown euro notation "€ 12,50". Empty text or
-        ''' text that is not an amount gives "".
+        ''' A price ("12,5", "12.50", "€ 12,5") to an amount with two decimals in the notation of
+        ''' the machine ("12,50" on a Dutch system), the form in which the album screens show a
+        ''' stored price and read it back with Decimal.TryParse. Empty text or text that is not an
+        ''' amount gives "".
         ''' </summary>
         Public Function ReturnAanschafPrijs(ByVal strPrice As String) As String
             Dim decPrice As Decimal
             If Not funcLocalParsePrice(strPrice, decPrice) Then Return ""
-            ' The decimal comma of the Dutch notation, whatever the culture of the machine.
-            Return "€ " & decPrice.ToString("0.00", System.Globalization.CultureInfo.InvariantCulture).Replace(".", ",")
+            Return decPrice.ToString("0.00")
         End Function
 
         ''' <summary>
