@@ -160,17 +160,18 @@ Namespace MuziekDatabase.Functions
         End Function
 
         ''' <summary>
-        ''' True when the text consists of digits only. With blAllowDecimal one decimal separator
-        ''' ("," or ".") is accepted too, as in a price. Empty text is not numeric.
+        ''' True when the text consists of digits only. With blLenient the text may also be empty (an
+        ''' optional number such as a track number) or hold one decimal separator ("," or ".", as
+        ''' in a price); without it empty text is not numeric.
         ''' </summary>
-        Public Function CheckOpNumeriekeInput(ByVal strText As String, ByVal blAllowDecimal As Boolean) As Boolean
-            If String.IsNullOrEmpty(strText) Then Return False
+        Public Function CheckOpNumeriekeInput(ByVal strText As String, ByVal blLenient As Boolean) As Boolean
+            If String.IsNullOrEmpty(strText) Then Return blLenient
             Dim intSeparators As Integer = 0
             Dim intDigits As Integer = 0
             For Each c As Char In strText
                 If Char.IsDigit(c) AndAlso c <= "9"c Then
                     intDigits += 1
-                ElseIf blAllowDecimal AndAlso (c = ","c OrElse c = "."c) Then
+                ElseIf blLenient AndAlso (c = ","c OrElse c = "."c) Then
                     intSeparators += 1
                     If intSeparators > 1 Then Return False
                 Else
