@@ -141,14 +141,6 @@ Public Class ExplorerTests
                     Assert.Equal(CustomListviewItem_A.enumSyncStatus.CHECKED_NO_MATCH, Row(frm, "b_twee.wav").SyncStatus)
                     Assert.Equal(Color.Red, Row(frm, "c_drie.wav").ForeColor)
                     Assert.Equal(CustomListviewItem_A.enumSyncStatus.AUDIO_MISSING, Row(frm, "weg.wav").SyncStatus)
-
-                    ' The filter of matched files shows only the matched file; a second click on
-                    ' it shows every file again and leaves no filter checked.
-                    frm.tsmiShowMatchedFiles.PerformClick()
-                    Assert.Equal(1, frm.lstvwFolderContents.Items.Count)
-                    frm.tsmiShowMatchedFiles.PerformClick()
-                    Assert.Equal(4, frm.lstvwFolderContents.Items.Count)
-                    Assert.False(frm.tsmiShowMatchedFiles.Checked Or frm.tsbtnShowMatchedFiles.Checked Or frm.tsmiShowUnmatchedAndMissingFiles.Checked Or frm.tsbtnShowUnmatchedAndMissingFiles.Checked)
                 Finally
                     frm.Close()
                 End Try
@@ -173,6 +165,14 @@ Public Class ExplorerTests
                     Dim lstNames = frm.lstvwFolderContents.Items.Cast(Of ListViewItem).Select(Function(x) x.Text).OrderBy(Function(x) x).ToList()
                     Assert.Equal({"a_een.wav", "een_live.wav"}, lstNames)
                     Assert.Equal(CustomListviewItem_A.enumSyncStatus.CHECKED_AUDIO_MATCH, Row(frm, "a_een.wav").SyncStatus)
+
+                    ' The filter of matched files shows only the matched file; a second click on
+                    ' it shows both again and leaves no filter checked.
+                    frm.tsmiShowMatchedFiles.PerformClick()
+                    Assert.Equal(1, frm.lstvwFolderContents.Items.Count)
+                    frm.tsmiShowMatchedFiles.PerformClick()
+                    Assert.Equal(2, frm.lstvwFolderContents.Items.Count)
+                    Assert.False(frm.tsmiShowMatchedFiles.Checked Or frm.tsbtnShowMatchedFiles.Checked Or frm.tsmiShowUnmatchedAndMissingFiles.Checked Or frm.tsbtnShowUnmatchedAndMissingFiles.Checked)
 
                     ' The second click clears the search and shows the folder again.
                     frm.btnSearchForFiles.PerformClick()
@@ -290,11 +290,24 @@ Public Class ExplorerTests
         End Using
     End Sub
 
+    ' Mono posts every WindowsFormsSynchronizationContext message (a BackgroundWorker's completion)
+    ' to one control made on the first thread that used it; on a later test thread the explorer's
+    ' workers would never complete. The control is replaced by one of this thread (Mono only).
+    Private Shared Sub PostToThisThread()
+        Dim fiInvokeControl = GetType(WindowsFormsSynchronizationContext).GetField("invoke_control", Reflection.BindingFlags.Static Or Reflection.BindingFlags.NonPublic)
+        If fiInvokeControl IsNot Nothing Then
+            Dim ctlThread As New Control
+            ctlThread.CreateControl()
+            fiInvokeControl.SetValue(Nothing, ctlThread)
+        End If
+    End Sub
+
     Private Shared Sub RunOnUiThread(body As Action)
         Dim exError As Exception = Nothing
         Dim t As New Threading.Thread(
             Sub()
                 Try
+                    PostToThisThread()
                     body()
                 Catch ex As Exception
                     exError = ex
