@@ -74,6 +74,9 @@ Partial Public Class Frm_411
             subUpdateStatusTrip()
             tsslAction.Text = lstvwFolderContents.Items.Count & " bestand(en) gevonden met '" & txtFileSearch.Text & "'."
         Else
+            ' The magnifier comes back first, so emptying the search box reloads nothing twice.
+            btnSearchForFiles.Image = My.Resources.MuziekDatabaseVerkennerSearch_16
+            btnSearchForFiles.Image.Tag = "Magnifier"
             ToolTip1.SetToolTip(btnSearchForFiles, "Bestanden zoeken")
             subLocalHandleAfterSelect(ctnSelectedNode)
         End If
@@ -91,13 +94,12 @@ Partial Public Class Frm_411
 
         If IsNothing(btnSearchForFiles.Image) = False Then
             If CStr(btnSearchForFiles.Image.Tag) <> "Magnifier" Then
+                btnSearchForFiles.Image = My.Resources.MuziekDatabaseVerkennerSearch_16
+                btnSearchForFiles.Image.Tag = "Magnifier"
+                ToolTip1.SetToolTip(btnSearchForFiles, "Bestanden zoeken")
+                ' An emptied search box shows the whole folder again.
                 If txtFileSearch.Text.Length = 0 And IsNothing(ctnSelectedNode) = False Then
-                    ' An emptied search box shows the whole folder again.
                     subLocalHandleAfterSelect(ctnSelectedNode)
-                Else
-                    btnSearchForFiles.Image = My.Resources.MuziekDatabaseVerkennerSearch_16
-                    btnSearchForFiles.Image.Tag = "Magnifier"
-                    ToolTip1.SetToolTip(btnSearchForFiles, "Bestanden zoeken")
                 End If
             End If
         End If
