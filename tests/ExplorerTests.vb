@@ -214,6 +214,80 @@ Public Class ExplorerTests
     End Sub
 
     <Fact>
+    Public Sub SubfoldersOpenInTheTreeAndFromThePathBox()
+        Dim strFolder As String = MakeSourceFolder()
+        Dim strDeep As String = Path.Combine(strFolder, "live", "diep")
+        Directory.CreateDirectory(strDeep)
+        WriteWave(Path.Combine(strDeep, "diep.wav"), 0.3)
+        RunOnUiThread(
+            Sub()
+                Dim frm = OpenExplorerOn(strFolder)
+                Try
+                    Dim ctnBronmap As TreeNode = frm.trvwFolders.SelectedNode
+                    ctnBronmap.Expand()
+                    Assert.Equal({"live"}, ctnBronmap.Nodes.Cast(Of TreeNode).Select(Function(x) x.Text).ToArray())
+
+                    ' A typed folder two levels down is loaded, selected and listed.
+                    frm.txtFullPath.Text = strDeep
+                    GetType(Frm_411).GetMethod("txtFullPath_KeyUp", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(frm, {frm.txtFullPath, New KeyEventArgs(Keys.Enter)})
+                    WaitUntilIdle(frm)
+                    Assert.Equal(strDeep, frm.trvwFolders.SelectedNode.Name)
+                    Assert.NotNull(Row(frm, "diep.wav"))
+                Finally
+                    frm.Close()
+                End Try
+            End Sub)
+        Directory.Delete(strFolder, True)
+    End Sub
+
+    <Fact>
+    Public Sub CutFileIsMovedAndCopiedFileIsCopiedToAnotherFolder()
+        Dim strFolder As String = MakeSourceFolder()
+        Dim strLive As String = Path.Combine(strFolder, "live")
+        Directory.CreateDirectory(strLive)
+        WriteWave(Path.Combine(strLive, "een_live.wav"), 0.3)
+        RunOnUiThread(
+            Sub()
+                Dim frm = OpenExplorerOn(strFolder)
+                Try
+                    Dim ctnBronmap As TreeNode = frm.trvwFolders.SelectedNode
+                    ctnBronmap.Expand()
+
+                    ' Cut in the source folder, paste in "live" with one of its files selected.
+                    frm.lstvwFolderContents.SelectedItems.Clear()
+                    Row(frm, "b_twee.wav").Selected = True
+                    frm.tsmiFileCut.PerformClick()
+                    frm.trvwFolders.SelectedNode = ctnBronmap.Nodes(0)
+                    WaitUntilIdle(frm)
+                    Row(frm, "een_live.wav").Selected = True
+                    frm.tsbtnPaste.PerformClick()
+                    WaitUntilIdle(frm)
+                    Assert.True(File.Exists(Path.Combine(strLive, "b_twee.wav")))
+                    Assert.False(File.Exists(Path.Combine(strFolder, "b_twee.wav")))
+                    Assert.NotNull(Row(frm, "b_twee.wav"))
+                    Assert.False(frm.tsbtnPaste.Enabled)
+
+                    ' Copy in "live", paste in the source folder.
+                    frm.lstvwFolderContents.SelectedItems.Clear()
+                    Row(frm, "een_live.wav").Selected = True
+                    frm.tsmiFileCopy.PerformClick()
+                    frm.trvwFolders.SelectedNode = ctnBronmap
+                    WaitUntilIdle(frm)
+                    frm.lstvwFolderContents.SelectedItems.Clear()
+                    Row(frm, "a_een.wav").Selected = True
+                    frm.tsbtnPaste.PerformClick()
+                    WaitUntilIdle(frm)
+                    Assert.True(File.Exists(Path.Combine(strFolder, "een_live.wav")))
+                    Assert.True(File.Exists(Path.Combine(strLive, "een_live.wav")))
+                    Assert.NotNull(Row(frm, "een_live.wav"))
+                Finally
+                    frm.Close()
+                End Try
+            End Sub)
+        Directory.Delete(strFolder, True)
+    End Sub
+
+    <Fact>
     Public Sub PlaylistOfTwoTracksIsPlayedToItsEnd()
         Dim strFolder As String = Path.Combine(Path.GetTempPath(), "explorer_p_" & Guid.NewGuid.ToString("N").Substring(0, 8))
         Directory.CreateDirectory(strFolder)
