@@ -141,14 +141,6 @@ Public Class ExplorerTests
                     Assert.Equal(CustomListviewItem_A.enumSyncStatus.CHECKED_NO_MATCH, Row(frm, "b_twee.wav").SyncStatus)
                     Assert.Equal(Color.Red, Row(frm, "c_drie.wav").ForeColor)
                     Assert.Equal(CustomListviewItem_A.enumSyncStatus.AUDIO_MISSING, Row(frm, "weg.wav").SyncStatus)
-
-                    ' The filter of matched files shows only the matched file; a second click on
-                    ' it shows every file again and leaves no filter checked.
-                    frm.tsmiShowMatchedFiles.PerformClick()
-                    Assert.Equal(1, frm.lstvwFolderContents.Items.Count)
-                    frm.tsmiShowMatchedFiles.PerformClick()
-                    Assert.Equal(4, frm.lstvwFolderContents.Items.Count)
-                    Assert.False(frm.tsmiShowMatchedFiles.Checked Or frm.tsbtnShowMatchedFiles.Checked Or frm.tsmiShowUnmatchedAndMissingFiles.Checked Or frm.tsbtnShowUnmatchedAndMissingFiles.Checked)
                 Finally
                     frm.Close()
                 End Try
@@ -173,6 +165,14 @@ Public Class ExplorerTests
                     Dim lstNames = frm.lstvwFolderContents.Items.Cast(Of ListViewItem).Select(Function(x) x.Text).OrderBy(Function(x) x).ToList()
                     Assert.Equal({"a_een.wav", "een_live.wav"}, lstNames)
                     Assert.Equal(CustomListviewItem_A.enumSyncStatus.CHECKED_AUDIO_MATCH, Row(frm, "a_een.wav").SyncStatus)
+
+                    ' The filter of matched files shows only the matched file; a second click on
+                    ' it shows both again and leaves no filter checked.
+                    frm.tsmiShowMatchedFiles.PerformClick()
+                    Assert.Equal(1, frm.lstvwFolderContents.Items.Count)
+                    frm.tsmiShowMatchedFiles.PerformClick()
+                    Assert.Equal(2, frm.lstvwFolderContents.Items.Count)
+                    Assert.False(frm.tsmiShowMatchedFiles.Checked Or frm.tsbtnShowMatchedFiles.Checked Or frm.tsmiShowUnmatchedAndMissingFiles.Checked Or frm.tsbtnShowUnmatchedAndMissingFiles.Checked)
 
                     ' The second click clears the search and shows the folder again.
                     frm.btnSearchForFiles.PerformClick()
@@ -206,6 +206,80 @@ Public Class ExplorerTests
                     frm.tsmiFolderNew.PerformClick()
                     Assert.True(Directory.Exists(Path.Combine(strFolder, "Nieuwe map (1)")))
                     Assert.NotNull(Row(frm, "Nieuwe map (1)"))
+                Finally
+                    frm.Close()
+                End Try
+            End Sub)
+        Directory.Delete(strFolder, True)
+    End Sub
+
+    <Fact>
+    Public Sub SubfoldersOpenInTheTreeAndFromThePathBox()
+        Dim strFolder As String = MakeSourceFolder()
+        Dim strDeep As String = Path.Combine(strFolder, "live", "diep")
+        Directory.CreateDirectory(strDeep)
+        WriteWave(Path.Combine(strDeep, "diep.wav"), 0.3)
+        RunOnUiThread(
+            Sub()
+                Dim frm = OpenExplorerOn(strFolder)
+                Try
+                    Dim ctnBronmap As TreeNode = frm.trvwFolders.SelectedNode
+                    ctnBronmap.Expand()
+                    Assert.Equal({"live"}, ctnBronmap.Nodes.Cast(Of TreeNode).Select(Function(x) x.Text).ToArray())
+
+                    ' A typed folder two levels down is loaded, selected and listed.
+                    frm.txtFullPath.Text = strDeep
+                    GetType(Frm_411).GetMethod("txtFullPath_KeyUp", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(frm, {frm.txtFullPath, New KeyEventArgs(Keys.Enter)})
+                    WaitUntilIdle(frm)
+                    Assert.Equal(strDeep, frm.trvwFolders.SelectedNode.Name)
+                    Assert.NotNull(Row(frm, "diep.wav"))
+                Finally
+                    frm.Close()
+                End Try
+            End Sub)
+        Directory.Delete(strFolder, True)
+    End Sub
+
+    <Fact>
+    Public Sub CutFileIsMovedAndCopiedFileIsCopiedToAnotherFolder()
+        Dim strFolder As String = MakeSourceFolder()
+        Dim strLive As String = Path.Combine(strFolder, "live")
+        Directory.CreateDirectory(strLive)
+        WriteWave(Path.Combine(strLive, "een_live.wav"), 0.3)
+        RunOnUiThread(
+            Sub()
+                Dim frm = OpenExplorerOn(strFolder)
+                Try
+                    Dim ctnBronmap As TreeNode = frm.trvwFolders.SelectedNode
+                    ctnBronmap.Expand()
+
+                    ' Cut in the source folder, paste in "live" with one of its files selected.
+                    frm.lstvwFolderContents.SelectedItems.Clear()
+                    Row(frm, "b_twee.wav").Selected = True
+                    frm.tsmiFileCut.PerformClick()
+                    frm.trvwFolders.SelectedNode = ctnBronmap.Nodes(0)
+                    WaitUntilIdle(frm)
+                    Row(frm, "een_live.wav").Selected = True
+                    frm.tsbtnPaste.PerformClick()
+                    WaitUntilIdle(frm)
+                    Assert.True(File.Exists(Path.Combine(strLive, "b_twee.wav")))
+                    Assert.False(File.Exists(Path.Combine(strFolder, "b_twee.wav")))
+                    Assert.NotNull(Row(frm, "b_twee.wav"))
+                    Assert.False(frm.tsbtnPaste.Enabled)
+
+                    ' Copy in "live", paste in the source folder.
+                    frm.lstvwFolderContents.SelectedItems.Clear()
+                    Row(frm, "een_live.wav").Selected = True
+                    frm.tsmiFileCopy.PerformClick()
+                    frm.trvwFolders.SelectedNode = ctnBronmap
+                    WaitUntilIdle(frm)
+                    frm.lstvwFolderContents.SelectedItems.Clear()
+                    Row(frm, "a_een.wav").Selected = True
+                    frm.tsbtnPaste.PerformClick()
+                    WaitUntilIdle(frm)
+                    Assert.True(File.Exists(Path.Combine(strFolder, "een_live.wav")))
+                    Assert.True(File.Exists(Path.Combine(strLive, "een_live.wav")))
+                    Assert.NotNull(Row(frm, "een_live.wav"))
                 Finally
                     frm.Close()
                 End Try
@@ -290,11 +364,24 @@ Public Class ExplorerTests
         End Using
     End Sub
 
+    ' Mono posts every WindowsFormsSynchronizationContext message (a BackgroundWorker's completion)
+    ' to one control made on the first thread that used it; on a later test thread the explorer's
+    ' workers would never complete. The control is replaced by one of this thread (Mono only).
+    Private Shared Sub PostToThisThread()
+        Dim fiInvokeControl = GetType(WindowsFormsSynchronizationContext).GetField("invoke_control", Reflection.BindingFlags.Static Or Reflection.BindingFlags.NonPublic)
+        If fiInvokeControl IsNot Nothing Then
+            Dim ctlThread As New Control
+            ctlThread.CreateControl()
+            fiInvokeControl.SetValue(Nothing, ctlThread)
+        End If
+    End Sub
+
     Private Shared Sub RunOnUiThread(body As Action)
         Dim exError As Exception = Nothing
         Dim t As New Threading.Thread(
             Sub()
                 Try
+                    PostToThisThread()
                     body()
                 Catch ex As Exception
                     exError = ex
