@@ -319,7 +319,7 @@ Partial Public Class Frm_402
 
     Private Shared Function EscapeMySqlText(ByVal value As String) As String
         If value Is Nothing Then Return Nothing
-        Return MySqlHelper.EscapeString(value)
+        Return Replace(value, """", """""")
     End Function
 #End Region
 
