@@ -138,6 +138,21 @@ Partial Public Class Frm_402
         tsmiArtiestVerifiëren.Enabled = (_item.ArtiestID > 0 And Not _item.ArtiestVerified)
     End Sub
 
+    ''' <summary>Marks the new artist of the selected result as checked, on every row of that artist.</summary>
+    Private Sub tsmiDezeArtiestVerifieren_Click(sender As Object, e As EventArgs) Handles tsmiDezeArtiestVerifieren.Click
+        If lstvwResults.SelectedItems.Count = 0 Then Exit Sub
+        Dim _intArtiestID As Integer = CType(lstvwResults.SelectedItems(0), cstmListviewItemResult).ArtiestID
+        If funcArtistSetStatusToGecontroleerd(_intArtiestID, pub_DB_Server_Type) = 0 Then
+            For Each _item As cstmListviewItemResult In lstvwResults.Items
+                If _item.ArtiestID = _intArtiestID And _item.TrackID > 0 Then
+                    _item.ArtiestVerified = True
+                    _item.ImageKey = "ArtiestGecontroleerd"
+                    _item.SubItems(1).Text = "Track is toegevoegd."
+                End If
+            Next
+        End If
+    End Sub
+
     Private Sub tsmiTrackRaadplegenWijzigen_Click(sender As Object, e As EventArgs) Handles tsmiTrackRaadplegenWijzigen.Click
         If lstvwResults.SelectedItems.Count = 0 Then Exit Sub
         Dim _intTrackID As Integer = CType(lstvwResults.SelectedItems(0), cstmListviewItemResult).TrackID
