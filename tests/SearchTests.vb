@@ -34,6 +34,7 @@ Public Class SearchTests
     Public Sub ArtistSearchFindsTheTwoArtistsWithThePartOfTheirName()
         RunOnUiThread(
             Sub()
+                blGlobalUseGoogleLikeSearch = False
                 CreateArtist("Zoekmans Een")
                 CreateArtist("De Zoekmansband")
                 CreateArtist("Anders Genoemd")
