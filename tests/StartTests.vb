@@ -43,7 +43,7 @@ Public Class StartTests
     ' reopens the same database.
     <Fact>
     Public Sub StartConnectsToNewMySQLDatabaseAndSecondStartReopensIt()
-        Const strDb As String = "start_t_connect"
+        Dim strDb As String = "start_t_connect_" & UniqueSuffix()
         RunOnUiThread(
             Sub()
                 Try
@@ -114,7 +114,7 @@ Public Class StartTests
     ' A database of version 44 is upgraded to 45 by Frm_011 when the start opens it.
     <Fact>
     Public Sub StartUpgradesOlderDatabaseTo45()
-        Const strDb As String = "start_t_upgrade"
+        Dim strDb As String = "start_t_upgrade_" & UniqueSuffix()
         RunOnUiThread(
             Sub()
                 Try
@@ -146,6 +146,11 @@ Public Class StartTests
     End Sub
 
 #Region "Helpers"
+    ' Runs of the tests on one server do not share databases.
+    Private Shared Function UniqueSuffix() As String
+        Return Guid.NewGuid().ToString("N").Substring(0, 8)
+    End Function
+
     Private Shared Function AdminConnectionString(strDb As String) As String
         Return "Server=" & DbHost & ";Port=3306;Database=" & strDb & ";Uid=" & DbAdmin & ";Pwd=" & DbAdminPassword & ";Pooling=false;"
     End Function
@@ -191,6 +196,8 @@ Public Class StartTests
         AddHandler tmrCloser.Tick,
             Sub()
                 For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+                    ' The upgrade dialog is closed only once its upgrade has begun (Frm_011_Shown).
+                    If TypeOf f Is Frm_011 AndAlso CType(f, Frm_011).lstStatus.Items.Count = 0 Then Continue For
                     If f.Modal Then f.Close()
                 Next
             End Sub
