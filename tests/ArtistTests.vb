@@ -73,6 +73,30 @@ Public Class ArtistTests
     End Sub
 
     <Fact>
+    Public Sub WizardFillsTheArtistFromDiscogs()
+        Using fxDiscogs As New SettingsTestFixture
+            Environment.SetEnvironmentVariable("MUZIEKDATABASE_DISCOGS_API_URL", fxDiscogs.BaseUrl)
+            strGlobalFolderArtistFoto = IO.Directory.CreateDirectory(IO.Path.Combine(IO.Path.GetTempPath(), db.Name)).FullName & IO.Path.DirectorySeparatorChar
+            RunOnUiThread(
+                Sub()
+                    Dim frm As New Frm_325 With {.interface_FormMode = enumFormMode.Add}
+                    ShowAndWait(frm)
+                    frm.rbDiscogsDataGetExternalData.Checked = True
+                    ClickButton(frm, frm.btnOK)                          'Stap 2: zoeken bij Discogs
+                    frm.txtDiscogsSearch.Text = "Anna"
+                    ClickButton(frm, frm.btnDiscogsSearch)
+                    frm.lstvwDiscogsArtists.Items(0).Selected = True
+                    ClickButton(frm, frm.btnOK)
+                    Assert.True(frm.pnlStep3.Visible)
+                    Assert.Equal("Anna Jansen|Anna Maria Jansen|Zangeres, lid van De Kleine Band.", frm.txtArtiest.Text & "|" & frm.txtEigenNaam.Text & "|" & frm.rtxtArtiestInformatie.Text)
+                    Assert.NotNull(frm.pbxFoto.Image)
+                    frm.Close()
+                End Sub)
+            IO.Directory.Delete(strGlobalFolderArtistFoto, True)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub WizardAddsAnAliasToAnExistingArtist()
         RunOnUiThread(
             Sub()

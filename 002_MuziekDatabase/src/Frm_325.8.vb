@@ -34,6 +34,61 @@ Partial Public Class Frm_325
         txtArtiest.Focus()
     End Sub
 
+    Private Sub btnDiscogsSearch_Click(sender As Object, e As EventArgs) Handles btnDiscogsSearch.Click
+        lstvwDiscogsArtists.Items.Clear()
+        blDiscogsDataFetched = False
+        intDiscogsDataCurrentDiscogsPage = 1
+        intDiscogsDataCountOfDiscogsItemsSoFar = 0
+        subLocalDiscogsDataGetArtists()
+    End Sub
+
+    Private Sub btnDiscogsMore_Click(sender As Object, e As EventArgs) Handles btnDiscogsMore.Click
+        intDiscogsDataCurrentDiscogsPage += 1
+        subLocalDiscogsDataGetArtists()
+    End Sub
+
+    ''' <summary>
+    ''' Adds the current page of Discogs artists found for the typed name; "more" stays enabled
+    ''' while pages are left.
+    ''' </summary>
+    Private Sub subLocalDiscogsDataGetArtists()
+        If Not CheckInternetConnection() Then
+            ErrorHandling(30271, strFormTitle, Me)
+            Exit Sub
+        End If
+        Me.Cursor = Cursors.WaitCursor
+        Dim objArtists As classDiscogsListOfArtists = _Mod_Discogs.funcDiscogsGetArtists(txtDiscogsSearch.Text.Trim, intDiscogsDataCurrentDiscogsPage)
+        For Each objItem As classDiscogsListOfArtistsItem In objArtists.ListOfItems
+            lstvwDiscogsArtists.Items.Add(New ListViewItem(objItem.title) With {.Tag = objItem.id})
+        Next
+        intDiscogsDataCountOfDiscogsPages = objArtists.PaginationInfo.pages
+        intDiscogsDataCountOfDiscogsItemsSoFar += objArtists.ListOfItems.Count
+        lblStep2.Text = intDiscogsDataCountOfDiscogsItemsSoFar & " van " & objArtists.PaginationInfo.items & " artiesten bij Discogs. Kies de artiest en klik op Volgende."
+        btnDiscogsMore.Enabled = intDiscogsDataCurrentDiscogsPage < intDiscogsDataCountOfDiscogsPages
+        Me.Cursor = Cursors.Arrow
+    End Sub
+
+    ''' <summary>
+    ''' The chosen Discogs artist fills name, real name, biography and photo(s) of step 3.
+    ''' </summary>
+    Private Sub lstvwDiscogsArtists_SelectedIndexChanged(sender As Object, e As EventArgs) Handles lstvwDiscogsArtists.SelectedIndexChanged
+        If lstvwDiscogsArtists.SelectedItems.Count = 0 OrElse (blDiscogsDataFetched And lstvwDiscogsArtists.SelectedIndices(0) = intDiscogsDataSelectedListviewItemIndex) Then Exit Sub
+        intDiscogsDataSelectedListviewItemIndex = lstvwDiscogsArtists.SelectedIndices(0)
+        Me.Cursor = Cursors.WaitCursor
+        Dim objArtist As classDiscogsArtistDetails = _Mod_Discogs.funcDiscogsGetArtistDetails(CInt(lstvwDiscogsArtists.SelectedItems(0).Tag))
+        Me.Cursor = Cursors.Arrow
+        If IsNothing(objArtist) Then
+            CustomMessagebox(strFormTitle, Me, "De gegevens van de artiest konden niet bij Discogs worden opgehaald.", enumButtonType.TypeOK, enumIconType.TypeError)
+            Exit Sub
+        End If
+        txtArtiest.Text = objArtist.name
+        txtEigenNaam.Text = NZ_str(objArtist.realname, "")
+        rtxtArtiestInformatie.Text = NZ_str(objArtist.profile, "")
+        lstImage = If(objArtist.images, New List(Of JSONDiscogsImages)).Select(Function(x) x.uri).ToList()
+        subLocalDiscogsDataProcessListOfImages(lstImage, btnArtiestFotoSelecteren, btnArtiestFotoToevoegen, btnArtiestFotoVerwijderen, strGlobalFolderArtistFoto, pbxFoto, strFotoPad, lblMultipleArtistPictures, strFormTitle, Me)
+        blDiscogsDataFetched = True
+    End Sub
+
 #End Region
 
 #Region "Delete artist"

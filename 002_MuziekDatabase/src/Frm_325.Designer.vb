@@ -42,6 +42,11 @@ Partial Class Frm_325
     Friend WithEvents lblAliasArtiest As System.Windows.Forms.Label
     Friend WithEvents lblAlias As System.Windows.Forms.Label
     Friend WithEvents lblStep2 As System.Windows.Forms.Label
+    Friend WithEvents txtDiscogsSearch As System.Windows.Forms.TextBox
+    Friend WithEvents btnDiscogsSearch As System.Windows.Forms.Button
+    Friend WithEvents lstvwDiscogsArtists As System.Windows.Forms.ListView
+    Friend WithEvents clmnDiscogsArtist As System.Windows.Forms.ColumnHeader
+    Friend WithEvents btnDiscogsMore As System.Windows.Forms.Button
     Friend WithEvents lblArtiest As System.Windows.Forms.Label
     Friend WithEvents lblAliassen As System.Windows.Forms.Label
     Friend WithEvents lblRollen As System.Windows.Forms.Label
@@ -115,6 +120,11 @@ Partial Class Frm_325
         Me.PnlStep2 = New System.Windows.Forms.Panel()
         Me.lblStep2 = New System.Windows.Forms.Label()
         Me.btnDiscogsDataProvideDataManually = New System.Windows.Forms.Button()
+        Me.txtDiscogsSearch = New System.Windows.Forms.TextBox()
+        Me.btnDiscogsSearch = New System.Windows.Forms.Button()
+        Me.lstvwDiscogsArtists = New System.Windows.Forms.ListView()
+        Me.clmnDiscogsArtist = New System.Windows.Forms.ColumnHeader()
+        Me.btnDiscogsMore = New System.Windows.Forms.Button()
         Me.pnlStep3 = New System.Windows.Forms.Panel()
         Me.lblArtiest = New System.Windows.Forms.Label()
         Me.txtArtiest = New System.Windows.Forms.TextBox()
@@ -458,6 +468,10 @@ Partial Class Frm_325
             Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.PnlStep2.Controls.Add(Me.lblStep2)
         Me.PnlStep2.Controls.Add(Me.btnDiscogsDataProvideDataManually)
+        Me.PnlStep2.Controls.Add(Me.txtDiscogsSearch)
+        Me.PnlStep2.Controls.Add(Me.btnDiscogsSearch)
+        Me.PnlStep2.Controls.Add(Me.lstvwDiscogsArtists)
+        Me.PnlStep2.Controls.Add(Me.btnDiscogsMore)
         Me.PnlStep2.Location = New System.Drawing.Point(0, 0)
         Me.PnlStep2.Name = "PnlStep2"
         Me.PnlStep2.Size = New System.Drawing.Size(584, 515)
@@ -480,6 +494,54 @@ Partial Class Frm_325
         Me.btnDiscogsDataProvideDataManually.TabIndex = 1
         Me.btnDiscogsDataProvideDataManually.Text = "Gegevens zelf invoeren"
         Me.btnDiscogsDataProvideDataManually.UseVisualStyleBackColor = True
+        '
+        'txtDiscogsSearch
+        '
+        Me.txtDiscogsSearch.Location = New System.Drawing.Point(12, 96)
+        Me.txtDiscogsSearch.Name = "txtDiscogsSearch"
+        Me.txtDiscogsSearch.Size = New System.Drawing.Size(300, 20)
+        Me.txtDiscogsSearch.TabIndex = 2
+        '
+        'btnDiscogsSearch
+        '
+        Me.btnDiscogsSearch.Location = New System.Drawing.Point(318, 95)
+        Me.btnDiscogsSearch.Name = "btnDiscogsSearch"
+        Me.btnDiscogsSearch.Size = New System.Drawing.Size(90, 23)
+        Me.btnDiscogsSearch.TabIndex = 3
+        Me.btnDiscogsSearch.Text = "Zoeken"
+        Me.btnDiscogsSearch.UseVisualStyleBackColor = True
+        '
+        'lstvwDiscogsArtists
+        '
+        Me.lstvwDiscogsArtists.Anchor = CType((((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
+            Or System.Windows.Forms.AnchorStyles.Left) _
+            Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.lstvwDiscogsArtists.Columns.AddRange(New System.Windows.Forms.ColumnHeader() {Me.clmnDiscogsArtist})
+        Me.lstvwDiscogsArtists.FullRowSelect = True
+        Me.lstvwDiscogsArtists.HideSelection = False
+        Me.lstvwDiscogsArtists.Location = New System.Drawing.Point(12, 126)
+        Me.lstvwDiscogsArtists.MultiSelect = False
+        Me.lstvwDiscogsArtists.Name = "lstvwDiscogsArtists"
+        Me.lstvwDiscogsArtists.Size = New System.Drawing.Size(560, 344)
+        Me.lstvwDiscogsArtists.TabIndex = 4
+        Me.lstvwDiscogsArtists.UseCompatibleStateImageBehavior = False
+        Me.lstvwDiscogsArtists.View = System.Windows.Forms.View.Details
+        '
+        'clmnDiscogsArtist
+        '
+        Me.clmnDiscogsArtist.Text = "Artiest bij Discogs"
+        Me.clmnDiscogsArtist.Width = 530
+        '
+        'btnDiscogsMore
+        '
+        Me.btnDiscogsMore.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Left), System.Windows.Forms.AnchorStyles)
+        Me.btnDiscogsMore.Enabled = False
+        Me.btnDiscogsMore.Location = New System.Drawing.Point(12, 478)
+        Me.btnDiscogsMore.Name = "btnDiscogsMore"
+        Me.btnDiscogsMore.Size = New System.Drawing.Size(150, 23)
+        Me.btnDiscogsMore.TabIndex = 5
+        Me.btnDiscogsMore.Text = "Meer resultaten"
+        Me.btnDiscogsMore.UseVisualStyleBackColor = True
         '
         'pnlStep3
         '
