@@ -65,7 +65,7 @@ Partial Public Class Frm_243
     Private Sub Frm_243_Load(sender As Object, e As EventArgs) Handles Me.Load
 
         lstAlbumCredits = New List(Of ClassTrackCredit)
-        lstDiscogsCollectionFolders = New List(Of class_DiscogsCollectionFolders)
+        lstDiscogsCollectionFolders = If(blGlobalDiscogsAuthorizedForAccount, funcDiscogsGetCollectionFolders(strGlobalDiscogsUserName, strConsumerSecret, strDiscogsUserToken, strDiscogsUserTokenSecret), New List(Of class_DiscogsCollectionFolders))
         caicX = New class_AlbumImageCollection
         strCurrentHDALocation = ""
         If IsNothing(frmCallingForm) Then frmCallingForm = Me
