@@ -61,6 +61,8 @@ Public Class ExplorerTests
         db = fixture
         Assert.True(db.Created)
         db.OpenAsCurrent()
+        ' The settings, as the start loads them (the external audio editor among them).
+        Global.MuziekDatabase.MuziekDatabase.Functions.ns_Functions.ParameterCheckAndConvert()
         blCommandLineArgumentSkipAppLogging = True
         _Mod_AudioStart.subAudioStartUp()
     End Sub
