@@ -128,26 +128,29 @@ Public Class ExplorerTests
     <Fact>
     Public Sub FolderListsItsAudioFilesWithTheirMatchStates()
         Dim strFolder As String = MakeSourceFolder()
-        RunOnUiThread(
-            Sub()
-                Dim frm = OpenExplorerOn(strFolder)
-                Try
-                    Assert.Equal(4, frm.lstvwFolderContents.Items.Count)
-
-                    Dim lviMatched = Row(frm, "a_een.wav")
-                    Assert.Equal(CustomListviewItem_A.enumSyncStatus.CHECKED_AUDIO_MATCH, lviMatched.SyncStatus)
-                    Assert.Equal(7, lviMatched.TrackID)
-                    Assert.Equal(3, lviMatched.ArtiestID)
-                    Assert.Equal(Color.Green, lviMatched.ForeColor)
-
-                    Assert.Equal(CustomListviewItem_A.enumSyncStatus.CHECKED_NO_MATCH, Row(frm, "b_twee.wav").SyncStatus)
-                    Assert.Equal(Color.Red, Row(frm, "c_drie.wav").ForeColor)
-                    Assert.Equal(CustomListviewItem_A.enumSyncStatus.AUDIO_MISSING, Row(frm, "weg.wav").SyncStatus)
-                Finally
-                    frm.Close()
-                End Try
-            End Sub)
-        Directory.Delete(strFolder, True)
+        Try
+            RunOnUiThread(
+                Sub()
+                    Dim frm = OpenExplorerOn(strFolder)
+                    Try
+                        Assert.Equal(4, frm.lstvwFolderContents.Items.Count)
+    
+                        Dim lviMatched = Row(frm, "a_een.wav")
+                        Assert.Equal(CustomListviewItem_A.enumSyncStatus.CHECKED_AUDIO_MATCH, lviMatched.SyncStatus)
+                        Assert.Equal(7, lviMatched.TrackID)
+                        Assert.Equal(3, lviMatched.ArtiestID)
+                        Assert.Equal(Color.Green, lviMatched.ForeColor)
+    
+                        Assert.Equal(CustomListviewItem_A.enumSyncStatus.CHECKED_NO_MATCH, Row(frm, "b_twee.wav").SyncStatus)
+                        Assert.Equal(Color.Red, Row(frm, "c_drie.wav").ForeColor)
+                        Assert.Equal(CustomListviewItem_A.enumSyncStatus.AUDIO_MISSING, Row(frm, "weg.wav").SyncStatus)
+                    Finally
+                        frm.Close()
+                    End Try
+                End Sub)
+        Finally
+            Directory.Delete(strFolder, True)
+        End Try
     End Sub
 
     <Fact>
@@ -155,64 +158,70 @@ Public Class ExplorerTests
         Dim strFolder As String = MakeSourceFolder()
         Directory.CreateDirectory(Path.Combine(strFolder, "live"))
         WriteWave(Path.Combine(strFolder, "live", "een_live.wav"), 0.3)
-        RunOnUiThread(
-            Sub()
-                Dim frm = OpenExplorerOn(strFolder)
-                Try
-                    frm.txtFileSearch.Text = "EEN"
-                    Assert.True(frm.btnSearchForFiles.Enabled)
-                    frm.btnSearchForFiles.PerformClick()
-                    WaitUntilIdle(frm)
-
-                    Dim lstNames = frm.lstvwFolderContents.Items.Cast(Of ListViewItem).Select(Function(x) x.Text).OrderBy(Function(x) x).ToList()
-                    Assert.Equal({"a_een.wav", "een_live.wav"}, lstNames)
-                    Assert.Equal(CustomListviewItem_A.enumSyncStatus.CHECKED_AUDIO_MATCH, Row(frm, "a_een.wav").SyncStatus)
-
-                    ' The filter of matched files shows only the matched file; a second click on
-                    ' it shows both again and leaves no filter checked.
-                    frm.tsmiShowMatchedFiles.PerformClick()
-                    Assert.Equal(1, frm.lstvwFolderContents.Items.Count)
-                    frm.tsmiShowMatchedFiles.PerformClick()
-                    Assert.Equal(2, frm.lstvwFolderContents.Items.Count)
-                    Assert.False(frm.tsmiShowMatchedFiles.Checked Or frm.tsbtnShowMatchedFiles.Checked Or frm.tsmiShowUnmatchedAndMissingFiles.Checked Or frm.tsbtnShowUnmatchedAndMissingFiles.Checked)
-
-                    ' The second click clears the search and shows the folder again.
-                    frm.btnSearchForFiles.PerformClick()
-                    WaitUntilIdle(frm)
-                    Assert.Equal("", frm.txtFileSearch.Text)
-                    Assert.Equal(5, frm.lstvwFolderContents.Items.Count)
-                Finally
-                    frm.Close()
-                End Try
-            End Sub)
-        Directory.Delete(strFolder, True)
+        Try
+            RunOnUiThread(
+                Sub()
+                    Dim frm = OpenExplorerOn(strFolder)
+                    Try
+                        frm.txtFileSearch.Text = "EEN"
+                        Assert.True(frm.btnSearchForFiles.Enabled)
+                        frm.btnSearchForFiles.PerformClick()
+                        WaitUntilIdle(frm)
+    
+                        Dim lstNames = frm.lstvwFolderContents.Items.Cast(Of ListViewItem).Select(Function(x) x.Text).OrderBy(Function(x) x).ToList()
+                        Assert.Equal({"a_een.wav", "een_live.wav"}, lstNames)
+                        Assert.Equal(CustomListviewItem_A.enumSyncStatus.CHECKED_AUDIO_MATCH, Row(frm, "a_een.wav").SyncStatus)
+    
+                        ' The filter of matched files shows only the matched file; a second click on
+                        ' it shows both again and leaves no filter checked.
+                        frm.tsmiShowMatchedFiles.PerformClick()
+                        Assert.Equal(1, frm.lstvwFolderContents.Items.Count)
+                        frm.tsmiShowMatchedFiles.PerformClick()
+                        Assert.Equal(2, frm.lstvwFolderContents.Items.Count)
+                        Assert.False(frm.tsmiShowMatchedFiles.Checked Or frm.tsbtnShowMatchedFiles.Checked Or frm.tsmiShowUnmatchedAndMissingFiles.Checked Or frm.tsbtnShowUnmatchedAndMissingFiles.Checked)
+    
+                        ' The second click clears the search and shows the folder again.
+                        frm.btnSearchForFiles.PerformClick()
+                        WaitUntilIdle(frm)
+                        Assert.Equal("", frm.txtFileSearch.Text)
+                        Assert.Equal(5, frm.lstvwFolderContents.Items.Count)
+                    Finally
+                        frm.Close()
+                    End Try
+                End Sub)
+        Finally
+            Directory.Delete(strFolder, True)
+        End Try
     End Sub
 
     <Fact>
     Public Sub FileIsDeletedAndNewFolderGetsAFreeName()
         Dim strFolder As String = MakeSourceFolder()
         Directory.CreateDirectory(Path.Combine(strFolder, "Nieuwe map"))
-        RunOnUiThread(
-            Sub()
-                Dim frm = OpenExplorerOn(strFolder)
-                Try
-                    frm.lstvwFolderContents.SelectedItems.Clear()
-                    Row(frm, "c_drie.wav").Selected = True
-                    frm.tsmiFileDelete.PerformClick()
-                    Assert.False(File.Exists(Path.Combine(strFolder, "c_drie.wav")))
-                    Assert.Null(Row(frm, "c_drie.wav"))
-                    Assert.True(File.Exists(Path.Combine(strFolder, "b_twee.wav")))
-
-                    ' "Nieuwe map" exists already, so the new folder is "Nieuwe map (1)".
-                    frm.lstvwFolderContents.SelectedItems.Clear()
-                    frm.tsmiFolderNew.PerformClick()
-                    Assert.True(Directory.Exists(Path.Combine(strFolder, "Nieuwe map (1)")))
-                    Assert.NotNull(Row(frm, "Nieuwe map (1)"))
-                Finally
-                    frm.Close()
-                End Try
-            End Sub)
-        Directory.Delete(strFolder, True)
+        Try
+            RunOnUiThread(
+                Sub()
+                    Dim frm = OpenExplorerOn(strFolder)
+                    Try
+                        frm.lstvwFolderContents.SelectedItems.Clear()
+                        Row(frm, "c_drie.wav").Selected = True
+                        frm.tsmiFileDelete.PerformClick()
+                        Assert.False(File.Exists(Path.Combine(strFolder, "c_drie.wav")))
+                        Assert.Null(Row(frm, "c_drie.wav"))
+                        Assert.True(File.Exists(Path.Combine(strFolder, "b_twee.wav")))
+    
+                        ' "Nieuwe map" exists already, so the new folder is "Nieuwe map (1)".
+                        frm.lstvwFolderContents.SelectedItems.Clear()
+                        frm.tsmiFolderNew.PerformClick()
+                        Assert.True(Directory.Exists(Path.Combine(strFolder, "Nieuwe map (1)")))
+                        Assert.NotNull(Row(frm, "Nieuwe map (1)"))
+                    Finally
+                        frm.Close()
+                    End Try
+                End Sub)
+        Finally
+            Directory.Delete(strFolder, True)
+        End Try
     End Sub
 
     <Fact>
@@ -221,25 +230,28 @@ Public Class ExplorerTests
         Dim strDeep As String = Path.Combine(strFolder, "live", "diep")
         Directory.CreateDirectory(strDeep)
         WriteWave(Path.Combine(strDeep, "diep.wav"), 0.3)
-        RunOnUiThread(
-            Sub()
-                Dim frm = OpenExplorerOn(strFolder)
-                Try
-                    Dim ctnBronmap As TreeNode = frm.trvwFolders.SelectedNode
-                    ctnBronmap.Expand()
-                    Assert.Equal({"live"}, ctnBronmap.Nodes.Cast(Of TreeNode).Select(Function(x) x.Text).ToArray())
-
-                    ' A typed folder two levels down is loaded, selected and listed.
-                    frm.txtFullPath.Text = strDeep
-                    GetType(Frm_411).GetMethod("txtFullPath_KeyUp", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(frm, {frm.txtFullPath, New KeyEventArgs(Keys.Enter)})
-                    WaitUntilIdle(frm)
-                    Assert.Equal(strDeep, frm.trvwFolders.SelectedNode.Name)
-                    Assert.NotNull(Row(frm, "diep.wav"))
-                Finally
-                    frm.Close()
-                End Try
-            End Sub)
-        Directory.Delete(strFolder, True)
+        Try
+            RunOnUiThread(
+                Sub()
+                    Dim frm = OpenExplorerOn(strFolder)
+                    Try
+                        Dim ctnBronmap As TreeNode = frm.trvwFolders.SelectedNode
+                        ctnBronmap.Expand()
+                        Assert.Equal({"live"}, ctnBronmap.Nodes.Cast(Of TreeNode).Select(Function(x) x.Text).ToArray())
+    
+                        ' A typed folder two levels down is loaded, selected and listed.
+                        frm.txtFullPath.Text = strDeep
+                        GetType(Frm_411).GetMethod("txtFullPath_KeyUp", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(frm, {frm.txtFullPath, New KeyEventArgs(Keys.Enter)})
+                        WaitUntilIdle(frm)
+                        Assert.Equal(strDeep, frm.trvwFolders.SelectedNode.Name)
+                        Assert.NotNull(Row(frm, "diep.wav"))
+                    Finally
+                        frm.Close()
+                    End Try
+                End Sub)
+        Finally
+            Directory.Delete(strFolder, True)
+        End Try
     End Sub
 
     <Fact>
@@ -248,45 +260,48 @@ Public Class ExplorerTests
         Dim strLive As String = Path.Combine(strFolder, "live")
         Directory.CreateDirectory(strLive)
         WriteWave(Path.Combine(strLive, "een_live.wav"), 0.3)
-        RunOnUiThread(
-            Sub()
-                Dim frm = OpenExplorerOn(strFolder)
-                Try
-                    Dim ctnBronmap As TreeNode = frm.trvwFolders.SelectedNode
-                    ctnBronmap.Expand()
-
-                    ' Cut in the source folder, paste in "live" with one of its files selected.
-                    frm.lstvwFolderContents.SelectedItems.Clear()
-                    Row(frm, "b_twee.wav").Selected = True
-                    frm.tsmiFileCut.PerformClick()
-                    frm.trvwFolders.SelectedNode = ctnBronmap.Nodes(0)
-                    WaitUntilIdle(frm)
-                    Row(frm, "een_live.wav").Selected = True
-                    frm.tsbtnPaste.PerformClick()
-                    WaitUntilIdle(frm)
-                    Assert.True(File.Exists(Path.Combine(strLive, "b_twee.wav")))
-                    Assert.False(File.Exists(Path.Combine(strFolder, "b_twee.wav")))
-                    Assert.NotNull(Row(frm, "b_twee.wav"))
-                    Assert.False(frm.tsbtnPaste.Enabled)
-
-                    ' Copy in "live", paste in the source folder.
-                    frm.lstvwFolderContents.SelectedItems.Clear()
-                    Row(frm, "een_live.wav").Selected = True
-                    frm.tsmiFileCopy.PerformClick()
-                    frm.trvwFolders.SelectedNode = ctnBronmap
-                    WaitUntilIdle(frm)
-                    frm.lstvwFolderContents.SelectedItems.Clear()
-                    Row(frm, "a_een.wav").Selected = True
-                    frm.tsbtnPaste.PerformClick()
-                    WaitUntilIdle(frm)
-                    Assert.True(File.Exists(Path.Combine(strFolder, "een_live.wav")))
-                    Assert.True(File.Exists(Path.Combine(strLive, "een_live.wav")))
-                    Assert.NotNull(Row(frm, "een_live.wav"))
-                Finally
-                    frm.Close()
-                End Try
-            End Sub)
-        Directory.Delete(strFolder, True)
+        Try
+            RunOnUiThread(
+                Sub()
+                    Dim frm = OpenExplorerOn(strFolder)
+                    Try
+                        Dim ctnBronmap As TreeNode = frm.trvwFolders.SelectedNode
+                        ctnBronmap.Expand()
+    
+                        ' Cut in the source folder, paste in "live" with one of its files selected.
+                        frm.lstvwFolderContents.SelectedItems.Clear()
+                        Row(frm, "b_twee.wav").Selected = True
+                        frm.tsmiFileCut.PerformClick()
+                        frm.trvwFolders.SelectedNode = ctnBronmap.Nodes(0)
+                        WaitUntilIdle(frm)
+                        Row(frm, "een_live.wav").Selected = True
+                        frm.tsbtnPaste.PerformClick()
+                        WaitUntilIdle(frm)
+                        Assert.True(File.Exists(Path.Combine(strLive, "b_twee.wav")))
+                        Assert.False(File.Exists(Path.Combine(strFolder, "b_twee.wav")))
+                        Assert.NotNull(Row(frm, "b_twee.wav"))
+                        Assert.False(frm.tsbtnPaste.Enabled)
+    
+                        ' Copy in "live", paste in the source folder.
+                        frm.lstvwFolderContents.SelectedItems.Clear()
+                        Row(frm, "een_live.wav").Selected = True
+                        frm.tsmiFileCopy.PerformClick()
+                        frm.trvwFolders.SelectedNode = ctnBronmap
+                        WaitUntilIdle(frm)
+                        frm.lstvwFolderContents.SelectedItems.Clear()
+                        Row(frm, "a_een.wav").Selected = True
+                        frm.tsbtnPaste.PerformClick()
+                        WaitUntilIdle(frm)
+                        Assert.True(File.Exists(Path.Combine(strFolder, "een_live.wav")))
+                        Assert.True(File.Exists(Path.Combine(strLive, "een_live.wav")))
+                        Assert.NotNull(Row(frm, "een_live.wav"))
+                    Finally
+                        frm.Close()
+                    End Try
+                End Sub)
+        Finally
+            Directory.Delete(strFolder, True)
+        End Try
     End Sub
 
     <Fact>
@@ -297,33 +312,36 @@ Public Class ExplorerTests
         Dim strSecond As String = Path.Combine(strFolder, "twee.wav")
         WriteWave(strFirst, 0.3)
         WriteWave(strSecond, 0.3)
-        RunOnUiThread(
-            Sub()
-                Dim frm As New Frm_013
-                Try
-                    frm.interface_ListPlaylistItems = New List(Of Frm_013.classPlaylistItem) From {
-                        New Frm_013.classPlaylistItem With {.TrackID = 0, .FileName = strFirst},
-                        New Frm_013.classPlaylistItem With {.TrackID = 0, .FileName = strSecond}}
-                    frm.Show()
-                    frm.StartUp(True)
-                    Assert.Equal(strFirst, frm.interface_strCurrentlyPlayingAudioFileName)
-                    Assert.Equal("een", frm.lstvHDATracks.Items(0).Text)
-
-                    Dim sw = Stopwatch.StartNew()
-                    Do While frm.interface_strCurrentlyPlayingAudioFileName.Length > 0 And sw.Elapsed.TotalSeconds < 10
-                        Application.DoEvents()
-                        Threading.Thread.Sleep(20)
-                    Loop
-
-                    Assert.Equal("", frm.interface_strCurrentlyPlayingAudioFileName)
-                    Assert.Equal("Afgespeeld", frm.lstvHDATracks.Items(0).SubItems(3).Text)
-                    Assert.Equal("Afgespeeld", frm.lstvHDATracks.Items(1).SubItems(3).Text)
-                    Assert.Equal("Einde van de afspeellijst.", frm.lblStatus.Text)
-                Finally
-                    frm.Close()
-                End Try
-            End Sub)
-        Directory.Delete(strFolder, True)
+        Try
+            RunOnUiThread(
+                Sub()
+                    Dim frm As New Frm_013
+                    Try
+                        frm.interface_ListPlaylistItems = New List(Of Frm_013.classPlaylistItem) From {
+                            New Frm_013.classPlaylistItem With {.TrackID = 0, .FileName = strFirst},
+                            New Frm_013.classPlaylistItem With {.TrackID = 0, .FileName = strSecond}}
+                        frm.Show()
+                        frm.StartUp(True)
+                        Assert.Equal(strFirst, frm.interface_strCurrentlyPlayingAudioFileName)
+                        Assert.Equal("een", frm.lstvHDATracks.Items(0).Text)
+    
+                        Dim sw = Stopwatch.StartNew()
+                        Do While frm.interface_strCurrentlyPlayingAudioFileName.Length > 0 And sw.Elapsed.TotalSeconds < 10
+                            Application.DoEvents()
+                            Threading.Thread.Sleep(20)
+                        Loop
+    
+                        Assert.Equal("", frm.interface_strCurrentlyPlayingAudioFileName)
+                        Assert.Equal("Afgespeeld", frm.lstvHDATracks.Items(0).SubItems(3).Text)
+                        Assert.Equal("Afgespeeld", frm.lstvHDATracks.Items(1).SubItems(3).Text)
+                        Assert.Equal("Einde van de afspeellijst.", frm.lblStatus.Text)
+                    Finally
+                        frm.Close()
+                    End Try
+                End Sub)
+        Finally
+            Directory.Delete(strFolder, True)
+        End Try
     End Sub
 
     <Fact>
@@ -333,24 +351,27 @@ Public Class ExplorerTests
         Dim strMissing As String = Path.Combine(strFolder, "weg.wav")
         Dim strPresent As String = Path.Combine(strFolder, "er.wav")
         WriteWave(strPresent, 0.3)
-        RunOnUiThread(
-            Sub()
-                Dim frm As New Frm_013
-                Try
-                    frm.interface_ListPlaylistItems = New List(Of Frm_013.classPlaylistItem) From {
-                        New Frm_013.classPlaylistItem With {.TrackID = 0, .FileName = strMissing},
-                        New Frm_013.classPlaylistItem With {.TrackID = 0, .FileName = strPresent}}
-                    frm.Show()
-                    frm.StartUp(True)
-
-                    Assert.Equal("Bestand niet gevonden", frm.lstvHDATracks.Items(0).SubItems(3).Text)
-                    Assert.Contains(strMissing, frm.lblStatus.Text)
-                    Assert.Equal(strPresent, frm.interface_strCurrentlyPlayingAudioFileName)
-                Finally
-                    frm.Close()
-                End Try
-            End Sub)
-        Directory.Delete(strFolder, True)
+        Try
+            RunOnUiThread(
+                Sub()
+                    Dim frm As New Frm_013
+                    Try
+                        frm.interface_ListPlaylistItems = New List(Of Frm_013.classPlaylistItem) From {
+                            New Frm_013.classPlaylistItem With {.TrackID = 0, .FileName = strMissing},
+                            New Frm_013.classPlaylistItem With {.TrackID = 0, .FileName = strPresent}}
+                        frm.Show()
+                        frm.StartUp(True)
+    
+                        Assert.Equal("Bestand niet gevonden", frm.lstvHDATracks.Items(0).SubItems(3).Text)
+                        Assert.Contains(strMissing, frm.lblStatus.Text)
+                        Assert.Equal(strPresent, frm.interface_strCurrentlyPlayingAudioFileName)
+                    Finally
+                        frm.Close()
+                    End Try
+                End Sub)
+        Finally
+            Directory.Delete(strFolder, True)
+        End Try
     End Sub
 
 #Region "Helpers"
