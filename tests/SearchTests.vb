@@ -34,6 +34,7 @@ Public Class SearchTests
     Public Sub ArtistSearchFindsTheTwoArtistsWithThePartOfTheirName()
         RunOnUiThread(
             Sub()
+                blGlobalUseGoogleLikeSearch = False
                 CreateArtist("Zoekmans Een")
                 CreateArtist("De Zoekmansband")
                 CreateArtist("Anders Genoemd")
@@ -47,6 +48,27 @@ Public Class SearchTests
                 frm.chkBegintMet.Checked = True
                 frm.btZoeken.PerformClick()
                 Assert.Equal("Zoekmans Een", frm.lstvArtiesten.Items.Cast(Of ListViewItem).Single().Text)
+                frm.Close()
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ArtistRenamedInTheArtistWindowIsRenamedInTheSearchList()
+        RunOnUiThread(
+            Sub()
+                CreateArtist("Hernoembare Artiest")
+                Dim frm As New Frm_102
+                ShowAndWait(frm)
+                frm.txtZoeken.Text = "hernoembare"
+                frm.btZoeken.PerformClick()
+                frm.lstvArtiesten.Items(0).Selected = True
+                frm.tsmiArtiestInfo.PerformClick()
+                Dim frmArtist As Frm_325 = Application.OpenForms.OfType(Of Frm_325).Single()
+                frmArtist.txtArtiest.Text = "Hernoemde Artiest"
+                frmArtist.ActiveControl = frmArtist.btnOK
+                frmArtist.btnOK.PerformClick()
+                Assert.True(frmArtist.IsDisposed)
+                Assert.Equal("Hernoemde Artiest", frm.lstvArtiesten.Items(0).Text)
                 frm.Close()
             End Sub)
     End Sub
@@ -89,6 +111,26 @@ Public Class SearchTests
                 Dim lstTitles As List(Of String) = frm.lstvAlbums.Items.Cast(Of ListViewItem).Select(Function(x) x.SubItems(1).Text).OrderBy(Function(x) x).ToList()
                 Assert.Equal(New List(Of String) From {"Eigen Plaat", "Plaat Onder Alias"}, lstTitles)
                 Assert.Equal("Albums van Albumartiest", frm.Text)
+                frm.Close()
+            End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub AlbumContentsListsTheTracksBySideAndSelectsTheGivenOne()
+        RunOnUiThread(
+            Sub()
+                Dim intArtistID As Integer = CreateArtist("Elpee Artiest")
+                Dim intAlbumID As Integer = CreateAlbum(intArtistID, "Elpee", 0)
+                DoRunSQL("INSERT INTO TBL_014 ( MEDIUMTYPE_ID, NAME, MEDIUM_TYPE, COUNT_OF_DISCS_OR_SIDES ) VALUES ( 901, 'Elpee', 'Analoog', 2 )", pub_DB_Server_Type)
+                DoRunSQL("UPDATE TBL_502 SET MEDIUMTYPE_ID = 901 WHERE ALBUM_ID = " & intAlbumID, pub_DB_Server_Type)
+                DoRunSQL("INSERT INTO TBL_503 ( TRACK_ID, TITEL_ID, ARTIEST_ID, ALBUM_ID, TRACKNUMMER, DISC_OR_SIDE ) SELECT 9101, TITEL_ID, ARTIEST_ID, ALBUM_ID, 1, 2 FROM TBL_502 WHERE ALBUM_ID = " & intAlbumID, pub_DB_Server_Type)
+                DoRunSQL("INSERT INTO TBL_503 ( TRACK_ID, TITEL_ID, ARTIEST_ID, ALBUM_ID, TRACKNUMMER, DISC_OR_SIDE ) SELECT 9102, TITEL_ID, ARTIEST_ID, ALBUM_ID, 1, 1 FROM TBL_502 WHERE ALBUM_ID = " & intAlbumID, pub_DB_Server_Type)
+
+                Dim frm As New Frm_104(intAlbumID, 9101, False)
+                ShowAndWait(frm)
+                Assert.Equal(New List(Of String) From {"A", "B"}, frm.lstvTracks.Items.Cast(Of ListViewItem).Select(Function(x) x.Text).ToList())
+                Assert.Equal("B", frm.lstvTracks.SelectedItems(0).Text)
+                Assert.Equal("Albuminhoud: Elpee Artiest - Elpee", frm.Text)
                 frm.Close()
             End Sub)
     End Sub
@@ -144,7 +186,9 @@ Public Class SearchTests
 
     Private Function CreateArtist(strName As String) As Integer
         DatabaseTestServer.OpenAsCurrent(db.Name)
-        Dim objData As New class_ArtistData With {.strArtist = strName, .blIsPerson = True, .strState = "GECONTROLEERD"}
+        Dim objGenre = GetGenreID("Pop", 0, pub_DB_Server_Type)
+        Dim objData As New class_ArtistData With {.strArtist = strName, .blIsPerson = True, .strState = "GECONTROLEERD",
+                                                  .intGenreID = If(objGenre.GENRE_ID <> 0, objGenre.GENRE_ID, funcCreateGenre("Pop"))}
         ModDatabaseActions.funcArtistCreate(objData)
         Return CInt(objData.intArtistID)
     End Function
