@@ -30,7 +30,7 @@ End Class
 Friend Class MessageBoxAnswerer
     Implements IDisposable
     Public ReadOnly Texts As New List(Of String)
-    Private WithEvents tmrAnswer As New Timer With {.Interval = 50}
+    Private WithEvents tmrAnswer As New System.Windows.Forms.Timer With {.Interval = 50}
 
     Public Sub New()
         tmrAnswer.Start()
