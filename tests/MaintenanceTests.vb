@@ -197,9 +197,7 @@ Public Class MaintenanceTests
         strGlobalBNI_SectionDiscriminator = " - "
         intGlobalBNI_ImportSequence = 1
         intGlobalHDA_TrackGenreID = funcCreateGenre("Rock")
-        ' As the program's start does: the audio engine for decoding, then its plug-ins.
-        Un4seen.Bass.Bass.BASS_Init(0, 44100, Un4seen.Bass.BASSInit.BASS_DEVICE_DEFAULT, IntPtr.Zero)
-        bnphGlobalBassNetPluginHandles = funcBassNetPluginsLoad()
+        subAudioStartUp()
 
         Using frm As New Frm_402, answers As New MessageBoxAnswerer
             frm.interface_lstNewHarddiskaudioTracks = New List(Of String) From {strFolder & "01 - Golden Earring - Radar Love.wav", strFolder & "02 - Golden Earring - Twilight Zone.wav"}
