@@ -153,6 +153,21 @@ Partial Public Class Frm_402
         End If
     End Sub
 
+    ''' <summary>The link "bestandsnaamimport" opens the settings on the tab of the file-name import.</summary>
+    Private Sub LinkLabel1_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles LinkLabel1.LinkClicked
+        Dim _frmSettings As Frm_804 = Nothing
+        For Each _frm As Form In Application.OpenForms
+            If _frm.Name = "Frm_804" Then _frmSettings = CType(_frm, Frm_804)
+        Next
+        If _frmSettings Is Nothing Then
+            _frmSettings = New Frm_804
+            _frmSettings.MdiParent = Frm_000
+            _frmSettings.Show()
+        End If
+        _frmSettings.TabControl1.SelectedTab = _frmSettings.tpgFileNameImport
+        _frmSettings.BringToFront()
+    End Sub
+
     Private Sub tsmiTrackRaadplegenWijzigen_Click(sender As Object, e As EventArgs) Handles tsmiTrackRaadplegenWijzigen.Click
         If lstvwResults.SelectedItems.Count = 0 Then Exit Sub
         Dim _intTrackID As Integer = CType(lstvwResults.SelectedItems(0), cstmListviewItemResult).TrackID
