@@ -1,6 +1,7 @@
 -- Stand-in for the program's central server (accounts, session log, hosted-database registry and news),
--- loaded into the local MariaDB by stubs/start-services.sh. It only holds what the program writes:
--- nothing processes or activates an account request, so an account stays not activated and the trial
+-- loaded into the local MariaDB by stubs/start-services.sh. It only holds what the program writes and
+-- never activates an account: a request is marked as handled with a verification key that is mailed to
+-- no one (trigger below), so the program's own 30-day rule for a requested account applies and the trial
 -- stays in force. The users and passwords are the ones written in the program's code; the hosts entry
 -- `127.0.0.1 db-server.example` points the program's server name at this machine.
 CREATE DATABASE IF NOT EXISTS DB_MD_MGMT CHARACTER SET utf8;
@@ -41,6 +42,11 @@ CREATE TABLE IF NOT EXISTS DB_NEWS.TBL_NEWS (
   ID INT AUTO_INCREMENT PRIMARY KEY, DATE_PUBLISHED DATETIME, TITLE VARCHAR(255), MESSAGE TEXT
 ) ENGINE=InnoDB CHARACTER SET utf8;
 
+DROP TRIGGER IF EXISTS DB_MD_MGMT.TRG_ACCOUNT_REQUEST;
+CREATE TRIGGER DB_MD_MGMT.TRG_ACCOUNT_REQUEST BEFORE INSERT ON DB_MD_MGMT.TBL_ACCOUNTS FOR EACH ROW
+  SET NEW.VERIFICATION_KEY = IFNULL(NEW.VERIFICATION_KEY, UUID()), NEW.REQUEST_PROCESSED = 1,
+      NEW.VERIFICATION_KEY_MAILED = 1, NEW.ACCOUNT_ACTIVATED = 0;
+
 CREATE USER IF NOT EXISTS 'md_client'@'%' IDENTIFIED BY 'YOUR_ACCOUNTS_DB_PASSWORD';
 CREATE USER IF NOT EXISTS 'app_client'@'%' IDENTIFIED BY '<password>';
 CREATE USER IF NOT EXISTS 'md_app_user'@'%' IDENTIFIED BY 'YOUR_NEWS_DB_PASSWORD';
@@ -53,4 +59,9 @@ GRANT SELECT, INSERT, UPDATE ON DB_MD_MGMT.* TO 'app_client'@'%';
 GRANT SELECT ON DB_NEWS.* TO 'md_app_user'@'%';
 GRANT SELECT ON DB_NEWS.* TO 'app_reader'@'%';
 GRANT ALL PRIVILEGES ON *.* TO 'md_app_admin'@'%' WITH GRANT OPTION;
+-- The account the database overview's backup (Frm_351) logs in with.
+CREATE USER IF NOT EXISTS 'usr_bu'@'%' IDENTIFIED BY 'BACKUP_PASSWORD';
+CREATE USER IF NOT EXISTS 'usr_bu'@'localhost' IDENTIFIED BY 'BACKUP_PASSWORD';
+GRANT SELECT, LOCK TABLES, SHOW VIEW ON *.* TO 'usr_bu'@'%';
+GRANT SELECT, LOCK TABLES, SHOW VIEW ON *.* TO 'usr_bu'@'localhost';
 FLUSH PRIVILEGES;

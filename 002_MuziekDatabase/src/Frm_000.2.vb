@@ -860,6 +860,7 @@ Partial Public Class Frm_000
 
             ' Registratiecode voor BASS
             BassNet.Registration("YOUR_BASS_REGISTRATION_EMAIL", "YOUR_BASS_REGISTRATION_KEY")
+            subAudioStartUp()
 
 
             If My.Settings.acc_verification_key.ToString.Length > 0 Then

@@ -607,12 +607,12 @@ Partial Public Class Frm_000
     Private Sub tsmiGeavanceerdZoeken_Click(sender As Object, e As EventArgs) Handles tsmiGeavanceerdZoeken.Click
         'Geavanceerd Zoeken.
 
-        'Check of Frm_408 is geopend.
+        'Check of Frm_108 is geopend.
         Dim blOpen As Boolean = False
 
         For Each frm As Form In Application.OpenForms()
 
-            If frm.Name = "Frm_408" Then
+            If frm.Name = "Frm_108" Then
                 blOpen = True
             End If
         Next
@@ -664,12 +664,12 @@ Partial Public Class Frm_000
     Private Sub tsmiSearchAdvanced_Click(sender As Object, e As EventArgs) Handles tsmiSearchAdvanced.Click
         'Geavanceerd Zoeken.
 
-        'Check of Frm_408 is geopend.
+        'Check of Frm_108 is geopend.
         Dim blOpen As Boolean = False
 
         For Each frm As Form In Application.OpenForms()
 
-            If frm.Name = "Frm_408" Then
+            If frm.Name = "Frm_108" Then
                 blOpen = True
             End If
         Next

@@ -53,6 +53,8 @@ Partial Public Class Frm_000
             pub_MDB_DatabaseVerbinding.Close()
         End If
 
+        subAudioShutDown()
+
         WriteToLog("", "Frm_000.Frm_000_FormClosing", If(IsNothing(swX), 0, swX.ElapsedMilliseconds), "MuziekDatabase closed.", False)
     End Sub
 
