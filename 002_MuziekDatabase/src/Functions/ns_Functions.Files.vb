@@ -1,20 +1,21 @@
 Namespace MuziekDatabase.Functions
 
     ''' <summary>
-    ''' Path and file helpers of the shared helper layer. Paths are kept with the program's "\"
-    ''' separator; a path ends with exactly one "\" after ReturnUniformPad, so a file name can be
-    ''' appended directly.
+    ''' Path and file helpers of the shared helper layer. A folder path ends with exactly one
+    ''' separator after ReturnUniformPad, so a file name can be appended directly.
     ''' </summary>
     Partial Public Module ns_Functions
 
         ''' <summary>
-        ''' Returns the folder path with one trailing "\". Nothing or "" stays "".
+        ''' Returns the folder path with one trailing separator: the program's "\", or "/" for a
+        ''' path written with "/" only (a path of the file system on Linux). Nothing or "" stays "".
         ''' </summary>
         Public Function ReturnUniformPad(ByVal strPath As String) As String
             If String.IsNullOrEmpty(strPath) Then Return ""
             Dim strResult As String = strPath.TrimEnd("\"c, "/"c)
             ' A root such as "\" or "/" keeps its separator.
             If strResult.Length = 0 Then Return strPath.Substring(0, 1)
+            If strPath.Contains("/") AndAlso Not strPath.Contains("\") Then Return strResult & "/"
             Return strResult & "\"
         End Function
 
