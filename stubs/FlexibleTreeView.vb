@@ -277,12 +277,9 @@ Namespace ARMSoft.FlexibleTreeView
         ' after the field they show.
         Private Sub EnsureColumns()
             Dim last As Integer = -1
-            Dim hasIcons As Boolean = False
             For Each nc As NodeControl In _nodeControls
                 last = Math.Max(last, nc.ColumnId)
-                If TypeOf nc Is NodeIcon AndAlso nc.ColumnId > 0 Then hasIcons = True
             Next
-            If OwnerDraw <> hasIcons Then OwnerDraw = hasIcons
             For id As Integer = Columns.Count To last
                 Dim title As String = ""
                 Dim width As Integer = 100
@@ -303,33 +300,6 @@ Namespace ARMSoft.FlexibleTreeView
                 If id = 0 Then align = HorizontalAlignment.Left
                 Columns.Add(title, width, align)
             Next
-        End Sub
-
-        ' Image cells are drawn by the tree itself; every other cell is drawn as usual.
-        Protected Overrides Sub OnDrawColumnHeader(e As DrawListViewColumnHeaderEventArgs)
-            e.DrawDefault = True
-            MyBase.OnDrawColumnHeader(e)
-        End Sub
-
-        Protected Overrides Sub OnDrawSubItem(e As DrawListViewSubItemEventArgs)
-            Dim icon As NodeIcon = Nothing
-            For Each nc As NodeControl In _nodeControls
-                If TypeOf nc Is NodeIcon AndAlso nc.ColumnId = e.ColumnIndex AndAlso e.ColumnIndex > 0 Then icon = DirectCast(nc, NodeIcon)
-            Next
-            If icon Is Nothing Then
-                e.DrawDefault = True
-            Else
-                Using b As New SolidBrush(If(e.Item.Selected, SystemColors.Highlight, e.Item.BackColor))
-                    e.Graphics.FillRectangle(b, e.Bounds)
-                End Using
-                Dim img As Image = TryCast(icon.GetValue(DirectCast(e.Item.Tag, Node)), Image)
-                If img IsNot Nothing Then
-                    Dim h As Integer = Math.Min(e.Bounds.Height - 2, img.Height)
-                    Dim w As Integer = If(img.Height = 0, 0, img.Width * h \ img.Height)
-                    e.Graphics.DrawImage(img, New Rectangle(e.Bounds.X + (e.Bounds.Width - w) \ 2, e.Bounds.Y + (e.Bounds.Height - h) \ 2, w, h))
-                End If
-            End If
-            MyBase.OnDrawSubItem(e)
         End Sub
 
         Private Function ColumnAt(x As Integer) As Integer

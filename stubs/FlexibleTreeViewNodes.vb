@@ -205,15 +205,6 @@ Namespace ARMSoft.FlexibleTreeView.NodeControls
         End Function
     End Class
 
-    ''' <summary>Shows an Image member (e.g. a Bitmap field of a NodeWithImage) in its column.</summary>
-    Public Class NodeIcon
-        Inherits NodeControl
-
-        Friend Overrides Function GetText(node As Node) As String
-            Return ""
-        End Function
-    End Class
-
 End Namespace
 
 Namespace ARMSoft.FlexibleTreeView.Events.Treeview
