@@ -37,7 +37,6 @@ Namespace Un4seen.Bass
     End Enum
 
     Public Enum BASSAttribute As Integer
-        BASS_ATTRIB_VOL = 2
         BASS_ATTRIB_BITRATE = 12
     End Enum
 
@@ -84,7 +83,6 @@ Namespace Un4seen.Bass
             Public BytesPerSecond As Long
             Public LengthInBytes As Long
             Public Bitrate As Integer
-            Public Volume As Single = 1.0F
             Public Active As BASSActive = BASSActive.BASS_ACTIVE_STOPPED
             ' Byte position at the last play/pause/stop/seek, and the clock running since that play.
             Public PositionAtMark As Long
@@ -293,24 +291,14 @@ Namespace Un4seen.Bass
             Return CLng(Math.Round(pos * ssState.Info.freq)) * ssState.Info.chans * 2
         End Function
 
-        ''' <summary>BASS_ATTRIB_BITRATE gives the file's bitrate in kbps, BASS_ATTRIB_VOL the volume.</summary>
+        ''' <summary>BASS_ATTRIB_BITRATE gives the file's bitrate in kbps.</summary>
         Public Shared Function BASS_ChannelGetAttribute(handle As Integer, attrib As BASSAttribute, ByRef value As Single) As Boolean
             Dim ssState As StreamState = GetStream(handle)
             If ssState Is Nothing Then Return False
             Select Case attrib
                 Case BASSAttribute.BASS_ATTRIB_BITRATE : value = ssState.Bitrate
-                Case BASSAttribute.BASS_ATTRIB_VOL : value = ssState.Volume
                 Case Else : Return Fail(BASSError.BASS_ERROR_ILLTYPE)
             End Select
-            Return Ok()
-        End Function
-
-        ''' <summary>Only the volume (0 to 1) can be set.</summary>
-        Public Shared Function BASS_ChannelSetAttribute(handle As Integer, attrib As BASSAttribute, value As Single) As Boolean
-            Dim ssState As StreamState = GetStream(handle)
-            If ssState Is Nothing Then Return False
-            If attrib <> BASSAttribute.BASS_ATTRIB_VOL Then Return Fail(BASSError.BASS_ERROR_ILLTYPE)
-            ssState.Volume = Math.Max(0.0F, Math.Min(1.0F, value))
             Return Ok()
         End Function
 
