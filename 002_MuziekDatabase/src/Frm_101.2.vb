@@ -58,7 +58,7 @@ Partial Public Class Frm_101
         txtArgumentTitel.Text = _ArgumentTitle
 
         ' The caller checks this right after construction: a lost connection is found here.
-        Dim dtTest As DataTable = funcTrackGetDataTable("SELECT COUNT(*) FROM TBL_503 WHERE TBL_503.TRACK_ID = @TRACK_ID", 0)
+        Dim dtTest As DataTable = funcParameterSelect("SELECT COUNT(*) FROM TBL_503 WHERE TBL_503.TRACK_ID = @TRACK_ID", "Frm_101.New", 0)
         blConnectionErrorDuringLoad = IsNothing(dtTest)
 
     End Sub
@@ -88,7 +88,7 @@ Partial Public Class Frm_101
     ''' The user check boxes show as columns only when they are in use (TBL_012).
     ''' </summary>
     Private Sub subLocalSetColumnLabels()
-        Dim dtLabels As DataTable = funcTrackGetDataTable("SELECT TBL_012.* FROM TBL_012")
+        Dim dtLabels As DataTable = funcParameterSelect("SELECT TBL_012.* FROM TBL_012", "Frm_101.subLocalSetColumnLabels")
         If IsNothing(dtLabels) OrElse dtLabels.Rows.Count = 0 Then Exit Sub
         Dim dr As DataRow = dtLabels.Rows(0)
         Dim nchk() As NodeControls.NodeCheckBox = {nchk1, nchk2, nchk3, nchk4, nchk5}
@@ -200,7 +200,7 @@ Partial Public Class Frm_101
             "WHERE " & String.Join(" AND ", lstWhere) & " " &
             "ORDER BY ALBUMTITEL.TITEL, TBL_503.ALBUM_ID, TBL_503.DISC_OR_SIDE, TBL_503.TRACKNUMMER, TBL_101.ARTIEST, TBL_102.TITEL"
 
-        Dim dtResult As DataTable = funcTrackGetDataTable(strSQL, lstValues.ToArray)
+        Dim dtResult As DataTable = funcParameterSelect(strSQL, "Frm_101.subLocalSearch", lstValues.ToArray)
         If IsNothing(dtResult) Then
             Me.Cursor = Cursors.Arrow
             blDatabaseConnectionLost = True
@@ -315,7 +315,7 @@ Partial Public Class Frm_101
         Dim intAlbumID As Integer = _Info.ALBUM_ID
 
         If Not _Info.MULTIPLETRACKS Then
-            Dim dtTrack As DataTable = funcTrackGetDataTable("SELECT * FROM TBL_503 WHERE TBL_503.TRACK_ID = @TRACK_ID", _Info.TRACK_ID)
+            Dim dtTrack As DataTable = funcParameterSelect("SELECT * FROM TBL_503 WHERE TBL_503.TRACK_ID = @TRACK_ID", "Frm_101.subLocalSectionDetailsPopulate", _Info.TRACK_ID)
             If IsNothing(dtTrack) OrElse dtTrack.Rows.Count = 0 Then Exit Sub
             Dim dr As DataRow = dtTrack.Rows(0)
             txtArtiest.Text = funcTrackGetName("ARTIEST", "TBL_101", "ARTIEST_ID", NZ_int(dr("ARTIEST_ID"), 0))
@@ -338,7 +338,7 @@ Partial Public Class Frm_101
         End If
 
         If intAlbumID <> 0 Then
-            Dim dtAlbum As DataTable = funcTrackGetDataTable("SELECT * FROM TBL_502 WHERE TBL_502.ALBUM_ID = @ALBUM_ID", intAlbumID)
+            Dim dtAlbum As DataTable = funcParameterSelect("SELECT * FROM TBL_502 WHERE TBL_502.ALBUM_ID = @ALBUM_ID", "Frm_101.subLocalSectionDetailsPopulate", intAlbumID)
             If Not IsNothing(dtAlbum) AndAlso dtAlbum.Rows.Count > 0 Then
                 Dim dr As DataRow = dtAlbum.Rows(0)
                 txtAlbumArtiest.Text = funcTrackGetName("ARTIEST", "TBL_101", "ARTIEST_ID", NZ_int(dr("ARTIEST_ID"), 0))

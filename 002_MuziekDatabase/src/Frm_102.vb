@@ -83,7 +83,7 @@ Public Class Frm_102
             "WHERE " & strWhere & " " &
             "ORDER BY TBL_101.ARTIEST"
 
-        Dim dtResult As DataTable = funcTrackGetDataTable(strSQL, lstValues.ToArray)
+        Dim dtResult As DataTable = funcParameterSelect(strSQL, "Frm_102.subLocalSearch", lstValues.ToArray)
         If IsNothing(dtResult) Then
             Me.Cursor = Cursors.Arrow
             blDatabaseConnectionLost = True

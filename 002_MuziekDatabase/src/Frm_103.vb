@@ -88,7 +88,7 @@ Public Class Frm_103
 
         Dim lstValues As New List(Of Object)
         Dim strWhere As String = Frm_105.funcSearchCondition(New String() {"TBL_105.LABEL"}, Trim(txtZoeken.Text), chkBegintMet, chkExacteWaarden, lstValues)
-        Dim dtResult As DataTable = funcTrackGetDataTable(strLabelSQL & "WHERE " & strWhere & " ORDER BY TBL_105.LABEL", lstValues.ToArray)
+        Dim dtResult As DataTable = funcParameterSelect(strLabelSQL & "WHERE " & strWhere & " ORDER BY TBL_105.LABEL", "Frm_103.subLocalSearch", lstValues.ToArray)
         If IsNothing(dtResult) Then
             blDatabaseConnectionLost = True
             ErrorHandling(30301, Me.Text, Me, "")
@@ -125,7 +125,7 @@ Public Class Frm_103
     Public Function subLocalLoadTracks(ByVal _LabelID As Integer) As Integer
 
         lstvTracks.Items.Clear()
-        Dim dtTracks As DataTable = funcTrackGetDataTable("SELECT TBL_503.TRACK_ID, TBL_503.ALBUM_ID, TBL_101.ARTIEST, TBL_102.TITEL, TBL_113.UITVOERING, TBL_103.COMPONIST, TBL_104.GENRE, " &
+        Dim dtTracks As DataTable = funcParameterSelect("SELECT TBL_503.TRACK_ID, TBL_503.ALBUM_ID, TBL_101.ARTIEST, TBL_102.TITEL, TBL_113.UITVOERING, TBL_103.COMPONIST, TBL_104.GENRE, " &
             "TBL_503.TRACKJAAR, TBL_108.TAAL, TBL_106.KWALITEIT " &
             "FROM (((((((TBL_503 INNER JOIN TBL_502 ON TBL_503.ALBUM_ID = TBL_502.ALBUM_ID) " &
             "LEFT JOIN TBL_101 ON TBL_503.ARTIEST_ID = TBL_101.ARTIEST_ID) " &
@@ -136,7 +136,7 @@ Public Class Frm_103
             "LEFT JOIN TBL_108 ON TBL_503.TAAL_ID = TBL_108.TAAL_ID) " &
             "LEFT JOIN TBL_106 ON TBL_503.KWALITEIT_ID = TBL_106.KWALITEIT_ID " &
             "WHERE TBL_502.LABEL_ID = @LABEL_ID " &
-            "ORDER BY TBL_101.ARTIEST, TBL_102.TITEL", _LabelID)
+            "ORDER BY TBL_101.ARTIEST, TBL_102.TITEL", "Frm_103.subLocalLoadTracks", _LabelID)
         If IsNothing(dtTracks) Then Return 0
 
         lstvTracks.BeginUpdate()
@@ -193,7 +193,7 @@ Public Class Frm_103
             Exit Sub
         End If
         If CustomMessagebox(Me.Text, Me, "Wil je het label '" & lstvLabels.SelectedItems(0).Text & "' verwijderen?", enumButtonType.TypeYesNo, enumIconType.TypeQuestion) Then
-            funcTrackRunSQL("DELETE FROM TBL_105 WHERE TBL_105.LABEL_ID = @LABEL_ID", intLabelID)
+            funcParameterRun("DELETE FROM TBL_105 WHERE TBL_105.LABEL_ID = @LABEL_ID", intLabelID)
             lstvLabels.SelectedItems(0).Remove()
             lstvTracks.Items.Clear()
         End If
@@ -204,7 +204,7 @@ Public Class Frm_103
     ''' to the list) and is selected.
     ''' </summary>
     Public Sub subLocalRealTimeUpdateFrm_201(ByVal _LabelID As Integer)
-        Dim dtLabel As DataTable = funcTrackGetDataTable(strLabelSQL & "WHERE TBL_105.LABEL_ID = @LABEL_ID", _LabelID)
+        Dim dtLabel As DataTable = funcParameterSelect(strLabelSQL & "WHERE TBL_105.LABEL_ID = @LABEL_ID", "Frm_103.subLocalRealTimeUpdateFrm_201", _LabelID)
         If IsNothing(dtLabel) OrElse dtLabel.Rows.Count = 0 Then Exit Sub
         Dim lviNew As ListViewItem = funcLocalLabelItem(dtLabel.Rows(0))
         For Each lvi As ListViewItem In lstvLabels.Items

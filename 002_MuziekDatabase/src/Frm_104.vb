@@ -80,12 +80,12 @@ Public Class Frm_104
     Public Function subLocalLoadAlbum() As Integer
 
         lstvTracks.Items.Clear()
-        Dim dtAlbum As DataTable = funcTrackGetDataTable("SELECT TBL_101.ARTIEST, TBL_102.TITEL, TBL_502.MEDIUMJAAR, TBL_105.LABEL, TBL_014.NAME, TBL_014.MEDIUM_TYPE, TBL_014.COUNT_OF_DISCS_OR_SIDES " &
+        Dim dtAlbum As DataTable = funcParameterSelect("SELECT TBL_101.ARTIEST, TBL_102.TITEL, TBL_502.MEDIUMJAAR, TBL_105.LABEL, TBL_014.NAME, TBL_014.MEDIUM_TYPE, TBL_014.COUNT_OF_DISCS_OR_SIDES " &
             "FROM (((TBL_502 LEFT JOIN TBL_101 ON TBL_502.ARTIEST_ID = TBL_101.ARTIEST_ID) " &
             "LEFT JOIN TBL_102 ON TBL_502.TITEL_ID = TBL_102.TITEL_ID) " &
             "LEFT JOIN TBL_105 ON TBL_502.LABEL_ID = TBL_105.LABEL_ID) " &
             "LEFT JOIN TBL_014 ON TBL_502.MEDIUMTYPE_ID = TBL_014.MEDIUMTYPE_ID " &
-            "WHERE TBL_502.ALBUM_ID = @ALBUM_ID", intAlbumID)
+            "WHERE TBL_502.ALBUM_ID = @ALBUM_ID", "Frm_104.subLocalLoadAlbum", intAlbumID)
         If IsNothing(dtAlbum) Then
             blDatabaseConnectionLost = True
             ErrorHandling(30301, Me.Text, Me, "")
@@ -106,7 +106,7 @@ Public Class Frm_104
         Dim blAnalog As Boolean = NZ_str(drAlbum("MEDIUM_TYPE"), "") = enumMediumType.Analoog.ToString
         Dim blMoreDiscs As Boolean = NZ_int(drAlbum("COUNT_OF_DISCS_OR_SIDES"), 0) > 1
 
-        Dim dtTracks As DataTable = funcTrackGetDataTable("SELECT TBL_503.TRACK_ID, TBL_503.ARTIEST_ID, TBL_101.ALIAS_ARTIEST_ID, TBL_503.DISC_OR_SIDE, TBL_503.TRACKNUMMER, TBL_101.ARTIEST, TBL_102.TITEL, " &
+        Dim dtTracks As DataTable = funcParameterSelect("SELECT TBL_503.TRACK_ID, TBL_503.ARTIEST_ID, TBL_101.ALIAS_ARTIEST_ID, TBL_503.DISC_OR_SIDE, TBL_503.TRACKNUMMER, TBL_101.ARTIEST, TBL_102.TITEL, " &
             "TBL_113.UITVOERING, TBL_103.COMPONIST, TBL_104.GENRE, TBL_503.TRACKJAAR, TBL_108.TAAL, TBL_106.KWALITEIT " &
             "FROM ((((((TBL_503 LEFT JOIN TBL_101 ON TBL_503.ARTIEST_ID = TBL_101.ARTIEST_ID) " &
             "LEFT JOIN TBL_102 ON TBL_503.TITEL_ID = TBL_102.TITEL_ID) " &
@@ -116,7 +116,7 @@ Public Class Frm_104
             "LEFT JOIN TBL_108 ON TBL_503.TAAL_ID = TBL_108.TAAL_ID) " &
             "LEFT JOIN TBL_106 ON TBL_503.KWALITEIT_ID = TBL_106.KWALITEIT_ID " &
             "WHERE TBL_503.ALBUM_ID = @ALBUM_ID " &
-            "ORDER BY TBL_503.DISC_OR_SIDE, TBL_503.TRACKNUMMER", intAlbumID)
+            "ORDER BY TBL_503.DISC_OR_SIDE, TBL_503.TRACKNUMMER", "Frm_104.subLocalLoadAlbum", intAlbumID)
         If IsNothing(dtTracks) Then Return 0
 
         lstvTracks.BeginUpdate()

@@ -125,7 +125,7 @@ Public Class Frm_105
             "WHERE " & strWhere & " " &
             "ORDER BY TBL_101.ARTIEST, TBL_502.MEDIUMJAAR, TBL_102.TITEL"
 
-        Dim dtResult As DataTable = funcTrackGetDataTable(strSQL, lstValues.ToArray)
+        Dim dtResult As DataTable = funcParameterSelect(strSQL, "Frm_105.subLocalSearch", lstValues.ToArray)
         If IsNothing(dtResult) Then
             Me.Cursor = Cursors.Arrow
             blDatabaseConnectionLost = True
@@ -297,14 +297,14 @@ Public Class Frm_105
             "WHERE TBL_017.FORM_NAME = @FORM AND TBL_017.LISTVIEW_NAME = @LIST AND TBL_017.HOSTNAME = @HOST AND TBL_017.WIN_USER = @USER " &
             "ORDER BY TBL_017.COLUMN_SHOW_INDEX"
 
-        Dim dtLayout As DataTable = funcTrackGetDataTable(strSQL, strFormName, lv.Name, strHost, strUser)
+        Dim dtLayout As DataTable = funcParameterSelect(strSQL, "Frm_105.subLoadColumnLayout", strFormName, lv.Name, strHost, strUser)
         If Not IsNothing(dtLayout) AndAlso dtLayout.Rows.Count = 0 Then
             For intIndex As Integer = 0 To strDefaults.GetUpperBound(0)
-                funcTrackRunSQL("INSERT INTO TBL_017 ( FORM_NAME, COLUMN_NAME, COLUMN_FRIENDLY_NAME, COLUMN_SHOW_INDEX, COLUMN_WIDTH, COLUMN_SHOW, HOSTNAME, WIN_USER, LISTVIEW_NAME ) " &
+                funcParameterRun("INSERT INTO TBL_017 ( FORM_NAME, COLUMN_NAME, COLUMN_FRIENDLY_NAME, COLUMN_SHOW_INDEX, COLUMN_WIDTH, COLUMN_SHOW, HOSTNAME, WIN_USER, LISTVIEW_NAME ) " &
                                 "VALUES ( @FORM, @NAME, @FRIENDLY, @SHOWINDEX, @WIDTH, @SHOW, @HOST, @USER, @LIST )",
                                 strFormName, strDefaults(intIndex, 0), strDefaults(intIndex, 1), intIndex, 100, strDefaults(intIndex, 2) = "1", strHost, strUser, lv.Name)
             Next
-            dtLayout = funcTrackGetDataTable(strSQL, strFormName, lv.Name, strHost, strUser)
+            dtLayout = funcParameterSelect(strSQL, "Frm_105.subLoadColumnLayout", strFormName, lv.Name, strHost, strUser)
         End If
 
         lv.Columns.Clear()
@@ -333,7 +333,7 @@ Public Class Frm_105
         If Not blConnectStatus Then Exit Sub
         For Each ch As ColumnHeader In lv.Columns
             Dim blShow As Boolean = ch.Width > 0
-            funcTrackRunSQL("UPDATE TBL_017 SET TBL_017.COLUMN_WIDTH = @WIDTH, TBL_017.COLUMN_SHOW = @SHOW, TBL_017.COLUMN_SHOW_INDEX = @SHOWINDEX " &
+            funcParameterRun("UPDATE TBL_017 SET TBL_017.COLUMN_WIDTH = @WIDTH, TBL_017.COLUMN_SHOW = @SHOW, TBL_017.COLUMN_SHOW_INDEX = @SHOWINDEX " &
                             "WHERE TBL_017.FORM_NAME = @FORM AND TBL_017.LISTVIEW_NAME = @LIST AND TBL_017.HOSTNAME = @HOST AND TBL_017.WIN_USER = @USER AND TBL_017.COLUMN_NAME = @NAME",
                             If(blShow, ch.Width, CInt(ch.Tag)), blShow, ch.DisplayIndex, strFormName, lv.Name, If(strHostnameCurrentSystem, ""), If(strWindowsUser, ""), ch.Name)
         Next

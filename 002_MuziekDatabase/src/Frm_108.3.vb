@@ -107,7 +107,7 @@ Partial Public Class Frm_108
     ''' The track check box labels in use (TBL_012) become fields of the track rules.
     ''' </summary>
     Private Sub subLocalGetUserCheckboxLabelsTrack()
-        Dim dtLabels As DataTable = funcTrackGetDataTable("SELECT TBL_012.* FROM TBL_012")
+        Dim dtLabels As DataTable = funcParameterSelect("SELECT TBL_012.* FROM TBL_012", "Frm_108.subLocalGetUserCheckboxLabelsTrack")
         If Not IsNothing(dtLabels) AndAlso dtLabels.Rows.Count > 0 Then
             Dim dr As DataRow = dtLabels.Rows(0)
             If NZ_bl(dr("TRACK_CHECK_1_TOON"), False) Then strUserCheckboxLabelTrack1 = NZ_str(dr("TRACK_CHECK_1_LABEL"), "")
@@ -496,10 +496,10 @@ Partial Public Class Frm_108
         lstvSearchResultsTrack.Items.Clear()
         If strIncludeQuery.Length = 0 Then Exit Sub
         Me.Cursor = Cursors.WaitCursor
-        Dim dtResult As DataTable = funcTrackGetDataTable("SELECT TBL_503.TRACK_ID, TBL_503.ALBUM_ID, TBL_503.IS_HDA, TBL_503.TRACKJAAR, TBL_101.ARTIEST, TBL_102.TITEL, TBL_113.UITVOERING, TBL_104.GENRE " &
+        Dim dtResult As DataTable = funcParameterSelect("SELECT TBL_503.TRACK_ID, TBL_503.ALBUM_ID, TBL_503.IS_HDA, TBL_503.TRACKJAAR, TBL_101.ARTIEST, TBL_102.TITEL, TBL_113.UITVOERING, TBL_104.GENRE " &
                                                           "FROM (((TBL_503 INNER JOIN TBL_101 ON TBL_503.ARTIEST_ID = TBL_101.ARTIEST_ID) INNER JOIN TBL_102 ON TBL_503.TITEL_ID = TBL_102.TITEL_ID) " &
                                                           "LEFT JOIN TBL_113 ON TBL_503.UITVOERING_ID = TBL_113.UITVOERING_ID) LEFT JOIN TBL_104 ON TBL_503.GENRE_ID = TBL_104.GENRE_ID " &
-                                                          "WHERE " & strIncludeQuery.Replace("{ID}", "TBL_503.TRACK_ID") & " ORDER BY TBL_101.ARTIEST, TBL_102.TITEL")
+                                                          "WHERE " & strIncludeQuery.Replace("{ID}", "TBL_503.TRACK_ID") & " ORDER BY TBL_101.ARTIEST, TBL_102.TITEL", "Frm_108.subSearchTrack")
         If Not IsNothing(dtResult) Then
             lstvSearchResultsTrack.BeginUpdate()
             For Each dr As DataRow In dtResult.Rows
@@ -525,10 +525,10 @@ Partial Public Class Frm_108
         lstvSearchResultsAlbum.Items.Clear()
         If strIncludeQuery.Length = 0 Then Exit Sub
         Me.Cursor = Cursors.WaitCursor
-        Dim dtResult As DataTable = funcTrackGetDataTable("SELECT TBL_502.ALBUM_ID, TBL_502.IS_HDA, TBL_502.MEDIUMJAAR, TBL_101.ARTIEST, TBL_102.TITEL, TBL_014.NAME " &
+        Dim dtResult As DataTable = funcParameterSelect("SELECT TBL_502.ALBUM_ID, TBL_502.IS_HDA, TBL_502.MEDIUMJAAR, TBL_101.ARTIEST, TBL_102.TITEL, TBL_014.NAME " &
                                                           "FROM ((TBL_502 INNER JOIN TBL_101 ON TBL_502.ARTIEST_ID = TBL_101.ARTIEST_ID) INNER JOIN TBL_102 ON TBL_502.TITEL_ID = TBL_102.TITEL_ID) " &
                                                           "LEFT JOIN TBL_014 ON TBL_502.MEDIUMTYPE_ID = TBL_014.MEDIUMTYPE_ID " &
-                                                          "WHERE " & strIncludeQuery.Replace("{ID}", "TBL_502.ALBUM_ID") & " ORDER BY TBL_101.ARTIEST, TBL_102.TITEL")
+                                                          "WHERE " & strIncludeQuery.Replace("{ID}", "TBL_502.ALBUM_ID") & " ORDER BY TBL_101.ARTIEST, TBL_102.TITEL", "Frm_108.subSearchAlbum")
         If Not IsNothing(dtResult) Then
             lstvSearchResultsAlbum.BeginUpdate()
             For Each dr As DataRow In dtResult.Rows
@@ -552,9 +552,9 @@ Partial Public Class Frm_108
         lstvSearchResultsArtiest.Items.Clear()
         If strIncludeQuery.Length = 0 Then Exit Sub
         Me.Cursor = Cursors.WaitCursor
-        Dim dtResult As DataTable = funcTrackGetDataTable("SELECT TBL_501.ARTIEST_ID, TBL_501.STATUS, TBL_101.ARTIEST " &
+        Dim dtResult As DataTable = funcParameterSelect("SELECT TBL_501.ARTIEST_ID, TBL_501.STATUS, TBL_101.ARTIEST " &
                                                           "FROM TBL_501 INNER JOIN TBL_101 ON TBL_501.ARTIEST_ID = TBL_101.ARTIEST_ID " &
-                                                          "WHERE " & strIncludeQuery.Replace("{ID}", "TBL_501.ARTIEST_ID") & " ORDER BY TBL_101.ARTIEST")
+                                                          "WHERE " & strIncludeQuery.Replace("{ID}", "TBL_501.ARTIEST_ID") & " ORDER BY TBL_101.ARTIEST", "Frm_108.subSearchArtist")
         If Not IsNothing(dtResult) Then
             lstvSearchResultsArtiest.BeginUpdate()
             For Each dr As DataRow In dtResult.Rows
@@ -796,7 +796,7 @@ Partial Public Class Frm_108
     Private Sub tsmiArtiestArtiestVerifieren_Click(sender As Object, e As EventArgs) Handles tsmiArtiestArtiestVerifieren.Click
         If lstvSearchResultsArtiest.SelectedItems.Count <> 1 Then Exit Sub
         Dim objItem As cstmListviewItemArtist_108 = DirectCast(lstvSearchResultsArtiest.SelectedItems(0), cstmListviewItemArtist_108)
-        funcTrackRunSQL("UPDATE TBL_501 SET STATUS = @STATUS WHERE ARTIEST_ID = @ARTIEST_ID", "GECONTROLEERD", objItem.ArtistID)
+        funcParameterRun("UPDATE TBL_501 SET STATUS = @STATUS WHERE ARTIEST_ID = @ARTIEST_ID", "GECONTROLEERD", objItem.ArtistID)
         objItem.Verified = True
         objItem.SubItems(1).Text = "Geaccordeerd"
     End Sub

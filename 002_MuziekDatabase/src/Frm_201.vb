@@ -89,7 +89,7 @@ Public Class Frm_201
     Private Sub subLocalFillList(ByVal cb As ComboBox, ByVal strSQL As String)
         cb.Items.Clear()
         cb.Items.Add(New classListItem With {.ID = 0, .Text = ""})
-        Dim dtList As DataTable = funcTrackGetDataTable(strSQL)
+        Dim dtList As DataTable = funcParameterSelect(strSQL, "Frm_201.subLocalFillList")
         If Not IsNothing(dtList) Then
             For Each dr As DataRow In dtList.Rows
                 cb.Items.Add(New classListItem With {.ID = NZ_int(dr(0), 0), .Text = NZ_str(dr(1), "")})

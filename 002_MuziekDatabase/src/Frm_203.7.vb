@@ -66,7 +66,7 @@ Partial Public Class Frm_203
     ''' </summary>
     Private Sub subLocalGetTrackDetails()
 
-        Dim dtTrack As DataTable = funcTrackGetDataTable("SELECT * FROM TBL_503 WHERE TBL_503.TRACK_ID = @TRACK_ID", intTrackID)
+        Dim dtTrack As DataTable = funcParameterSelect("SELECT * FROM TBL_503 WHERE TBL_503.TRACK_ID = @TRACK_ID", "Frm_203.subLocalGetTrackDetails", intTrackID)
         If IsNothing(dtTrack) OrElse dtTrack.Rows.Count = 0 Then Exit Sub
         Dim dr As DataRow = dtTrack.Rows(0)
 
@@ -102,7 +102,7 @@ Partial Public Class Frm_203
         cbMood.Text = NZ_str(dr("MOOD"), "")
 
         If intAlbumID <> 0 Then
-            Dim dtAlbum As DataTable = funcTrackGetDataTable("SELECT TBL_502.TITEL_ID FROM TBL_502 WHERE TBL_502.ALBUM_ID = @ALBUM_ID", intAlbumID)
+            Dim dtAlbum As DataTable = funcParameterSelect("SELECT TBL_502.TITEL_ID FROM TBL_502 WHERE TBL_502.ALBUM_ID = @ALBUM_ID", "Frm_203.subLocalGetTrackDetails", intAlbumID)
             If Not IsNothing(dtAlbum) AndAlso dtAlbum.Rows.Count > 0 Then
                 txtAlbum.Text = funcTrackGetName("TITEL", "TBL_102", "TITEL_ID", NZ_int(dtAlbum.Rows(0)("TITEL_ID"), 0))
             End If
@@ -274,8 +274,8 @@ Partial Public Class Frm_203
         Dim intCollectionID As Integer = NZ_int(DoLookUp("CREDITVERZAMELING_ID", "TBL_503", "TRACK_ID = " & _TrackID), 0)
 
         If intCollectionID <> 0 And blReplace Then
-            funcTrackRunSQL("DELETE FROM TBL_034 WHERE CREDIT_ID IN (SELECT CREDIT_ID FROM TBL_033 WHERE CREDIT_VERZAMELING_ID = @ID)", intCollectionID)
-            funcTrackRunSQL("DELETE FROM TBL_033 WHERE CREDIT_VERZAMELING_ID = @ID", intCollectionID)
+            funcParameterRun("DELETE FROM TBL_034 WHERE CREDIT_ID IN (SELECT CREDIT_ID FROM TBL_033 WHERE CREDIT_VERZAMELING_ID = @ID)", intCollectionID)
+            funcParameterRun("DELETE FROM TBL_033 WHERE CREDIT_VERZAMELING_ID = @ID", intCollectionID)
         End If
 
         For Each _Credit As ClassTrackCredit In lstTrackCredits
@@ -284,13 +284,13 @@ Partial Public Class Frm_203
                 If _Role.DatabaseAction = enumDatabaseAction.Deleted Then Continue For
                 If intCollectionID = 0 Then
                     intCollectionID = Math.Max(GetMax("CREDITVERZAMELING_ID", "TBL_503", ""), GetMax("CREDIT_VERZAMELING_ID", "TBL_033", "")) + 1
-                    funcTrackRunSQL("UPDATE TBL_503 SET CREDITVERZAMELING_ID = @ID WHERE TRACK_ID = @TRACK_ID", intCollectionID, _TrackID)
+                    funcParameterRun("UPDATE TBL_503 SET CREDITVERZAMELING_ID = @ID WHERE TRACK_ID = @TRACK_ID", intCollectionID, _TrackID)
                 End If
-                Dim dtExisting As DataTable = funcTrackGetDataTable("SELECT TBL_034.CREDIT_ID FROM TBL_033 INNER JOIN TBL_034 ON TBL_033.CREDIT_ID = TBL_034.CREDIT_ID WHERE TBL_033.CREDIT_VERZAMELING_ID = @ID AND TBL_034.ARTIEST_ID = @ARTIEST_ID AND TBL_034.ROL_ID = @ROL_ID", intCollectionID, _Credit.ArtistID, _Role.RoleID)
+                Dim dtExisting As DataTable = funcParameterSelect("SELECT TBL_034.CREDIT_ID FROM TBL_033 INNER JOIN TBL_034 ON TBL_033.CREDIT_ID = TBL_034.CREDIT_ID WHERE TBL_033.CREDIT_VERZAMELING_ID = @ID AND TBL_034.ARTIEST_ID = @ARTIEST_ID AND TBL_034.ROL_ID = @ROL_ID", "Frm_203.subLocalSaveTrackCreditsMultipleTracks", intCollectionID, _Credit.ArtistID, _Role.RoleID)
                 If Not IsNothing(dtExisting) AndAlso dtExisting.Rows.Count > 0 Then Continue For
                 Dim intCreditID As Integer = GetMax("CREDIT_ID", "TBL_034", "") + 1
-                funcTrackRunSQL("INSERT INTO TBL_034 (CREDIT_ID, ARTIEST_ID, ROL_ID) VALUES (@CREDIT_ID, @ARTIEST_ID, @ROL_ID)", intCreditID, _Credit.ArtistID, _Role.RoleID)
-                funcTrackRunSQL("INSERT INTO TBL_033 (CREDIT_VERZAMELING_ID, CREDIT_ID) VALUES (@ID, @CREDIT_ID)", intCollectionID, intCreditID)
+                funcParameterRun("INSERT INTO TBL_034 (CREDIT_ID, ARTIEST_ID, ROL_ID) VALUES (@CREDIT_ID, @ARTIEST_ID, @ROL_ID)", intCreditID, _Credit.ArtistID, _Role.RoleID)
+                funcParameterRun("INSERT INTO TBL_033 (CREDIT_VERZAMELING_ID, CREDIT_ID) VALUES (@ID, @CREDIT_ID)", intCollectionID, intCreditID)
             Next
         Next
 

@@ -970,46 +970,23 @@ Partial Public Class Frm_204
 #Region "Database"
 
     Private Function funcLocalGetDataTable(strSQL As String, lstParameters As List(Of KeyValuePair(Of String, Object))) As DataTable
-        Dim dtResult As New DataTable
-        If pub_DB_Server_Type = "MDB" Then
-            Using objCommand As New OleDbCommand(strSQL, pub_MDB_DatabaseVerbinding)
-                For Each kvp As KeyValuePair(Of String, Object) In lstParameters
-                    objCommand.Parameters.AddWithValue(kvp.Key, kvp.Value)
-                Next
-                Using objAdapter As New OleDbDataAdapter(objCommand)
-                    objAdapter.Fill(dtResult)
-                End Using
-            End Using
-        ElseIf pub_DB_Server_Type = "MySQL" Then
-            Using objCommand As New MySqlCommand(strSQL, pub_MySQL_DatabaseVerbinding)
-                For Each kvp As KeyValuePair(Of String, Object) In lstParameters
-                    objCommand.Parameters.AddWithValue(kvp.Key, kvp.Value)
-                Next
-                Using objAdapter As New MySqlDataAdapter(objCommand)
-                    objAdapter.Fill(dtResult)
-                End Using
-            End Using
-        End If
-        Return dtResult
+        Return funcParameterTable(strSQL, funcLocalValuesByName(strSQL, lstParameters))
     End Function
 
     Private Sub subLocalRunSQLWithParameters(strSQL As String, lstParameters As List(Of KeyValuePair(Of String, Object)))
-        If pub_DB_Server_Type = "MDB" Then
-            Using objCommand As New OleDbCommand(strSQL, pub_MDB_DatabaseVerbinding)
-                For Each kvp As KeyValuePair(Of String, Object) In lstParameters
-                    objCommand.Parameters.AddWithValue(kvp.Key, kvp.Value)
-                Next
-                objCommand.ExecuteNonQuery()
-            End Using
-        ElseIf pub_DB_Server_Type = "MySQL" Then
-            Using objCommand As New MySqlCommand(strSQL, pub_MySQL_DatabaseVerbinding)
-                For Each kvp As KeyValuePair(Of String, Object) In lstParameters
-                    objCommand.Parameters.AddWithValue(kvp.Key, kvp.Value)
-                Next
-                objCommand.ExecuteNonQuery()
-            End Using
-        End If
+        funcParameterRun(strSQL, funcLocalValuesByName(strSQL, lstParameters))
     End Sub
+
+    ''' <summary>
+    ''' The values of the named parameters in the order their names first appear in strSQL.
+    ''' </summary>
+    Private Function funcLocalValuesByName(strSQL As String, lstParameters As List(Of KeyValuePair(Of String, Object))) As Object()
+        Dim lstNames As New List(Of String)
+        For Each m As System.Text.RegularExpressions.Match In System.Text.RegularExpressions.Regex.Matches(strSQL, "@[A-Za-z0-9_]+")
+            If Not lstNames.Contains(m.Value) Then lstNames.Add(m.Value)
+        Next
+        Return lstNames.Select(Function(strName) lstParameters.FirstOrDefault(Function(kvp) kvp.Key = strName).Value).ToArray
+    End Function
 
     Private Function funcLocalIdOrNull(_ID As Integer) As Object
         If _ID = 0 Then Return DBNull.Value

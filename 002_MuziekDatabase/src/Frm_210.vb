@@ -92,7 +92,7 @@ Public Class Frm_210
     ''' Reads the track into the interface_ properties. False when it could not be read.
     ''' </summary>
     Private Function funcLocalReadTrack(ByVal intTrackID As Integer) As Boolean
-        Dim dtTrack As DataTable = funcDialogSelect("SELECT TBL_503.*, TBL_101.ARTIEST, TBL_102.TITEL, TBL_113.UITVOERING " &
+        Dim dtTrack As DataTable = funcParameterSelect("SELECT TBL_503.*, TBL_101.ARTIEST, TBL_102.TITEL, TBL_113.UITVOERING " &
                                                     "FROM ((TBL_503 LEFT JOIN TBL_101 ON TBL_503.ARTIEST_ID = TBL_101.ARTIEST_ID) " &
                                                     "LEFT JOIN TBL_102 ON TBL_503.TITEL_ID = TBL_102.TITEL_ID) " &
                                                     "LEFT JOIN TBL_113 ON TBL_503.UITVOERING_ID = TBL_113.UITVOERING_ID " &

@@ -25,7 +25,7 @@ Public Class Frm_214
 
         lstvTracks.Items.Clear()
         If funcLocalColumn() = "" Then Exit Sub
-        Dim dtTracks As DataTable = funcDialogSelect("SELECT TBL_503.TRACK_ID, TBL_503.DISC_OR_SIDE, TBL_503.TRACKNUMMER, TBL_101.ARTIEST, TBL_102.TITEL, TBL_503." & funcLocalColumn() & " AS FLAG " &
+        Dim dtTracks As DataTable = funcParameterSelect("SELECT TBL_503.TRACK_ID, TBL_503.DISC_OR_SIDE, TBL_503.TRACKNUMMER, TBL_101.ARTIEST, TBL_102.TITEL, TBL_503." & funcLocalColumn() & " AS FLAG " &
                                                      "FROM (TBL_503 LEFT JOIN TBL_101 ON TBL_503.ARTIEST_ID = TBL_101.ARTIEST_ID) LEFT JOIN TBL_102 ON TBL_503.TITEL_ID = TBL_102.TITEL_ID " &
                                                      "WHERE TBL_503.ALBUM_ID = ? ORDER BY TBL_503.DISC_OR_SIDE, TBL_503.TRACKNUMMER",
                                                      "Frm_214.Load", interface_intAlbumID)
@@ -54,7 +54,7 @@ Public Class Frm_214
                 Dim kvpTrack As KeyValuePair(Of Integer, Boolean) = lviTrack.Tag
                 ' A track that already has the new value is not counted as changed.
                 If kvpTrack.Value <> interface_blNewValueID Then
-                    If funcDialogExecute("UPDATE TBL_503 SET TBL_503." & funcLocalColumn() & " = ? WHERE TBL_503.TRACK_ID = ?",
+                    If funcParameterExecute("UPDATE TBL_503 SET TBL_503." & funcLocalColumn() & " = ? WHERE TBL_503.TRACK_ID = ?",
                                          "Frm_214.Save", interface_blNewValueID, kvpTrack.Key) > 0 Then
                         interface_intCountOfTracksModified += 1
                     End If

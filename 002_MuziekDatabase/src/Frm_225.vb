@@ -25,7 +25,7 @@ Public Class Frm_225
         If interface_intItemID = 0 Then Exit Sub
 
         Me.Text = "Verlanglijst item wijzigen"
-        Dim dtItem As DataTable = funcDialogSelect("SELECT TBL_011.ARTIEST, TBL_011.TITEL, TBL_011.UITVOERING, TBL_011.JAAR, TBL_011.TIJD, TBL_011.INFO, " &
+        Dim dtItem As DataTable = funcParameterSelect("SELECT TBL_011.ARTIEST, TBL_011.TITEL, TBL_011.UITVOERING, TBL_011.JAAR, TBL_011.TIJD, TBL_011.INFO, " &
                                                    "TBL_011.PRIORITEIT_INT, TBL_011.STATUS FROM TBL_011 WHERE TBL_011.ID = ?", "Frm_225.Load", interface_intItemID)
         If dtItem Is Nothing OrElse dtItem.Rows.Count = 0 Then
             interface_intItemID = 0
@@ -63,17 +63,17 @@ Public Class Frm_225
 
         If interface_intItemID = 0 Then
             Dim intNewID As Integer = GetMax("ID", "TBL_011") + 1
-            intRows = funcDialogExecute("INSERT INTO TBL_011 ( ID, ARTIEST, TITEL, UITVOERING, JAAR, TIJD, INFO, PRIORITEIT, PRIORITEIT_INT, STATUS, DATUM_IN_VERLANGLIJST, DATUM_UIT_VERLANGLIJST ) " &
+            intRows = funcParameterExecute("INSERT INTO TBL_011 ( ID, ARTIEST, TITEL, UITVOERING, JAAR, TIJD, INFO, PRIORITEIT, PRIORITEIT_INT, STATUS, DATUM_IN_VERLANGLIJST, DATUM_UIT_VERLANGLIJST ) " &
                                         "VALUES ( ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ? )", "Frm_225.Add",
                                         intNewID, objArtiest, txtTitel.Text.Trim, objUitvoering, objJaar, objTijd, objInfo, cbPrioriteit.Text, intPrioriteit,
                                         chkVerkregen.Checked, Today, If(chkVerkregen.Checked, CObj(Today), Nothing))
             If intRows > 0 Then interface_intItemID = intNewID
         ElseIf chkVerkregen.Checked = blLocalStatusOld Then
-            intRows = funcDialogExecute("UPDATE TBL_011 SET TBL_011.ARTIEST = ?, TBL_011.TITEL = ?, TBL_011.UITVOERING = ?, TBL_011.JAAR = ?, TBL_011.TIJD = ?, " &
+            intRows = funcParameterExecute("UPDATE TBL_011 SET TBL_011.ARTIEST = ?, TBL_011.TITEL = ?, TBL_011.UITVOERING = ?, TBL_011.JAAR = ?, TBL_011.TIJD = ?, " &
                                         "TBL_011.INFO = ?, TBL_011.PRIORITEIT = ?, TBL_011.PRIORITEIT_INT = ? WHERE TBL_011.ID = ?", "Frm_225.Edit",
                                         objArtiest, txtTitel.Text.Trim, objUitvoering, objJaar, objTijd, objInfo, cbPrioriteit.Text, intPrioriteit, interface_intItemID)
         Else
-            intRows = funcDialogExecute("UPDATE TBL_011 SET TBL_011.ARTIEST = ?, TBL_011.TITEL = ?, TBL_011.UITVOERING = ?, TBL_011.JAAR = ?, TBL_011.TIJD = ?, " &
+            intRows = funcParameterExecute("UPDATE TBL_011 SET TBL_011.ARTIEST = ?, TBL_011.TITEL = ?, TBL_011.UITVOERING = ?, TBL_011.JAAR = ?, TBL_011.TIJD = ?, " &
                                         "TBL_011.INFO = ?, TBL_011.PRIORITEIT = ?, TBL_011.PRIORITEIT_INT = ?, TBL_011.STATUS = ?, TBL_011.DATUM_UIT_VERLANGLIJST = ? WHERE TBL_011.ID = ?", "Frm_225.Edit",
                                         objArtiest, txtTitel.Text.Trim, objUitvoering, objJaar, objTijd, objInfo, cbPrioriteit.Text, intPrioriteit,
                                         chkVerkregen.Checked, If(chkVerkregen.Checked, CObj(Today), Nothing), interface_intItemID)

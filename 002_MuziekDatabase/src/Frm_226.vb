@@ -21,7 +21,7 @@ Public Class Frm_226
                                "TBL_011.PRIORITEIT_INT, TBL_011.STATUS, TBL_011.DATUM_IN_VERLANGLIJST, TBL_011.DATUM_UIT_VERLANGLIJST FROM TBL_011"
         If Not chkToonVerkregen.Checked Then strSQL &= " WHERE TBL_011.STATUS = ?"
         strSQL &= " ORDER BY TBL_011.PRIORITEIT_INT, TBL_011.ARTIEST, TBL_011.TITEL"
-        Dim dtItems As DataTable = If(chkToonVerkregen.Checked, funcDialogSelect(strSQL, "Frm_226.Refresh"), funcDialogSelect(strSQL, "Frm_226.Refresh", False))
+        Dim dtItems As DataTable = If(chkToonVerkregen.Checked, funcParameterSelect(strSQL, "Frm_226.Refresh"), funcParameterSelect(strSQL, "Frm_226.Refresh", False))
         If dtItems IsNot Nothing Then
             For Each drItem As DataRow In dtItems.Rows
                 Dim lstvItem As New ListViewItem(NZ_str(drItem("ARTIEST"), ""))
@@ -73,7 +73,7 @@ Public Class Frm_226
         If intItemID = 0 Then Exit Sub
         If CustomMessagebox(Me.Text, Me, "Het item """ & lstvVerlanglijst.SelectedItems(0).SubItems(1).Text & """ van de verlanglijst verwijderen?",
                             enumButtonType.TypeYesNo, enumIconType.TypeQuestion) Then
-            funcDialogExecute("DELETE FROM TBL_011 WHERE TBL_011.ID = ?", "Frm_226.Delete", intItemID)
+            funcParameterExecute("DELETE FROM TBL_011 WHERE TBL_011.ID = ?", "Frm_226.Delete", intItemID)
             subRefreshList()
         End If
     End Sub

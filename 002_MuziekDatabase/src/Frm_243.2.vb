@@ -100,7 +100,7 @@ Partial Public Class Frm_243
     ''' </summary>
     Private Sub subLocalGetAlbumDetails()
 
-        Dim dtAlbum As DataTable = funcTrackGetDataTable("SELECT * FROM TBL_502 WHERE TBL_502.ALBUM_ID = @ALBUM_ID", intAlbumID)
+        Dim dtAlbum As DataTable = funcParameterSelect("SELECT * FROM TBL_502 WHERE TBL_502.ALBUM_ID = @ALBUM_ID", "Frm_243.subLocalGetAlbumDetails", intAlbumID)
         If IsNothing(dtAlbum) OrElse dtAlbum.Rows.Count = 0 Then Exit Sub
         Dim dr As DataRow = dtAlbum.Rows(0)
 
@@ -191,9 +191,9 @@ Partial Public Class Frm_243
         _AlbumNode.ArtistID = intAlbumArtiestID
         trvwAlbumInhoud.Nodes.Add(_AlbumNode)
 
-        Dim dtTracks As DataTable = funcTrackGetDataTable("SELECT TBL_503.TRACK_ID, TBL_503.ARTIEST_ID, TBL_503.TRACKNUMMER, TBL_503.DISC_OR_SIDE, TBL_503.HDA_BESTAND_LOCATIE, TBL_503.HDA_BESTAND_NAAM, TBL_101.ARTIEST, TBL_102.TITEL " &
+        Dim dtTracks As DataTable = funcParameterSelect("SELECT TBL_503.TRACK_ID, TBL_503.ARTIEST_ID, TBL_503.TRACKNUMMER, TBL_503.DISC_OR_SIDE, TBL_503.HDA_BESTAND_LOCATIE, TBL_503.HDA_BESTAND_NAAM, TBL_101.ARTIEST, TBL_102.TITEL " &
                                                           "FROM (TBL_503 INNER JOIN TBL_101 ON TBL_503.ARTIEST_ID = TBL_101.ARTIEST_ID) INNER JOIN TBL_102 ON TBL_503.TITEL_ID = TBL_102.TITEL_ID " &
-                                                          "WHERE TBL_503.ALBUM_ID = @ALBUM_ID ORDER BY TBL_503.DISC_OR_SIDE, TBL_503.TRACKNUMMER", intAlbumID)
+                                                          "WHERE TBL_503.ALBUM_ID = @ALBUM_ID ORDER BY TBL_503.DISC_OR_SIDE, TBL_503.TRACKNUMMER", "Frm_243.subLocalGetAlbumContents", intAlbumID)
         If IsNothing(dtTracks) Then Exit Sub
 
         For Each dr As DataRow In dtTracks.Rows
@@ -220,7 +220,7 @@ Partial Public Class Frm_243
     Private Sub subLocalGetDiscogsState()
         dsCurrentDiscogsState = enumDiscogsState.Unknown
         If intDiscogsID = 0 Then Exit Sub
-        Dim dtDiscogs As DataTable = funcTrackGetDataTable("SELECT * FROM TBL_035 WHERE TBL_035.DISCOGS_ID = @DISCOGS_ID", intDiscogsID)
+        Dim dtDiscogs As DataTable = funcParameterSelect("SELECT * FROM TBL_035 WHERE TBL_035.DISCOGS_ID = @DISCOGS_ID", "Frm_243.subLocalGetDiscogsState", intDiscogsID)
         If IsNothing(dtDiscogs) OrElse dtDiscogs.Rows.Count = 0 Then Exit Sub
         Dim dr As DataRow = dtDiscogs.Rows(0)
         intDiscogsTableIndex = NZ_int(dr("ID"), 0)
@@ -281,7 +281,7 @@ Partial Public Class Frm_243
             intImageCollectionID = caicX.ImageCollectionID
         End If
 
-        funcTrackRunSQL("UPDATE TBL_502 SET ARTIEST_ID = @ARTIEST_ID, TITEL_ID = @TITEL_ID, GENRE_ID = @GENRE_ID, LABEL_ID = @LABEL_ID, FILM_ID = @FILM_ID, WAARDERING = @WAARDERING, " &
+        funcParameterRun("UPDATE TBL_502 SET ARTIEST_ID = @ARTIEST_ID, TITEL_ID = @TITEL_ID, GENRE_ID = @GENRE_ID, LABEL_ID = @LABEL_ID, FILM_ID = @FILM_ID, WAARDERING = @WAARDERING, " &
                         "AANSCHAFDATUM_SYS = @AANSCHAFDATUM, ONTVANGSTDATUM_SYS = @ONTVANGSTDATUM, OPNAME_DATUM_SYS = @OPNAMEDATUM, AANSCHAFPRIJS = @AANSCHAFPRIJS, " &
                         "INFO = @INFO, DATUM_WIJZIG = @DATUM_WIJZIG WHERE TBL_502.ALBUM_ID = @ALBUM_ID",
                         intAlbumArtiestID, intAlbumTitelID, intAlbumGenreID, If(intAlbumLabelID = 0, CObj(DBNull.Value), intAlbumLabelID), If(intFilmID = 0, CObj(DBNull.Value), intFilmID), intUserRating,

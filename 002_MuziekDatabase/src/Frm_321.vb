@@ -56,7 +56,7 @@ Public Class Frm_321
             "LEFT JOIN TBL_108 ON TBL_503.TAAL_ID = TBL_108.TAAL_ID) " &
             "LEFT JOIN (TBL_502 LEFT JOIN TBL_102 AS TBL_102_1 ON TBL_502.TITEL_ID = TBL_102_1.TITEL_ID) ON TBL_503.ALBUM_ID = TBL_502.ALBUM_ID " &
             "WHERE TBL_503.TITEL_ID = ? AND TBL_503.TRACK_ID <> ? ORDER BY TBL_503.TRACKJAAR, TBL_101.ARTIEST"
-        Dim dtTracks As DataTable = funcDialogSelect(strSQL, "Frm_321.Load", intTitelID, intTrackID)
+        Dim dtTracks As DataTable = funcParameterSelect(strSQL, "Frm_321.Load", intTitelID, intTrackID)
         If dtTracks Is Nothing Then Exit Sub
 
         For Each drTrack As DataRow In dtTracks.Rows

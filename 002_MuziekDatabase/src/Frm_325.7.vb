@@ -37,66 +37,6 @@ Partial Public Class Frm_325
 #Region "Database (parameters)"
 
     ''' <summary>
-    ''' Runs a SELECT with its values as parameters @p0, @p1, ... on the current database (MySQL or
-    ''' MDB; OleDb binds them by position). Returns Nothing when the query fails.
-    ''' </summary>
-    Private Function funcLocalGetDataTable(ByVal _SQL As String, ByVal ParamArray _Values() As Object) As DataTable
-        Dim dtResult As New DataTable
-        Try
-            If pub_DB_Server_Type = "MySQL" Then
-                Using cmd As New MySqlCommand(_SQL, pub_MySQL_DatabaseVerbinding)
-                    For i As Integer = 0 To _Values.Length - 1
-                        cmd.Parameters.AddWithValue("@p" & i, If(_Values(i), DBNull.Value))
-                    Next
-                    Using da As New MySqlDataAdapter(cmd)
-                        da.Fill(dtResult)
-                    End Using
-                End Using
-            ElseIf pub_DB_Server_Type = "MDB" Then
-                Using cmd As New OleDb.OleDbCommand(_SQL, pub_MDB_DatabaseVerbinding)
-                    For i As Integer = 0 To _Values.Length - 1
-                        cmd.Parameters.AddWithValue("@p" & i, If(_Values(i), DBNull.Value))
-                    Next
-                    Using da As New OleDb.OleDbDataAdapter(cmd)
-                        da.Fill(dtResult)
-                    End Using
-                End Using
-            End If
-        Catch ex As Exception
-            WriteToLog("", "Frm_325.funcLocalGetDataTable", 0, "EXCEPTION: " & ex.Message & " SQL = '" & _SQL & "'.", True)
-            Return Nothing
-        End Try
-        Return dtResult
-    End Function
-
-    ''' <summary>
-    ''' Runs an INSERT/UPDATE/DELETE with its values as parameters @p0, @p1, ... Returns the number of
-    ''' rows affected, or -1 when the statement fails.
-    ''' </summary>
-    Private Function funcLocalExecute(ByVal _SQL As String, ByVal ParamArray _Values() As Object) As Integer
-        Try
-            If pub_DB_Server_Type = "MySQL" Then
-                Using cmd As New MySqlCommand(_SQL, pub_MySQL_DatabaseVerbinding)
-                    For i As Integer = 0 To _Values.Length - 1
-                        cmd.Parameters.AddWithValue("@p" & i, If(_Values(i), DBNull.Value))
-                    Next
-                    Return cmd.ExecuteNonQuery()
-                End Using
-            ElseIf pub_DB_Server_Type = "MDB" Then
-                Using cmd As New OleDb.OleDbCommand(_SQL, pub_MDB_DatabaseVerbinding)
-                    For i As Integer = 0 To _Values.Length - 1
-                        cmd.Parameters.AddWithValue("@p" & i, If(_Values(i), DBNull.Value))
-                    Next
-                    Return cmd.ExecuteNonQuery()
-                End Using
-            End If
-        Catch ex As Exception
-            WriteToLog("", "Frm_325.funcLocalExecute", 0, "EXCEPTION: " & ex.Message & " SQL = '" & _SQL & "'.", True)
-        End Try
-        Return -1
-    End Function
-
-    ''' <summary>
     ''' A date typed as "dd-mm-jjjj" becomes a Date for the *_SYS columns; anything else (a bare
     ''' year, empty text) becomes NULL.
     ''' </summary>
@@ -239,7 +179,7 @@ Partial Public Class Frm_325
     ''' name found in TBL_101 is kept in strArtistName, so the repair form shows it.
     ''' </summary>
     Public Function funcLocalCheckIfArtistIsNotCorrupt(ByVal _ArtistID As Integer) As Boolean
-        Dim dtArtist As DataTable = funcLocalGetDataTable("SELECT TBL_101.ARTIEST, TBL_501.ARTIEST_ID AS ID_501 FROM TBL_101 LEFT JOIN TBL_501 ON TBL_101.ARTIEST_ID = TBL_501.ARTIEST_ID WHERE TBL_101.ARTIEST_ID = @p0", _ArtistID)
+        Dim dtArtist As DataTable = funcParameterSelect("SELECT TBL_101.ARTIEST, TBL_501.ARTIEST_ID AS ID_501 FROM TBL_101 LEFT JOIN TBL_501 ON TBL_101.ARTIEST_ID = TBL_501.ARTIEST_ID WHERE TBL_101.ARTIEST_ID = @p0", "Frm_325.funcLocalCheckIfArtistIsNotCorrupt", _ArtistID)
 
         If IsNothing(dtArtist) Then Return True         'Geen antwoord van de database: niets repareren
 
@@ -262,7 +202,7 @@ Partial Public Class Frm_325
     ''' artist (a TBL_101 row that is no alias and has no TBL_501 row) that can be repaired.
     ''' </summary>
     Public Function funcLocalCheckArtist(ByVal _ArtistName As String, ByVal _ExcludeArtistID As Integer) As Short
-        Dim dtArtist As DataTable = funcLocalGetDataTable("SELECT TBL_101.ARTIEST_ID, TBL_101.ARTIEST, TBL_101.IS_ALIAS, TBL_501.ARTIEST_ID AS ID_501 FROM TBL_101 LEFT JOIN TBL_501 ON TBL_101.ALIAS_ARTIEST_ID = TBL_501.ARTIEST_ID WHERE TBL_101.ARTIEST = @p0", _ArtistName)
+        Dim dtArtist As DataTable = funcParameterSelect("SELECT TBL_101.ARTIEST_ID, TBL_101.ARTIEST, TBL_101.IS_ALIAS, TBL_501.ARTIEST_ID AS ID_501 FROM TBL_101 LEFT JOIN TBL_501 ON TBL_101.ALIAS_ARTIEST_ID = TBL_501.ARTIEST_ID WHERE TBL_101.ARTIEST = @p0", "Frm_325.funcLocalCheckArtist", _ArtistName)
         Dim intResult As Short = -1
 
         If Not IsNothing(dtArtist) Then
@@ -352,27 +292,27 @@ Partial Public Class Frm_325
         Else
             'Repareren: de TBL_101-rij blijft (of komt terug) onder dezelfde ID, de TBL_501-rij wordt opnieuw gemaakt
             intArtiestID = _ArtistID
-            Dim dtArtist As DataTable = funcLocalGetDataTable("SELECT TBL_101.ARTIEST_ID FROM TBL_101 WHERE TBL_101.ARTIEST_ID = @p0", _ArtistID)
+            Dim dtArtist As DataTable = funcParameterSelect("SELECT TBL_101.ARTIEST_ID FROM TBL_101 WHERE TBL_101.ARTIEST_ID = @p0", "Frm_325.subLocalCreateArtist", _ArtistID)
             If Not IsNothing(dtArtist) AndAlso dtArtist.Rows.Count = 0 Then
-                funcLocalExecute("INSERT INTO TBL_101 (ARTIEST_ID, ARTIEST, IS_ALIAS, ALIAS_ARTIEST_ID) VALUES (@p0, @p1, @p2, @p3)", _ArtistID, txtArtiest.Text, False, _ArtistID)
+                funcParameterExecute("INSERT INTO TBL_101 (ARTIEST_ID, ARTIEST, IS_ALIAS, ALIAS_ARTIEST_ID) VALUES (@p0, @p1, @p2, @p3)", "Frm_325.subLocalCreateArtist", _ArtistID, txtArtiest.Text, False, _ArtistID)
             Else
-                funcLocalExecute("UPDATE TBL_101 SET ARTIEST = @p0, IS_ALIAS = @p1, ALIAS_ARTIEST_ID = @p2 WHERE ARTIEST_ID = @p3", txtArtiest.Text, False, _ArtistID, _ArtistID)
+                funcParameterExecute("UPDATE TBL_101 SET ARTIEST = @p0, IS_ALIAS = @p1, ALIAS_ARTIEST_ID = @p2 WHERE ARTIEST_ID = @p3", "Frm_325.subLocalCreateArtist", txtArtiest.Text, False, _ArtistID, _ArtistID)
             End If
-            funcLocalExecute("DELETE FROM TBL_501 WHERE ARTIEST_ID = @p0", _ArtistID)
+            funcParameterExecute("DELETE FROM TBL_501 WHERE ARTIEST_ID = @p0", "Frm_325.subLocalCreateArtist", _ArtistID)
 
             intRolVerzamelingID = 0
             If lstCollectionOfRoles.Count > 0 Then intRolVerzamelingID = GetMax("ROLVERZAMELING_ID", "TBL_501", "") + 1
 
             With objArtistData
-                funcLocalExecute("INSERT INTO TBL_501 (ARTIEST_ID, DATUMA, DATUMB, ORIGINELENAAM, GESLACHT, PERSOON, BIO, GENRE_ID, CHECK_1, CHECK_2, CHECK_3, CHECK_4, CHECK_5, FOTO, STATUS, DATUM_IN, DATUM_WIJZIG, DATUMA_SYS, DATUMB_SYS, LAND_A_ID, LAND_B_ID, PLAATS_A_ID, PLAATS_B_ID, ROLVERZAMELING_ID, TAAL_ID) " &
-                                 "VALUES (@p0, @p1, @p2, @p3, @p4, @p5, @p6, @p7, @p8, @p9, @p10, @p11, @p12, @p13, @p14, @p15, @p16, @p17, @p18, @p19, @p20, @p21, @p22, @p23, @p24)",
+                funcParameterExecute("INSERT INTO TBL_501 (ARTIEST_ID, DATUMA, DATUMB, ORIGINELENAAM, GESLACHT, PERSOON, BIO, GENRE_ID, CHECK_1, CHECK_2, CHECK_3, CHECK_4, CHECK_5, FOTO, STATUS, DATUM_IN, DATUM_WIJZIG, DATUMA_SYS, DATUMB_SYS, LAND_A_ID, LAND_B_ID, PLAATS_A_ID, PLAATS_B_ID, ROLVERZAMELING_ID, TAAL_ID) " &
+                                 "VALUES (@p0, @p1, @p2, @p3, @p4, @p5, @p6, @p7, @p8, @p9, @p10, @p11, @p12, @p13, @p14, @p15, @p16, @p17, @p18, @p19, @p20, @p21, @p22, @p23, @p24)", "Frm_325.subLocalCreateArtist",
                                  _ArtistID, .strDateA, .strDateB, .strOriginalName, .blIsGenderIsFemale, .blIsPerson, .strArtistInfo, funcLocalIdOrNull(.intGenreID),
                                  .blCheck1, .blCheck2, .blCheck3, False, False, .strFotoPath, .strState, Now, Now, funcLocalDateOrNull(.strDateA), funcLocalDateOrNull(.strDateB),
                                  funcLocalIdOrNull(.intCountry_A_ID), funcLocalIdOrNull(.intCountry_B_ID), funcLocalIdOrNull(.intCity_A_ID), funcLocalIdOrNull(.intCity_B_ID),
                                  funcLocalIdOrNull(intRolVerzamelingID), funcLocalIdOrNull(.intTaalID))
             End With
             For Each objRole As classRoleCollectionItem In lstCollectionOfRoles
-                funcLocalExecute("INSERT INTO TBL_025 (RV_ID, ROL_ID) VALUES (@p0, @p1)", intRolVerzamelingID, objRole.RoleID)
+                funcParameterExecute("INSERT INTO TBL_025 (RV_ID, ROL_ID) VALUES (@p0, @p1)", "Frm_325.subLocalCreateArtist", intRolVerzamelingID, objRole.RoleID)
             Next
         End If
 
@@ -391,11 +331,11 @@ Partial Public Class Frm_325
         intGenreID = funcLocalGenreID()
         intNativeLanguageID = funcLocalLanguageID()
 
-        funcLocalExecute("UPDATE TBL_101 SET ARTIEST = @p0 WHERE ARTIEST_ID = @p1", txtArtiest.Text, intArtiestID)
+        funcParameterExecute("UPDATE TBL_101 SET ARTIEST = @p0 WHERE ARTIEST_ID = @p1", "Frm_325.subLocalUpdateArtist", txtArtiest.Text, intArtiestID)
 
-        funcLocalExecute("UPDATE TBL_501 SET DATUMA = @p0, DATUMB = @p1, ORIGINELENAAM = @p2, GESLACHT = @p3, PERSOON = @p4, BIO = @p5, GENRE_ID = @p6, " &
+        funcParameterExecute("UPDATE TBL_501 SET DATUMA = @p0, DATUMB = @p1, ORIGINELENAAM = @p2, GESLACHT = @p3, PERSOON = @p4, BIO = @p5, GENRE_ID = @p6, " &
                          "CHECK_1 = @p7, CHECK_2 = @p8, CHECK_3 = @p9, FOTO = @p10, STATUS = @p11, DATUM_WIJZIG = @p12, DATUMA_SYS = @p13, DATUMB_SYS = @p14, " &
-                         "LAND_A_ID = @p15, LAND_B_ID = @p16, PLAATS_A_ID = @p17, PLAATS_B_ID = @p18, TAAL_ID = @p19 WHERE ARTIEST_ID = @p20",
+                         "LAND_A_ID = @p15, LAND_B_ID = @p16, PLAATS_A_ID = @p17, PLAATS_B_ID = @p18, TAAL_ID = @p19 WHERE ARTIEST_ID = @p20", "Frm_325.subLocalUpdateArtist",
                          If(blArtiestIsPersoon, txtDatumA.Text, ""), If(blArtiestIsPersoon, txtDatumB.Text, ""), If(blArtiestIsPersoon, txtEigenNaam.Text, ""),
                          blArtiestIsPersoon And rbVrouw.Checked, blArtiestIsPersoon, funcLocalBiography(), funcLocalIdOrNull(intGenreID),
                          chk1.Checked, chk2.Checked, chk3.Checked, NZ_str(strFotoPad, ""), If(chkArtistVerified.Checked, "GECONTROLEERD", "NIET_GECONTROLEERD"), Now,
@@ -464,21 +404,21 @@ Partial Public Class Frm_325
         Dim intDeleted As Integer = 0
 
         For Each objRole As classRoleCollectionItem In _Roles.FindAll(Function(x) x.DatabaseAction = enumDatabaseAction.Deleted)
-            funcLocalExecute("DELETE FROM TBL_025 WHERE RV_ID = @p0 AND ROL_ID = @p1", _RoleCollectionID, objRole.RoleID)
+            funcParameterExecute("DELETE FROM TBL_025 WHERE RV_ID = @p0 AND ROL_ID = @p1", "Frm_325.subLocalRolesWrite", _RoleCollectionID, objRole.RoleID)
             intDeleted += 1
         Next
 
         For Each objRole As classRoleCollectionItem In _Roles.FindAll(Function(x) x.DatabaseAction = enumDatabaseAction.Created)
             If _RoleCollectionID = 0 Then
                 _RoleCollectionID = GetMax("ROLVERZAMELING_ID", "TBL_501", "") + 1
-                funcLocalExecute("UPDATE TBL_501 SET ROLVERZAMELING_ID = @p0 WHERE ARTIEST_ID = @p1", _RoleCollectionID, _ArtistID)
+                funcParameterExecute("UPDATE TBL_501 SET ROLVERZAMELING_ID = @p0 WHERE ARTIEST_ID = @p1", "Frm_325.subLocalRolesWrite", _RoleCollectionID, _ArtistID)
             End If
-            funcLocalExecute("INSERT INTO TBL_025 (RV_ID, ROL_ID) VALUES (@p0, @p1)", _RoleCollectionID, objRole.RoleID)
+            funcParameterExecute("INSERT INTO TBL_025 (RV_ID, ROL_ID) VALUES (@p0, @p1)", "Frm_325.subLocalRolesWrite", _RoleCollectionID, objRole.RoleID)
             intCreated += 1
         Next
 
         If _RoleCollectionID <> 0 And _Roles.FindAll(Function(x) x.DatabaseAction <> enumDatabaseAction.Deleted).Count = 0 Then
-            funcLocalExecute("UPDATE TBL_501 SET ROLVERZAMELING_ID = NULL WHERE ARTIEST_ID = @p0", _ArtistID)
+            funcParameterExecute("UPDATE TBL_501 SET ROLVERZAMELING_ID = NULL WHERE ARTIEST_ID = @p0", "Frm_325.subLocalRolesWrite", _ArtistID)
             _RoleCollectionID = 0
         End If
 
@@ -494,15 +434,15 @@ Partial Public Class Frm_325
         Dim intRoleAmount As Integer = DoCount("CREDIT_ID", "TBL_033", "CREDIT_VERZAMELING_ID = " & _TrackCredit.CreditCollectionID, pub_DB_Server_Type)
 
         If intRoleAmount = 1 Then
-            funcLocalExecute("DELETE FROM TBL_033 WHERE CREDIT_VERZAMELING_ID = @p0", _TrackCredit.CreditCollectionID)
-            funcLocalExecute("UPDATE TBL_503 SET CREDITVERZAMELING_ID = NULL WHERE TRACK_ID = @p0", _TrackCredit.AlbumOrTrackID)
+            funcParameterExecute("DELETE FROM TBL_033 WHERE CREDIT_VERZAMELING_ID = @p0", "Frm_325.subLocalTrackCreditDelete", _TrackCredit.CreditCollectionID)
+            funcParameterExecute("UPDATE TBL_503 SET CREDITVERZAMELING_ID = NULL WHERE TRACK_ID = @p0", "Frm_325.subLocalTrackCreditDelete", _TrackCredit.AlbumOrTrackID)
             For Each objCreditItem As classAlbumOrTrackCreditItem In _TrackCredit.ListOfCredits
-                funcLocalExecute("DELETE FROM TBL_034 WHERE CREDIT_ID = @p0", objCreditItem.CreditID)
+                funcParameterExecute("DELETE FROM TBL_034 WHERE CREDIT_ID = @p0", "Frm_325.subLocalTrackCreditDelete", objCreditItem.CreditID)
             Next
         ElseIf intRoleAmount > 1 Then
             For Each objCreditItem As classAlbumOrTrackCreditItem In _TrackCredit.ListOfCredits
-                funcLocalExecute("DELETE FROM TBL_033 WHERE CREDIT_VERZAMELING_ID = @p0 AND CREDIT_ID = @p1", _TrackCredit.CreditCollectionID, objCreditItem.CreditID)
-                funcLocalExecute("DELETE FROM TBL_034 WHERE CREDIT_ID = @p0", objCreditItem.CreditID)
+                funcParameterExecute("DELETE FROM TBL_033 WHERE CREDIT_VERZAMELING_ID = @p0 AND CREDIT_ID = @p1", "Frm_325.subLocalTrackCreditDelete", _TrackCredit.CreditCollectionID, objCreditItem.CreditID)
+                funcParameterExecute("DELETE FROM TBL_034 WHERE CREDIT_ID = @p0", "Frm_325.subLocalTrackCreditDelete", objCreditItem.CreditID)
             Next
         End If
 

@@ -34,7 +34,7 @@ Public Class Frm_401
         If interface_intAlbumID <> 0 Then
             Dim objMediumType As ClassOfMediumType = GetMediumtypePropertiesNEW(NZ_int(DoLookUp("MEDIUMTYPE_ID", "TBL_502", "ALBUM_ID = " & interface_intAlbumID), 0))
             Dim blSides As Boolean = objMediumType IsNot Nothing AndAlso objMediumType.Type = enumMediumType.Analoog
-            Dim dtTracks As DataTable = funcDialogSelect("SELECT TBL_503.TRACK_ID, TBL_503.DISC_OR_SIDE, TBL_503.TRACKNUMMER, TBL_102.TITEL " &
+            Dim dtTracks As DataTable = funcParameterSelect("SELECT TBL_503.TRACK_ID, TBL_503.DISC_OR_SIDE, TBL_503.TRACKNUMMER, TBL_102.TITEL " &
                                                          "FROM TBL_503 LEFT JOIN TBL_102 ON TBL_503.TITEL_ID = TBL_102.TITEL_ID " &
                                                          "WHERE TBL_503.ALBUM_ID = ? ORDER BY TBL_503.DISC_OR_SIDE, TBL_503.TRACKNUMMER, TBL_503.TRACK_ID",
                                                          "Frm_401.FillTracks", interface_intAlbumID)
@@ -66,7 +66,7 @@ Public Class Frm_401
         Dim intFailed As Integer = 0
         For Each lstvItem As ListViewItem In lstvTracks.Items
             If lstvItem.SubItems(1).Text = lstvItem.SubItems(2).Text Then Continue For
-            If funcDialogExecute("UPDATE TBL_503 SET TBL_503.TRACKNUMMER = ? WHERE TBL_503.TRACK_ID = ? AND TBL_503.ALBUM_ID = ?", "Frm_401.Renumber",
+            If funcParameterExecute("UPDATE TBL_503 SET TBL_503.TRACKNUMMER = ? WHERE TBL_503.TRACK_ID = ? AND TBL_503.ALBUM_ID = ?", "Frm_401.Renumber",
                                  CInt(lstvItem.SubItems(2).Text), CInt(lstvItem.Tag), interface_intAlbumID) > 0 Then
                 intModified += 1
             Else

@@ -43,9 +43,9 @@ Public Class Frm_408
     ''' written.
     ''' </summary>
     Private Function funcDuplicateAlbum(ByVal intAlbumID As Integer) As Integer
-        Dim dtAlbum As DataTable = funcDialogSelect("SELECT * FROM TBL_502 WHERE TBL_502.ALBUM_ID = ?", "Frm_408.Duplicate", intAlbumID)
+        Dim dtAlbum As DataTable = funcParameterSelect("SELECT * FROM TBL_502 WHERE TBL_502.ALBUM_ID = ?", "Frm_408.Duplicate", intAlbumID)
         If dtAlbum Is Nothing OrElse dtAlbum.Rows.Count = 0 Then Return 0
-        Dim dtTracks As DataTable = funcDialogSelect("SELECT * FROM TBL_503 WHERE TBL_503.ALBUM_ID = ? ORDER BY TBL_503.TRACK_ID", "Frm_408.Duplicate", intAlbumID)
+        Dim dtTracks As DataTable = funcParameterSelect("SELECT * FROM TBL_503 WHERE TBL_503.ALBUM_ID = ? ORDER BY TBL_503.TRACK_ID", "Frm_408.Duplicate", intAlbumID)
         If dtTracks Is Nothing Then Return 0
 
         Dim dtNow As Date = Now
@@ -86,7 +86,7 @@ Public Class Frm_408
         Next
         Dim strSQL As String = "INSERT INTO " & strTable & " ( " & String.Join(", ", lstColumns) & " ) VALUES ( " &
                                String.Join(", ", Enumerable.Repeat("?", lstColumns.Count)) & " )"
-        Return funcDialogExecute(strSQL, "Frm_408.CopyRow", lstValues.ToArray) = 1
+        Return funcParameterExecute(strSQL, "Frm_408.CopyRow", lstValues.ToArray) = 1
     End Function
 
 End Class

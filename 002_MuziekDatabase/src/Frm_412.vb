@@ -40,8 +40,8 @@ Public Class Frm_412
             Exit Sub
         End If
 
-        If funcDialogExecute("UPDATE TBL_502 SET TBL_502.MEDIUMTYPE_ID = ? WHERE TBL_502.ALBUM_ID = ?", "Frm_412.Change", intMediumTypeID, intAlbumID) < 0 OrElse
-           funcDialogExecute("UPDATE TBL_503 SET TBL_503.MEDIUMTYPE_ID = ? WHERE TBL_503.ALBUM_ID = ?", "Frm_412.Change", intMediumTypeID, intAlbumID) < 0 Then
+        If funcParameterExecute("UPDATE TBL_502 SET TBL_502.MEDIUMTYPE_ID = ? WHERE TBL_502.ALBUM_ID = ?", "Frm_412.Change", intMediumTypeID, intAlbumID) < 0 OrElse
+           funcParameterExecute("UPDATE TBL_503 SET TBL_503.MEDIUMTYPE_ID = ? WHERE TBL_503.ALBUM_ID = ?", "Frm_412.Change", intMediumTypeID, intAlbumID) < 0 Then
             lblMelding.Text = "Het mediumtype kon niet gewijzigd worden."
             Exit Sub
         End If

@@ -19,7 +19,7 @@ Public Class Frm_700
     Public Sub subRefreshList()
         lstvMediumtypes.BeginUpdate()
         lstvMediumtypes.Items.Clear()
-        Dim dtTypes As DataTable = funcDialogSelect("SELECT TBL_014.MEDIUMTYPE_ID, TBL_014.NAME, TBL_014.MEDIUM_TYPE, TBL_014.COUNT_OF_DISCS_OR_SIDES, TBL_014.SYS_MEDIUMTYPE, " &
+        Dim dtTypes As DataTable = funcParameterSelect("SELECT TBL_014.MEDIUMTYPE_ID, TBL_014.NAME, TBL_014.MEDIUM_TYPE, TBL_014.COUNT_OF_DISCS_OR_SIDES, TBL_014.SYS_MEDIUMTYPE, " &
                                                     "(SELECT COUNT(*) FROM TBL_502 WHERE TBL_502.MEDIUMTYPE_ID = TBL_014.MEDIUMTYPE_ID) AS AANTAL " &
                                                     "FROM TBL_014 ORDER BY TBL_014.NAME", "Frm_700.Refresh")
         If dtTypes IsNot Nothing Then
@@ -59,7 +59,7 @@ Public Class Frm_700
             lblMelding.Text = "Vul een naam in."
             Return False
         End If
-        Dim dtSame As DataTable = funcDialogSelect("SELECT TBL_014.MEDIUMTYPE_ID FROM TBL_014 WHERE UCASE(TBL_014.NAME) = ? AND TBL_014.MEDIUMTYPE_ID <> ?",
+        Dim dtSame As DataTable = funcParameterSelect("SELECT TBL_014.MEDIUMTYPE_ID FROM TBL_014 WHERE UCASE(TBL_014.NAME) = ? AND TBL_014.MEDIUMTYPE_ID <> ?",
                                                    "Frm_700.CheckName", strName.ToUpper, intOwnID)
         If dtSame Is Nothing OrElse dtSame.Rows.Count > 0 Then
             lblMelding.Text = "Er bestaat al een mediumtype """ & strName & """."
@@ -69,7 +69,7 @@ Public Class Frm_700
     End Function
 
     Private Function funcLocalIsSystemType(ByVal intMediumTypeID As Integer) As Boolean
-        Dim dtType As DataTable = funcDialogSelect("SELECT TBL_014.SYS_MEDIUMTYPE FROM TBL_014 WHERE TBL_014.MEDIUMTYPE_ID = ?", "Frm_700.IsSystemType", intMediumTypeID)
+        Dim dtType As DataTable = funcParameterSelect("SELECT TBL_014.SYS_MEDIUMTYPE FROM TBL_014 WHERE TBL_014.MEDIUMTYPE_ID = ?", "Frm_700.IsSystemType", intMediumTypeID)
         Return dtType IsNot Nothing AndAlso dtType.Rows.Count > 0 AndAlso NZ_bl(dtType.Rows(0)("SYS_MEDIUMTYPE"), False)
     End Function
 
@@ -77,7 +77,7 @@ Public Class Frm_700
         Dim strName As String = txtNaam.Text.Trim
         If Not funcLocalCheckName(strName, 0) Then Exit Sub
         Dim intNewID As Integer = GetMax("MEDIUMTYPE_ID", "TBL_014") + 1
-        If funcDialogExecute("INSERT INTO TBL_014 ( MEDIUMTYPE_ID, NAME, MEDIUM_TYPE, COUNT_OF_DISCS_OR_SIDES, SYS_MEDIUMTYPE ) VALUES ( ?, ?, ?, ?, ? )", "Frm_700.Add",
+        If funcParameterExecute("INSERT INTO TBL_014 ( MEDIUMTYPE_ID, NAME, MEDIUM_TYPE, COUNT_OF_DISCS_OR_SIDES, SYS_MEDIUMTYPE ) VALUES ( ?, ?, ?, ?, ? )", "Frm_700.Add",
                              intNewID, strName, cbSoort.Text, CInt(nudAantal.Value), False) = 1 Then
             lblMelding.Text = ""
             subRefreshList()
@@ -98,7 +98,7 @@ Public Class Frm_700
         End If
         Dim strName As String = txtNaam.Text.Trim
         If Not funcLocalCheckName(strName, intMediumTypeID) Then Exit Sub
-        If funcDialogExecute("UPDATE TBL_014 SET TBL_014.NAME = ?, TBL_014.MEDIUM_TYPE = ?, TBL_014.COUNT_OF_DISCS_OR_SIDES = ? WHERE TBL_014.MEDIUMTYPE_ID = ?", "Frm_700.Edit",
+        If funcParameterExecute("UPDATE TBL_014 SET TBL_014.NAME = ?, TBL_014.MEDIUM_TYPE = ?, TBL_014.COUNT_OF_DISCS_OR_SIDES = ? WHERE TBL_014.MEDIUMTYPE_ID = ?", "Frm_700.Edit",
                              strName, cbSoort.Text, CInt(nudAantal.Value), intMediumTypeID) >= 0 Then
             lblMelding.Text = ""
             subRefreshList()
@@ -122,7 +122,7 @@ Public Class Frm_700
             lblMelding.Text = "Dit mediumtype is in gebruik en kan niet verwijderd worden."
             Exit Sub
         End If
-        If funcDialogExecute("DELETE FROM TBL_014 WHERE TBL_014.MEDIUMTYPE_ID = ?", "Frm_700.Delete", intMediumTypeID) = 1 Then
+        If funcParameterExecute("DELETE FROM TBL_014 WHERE TBL_014.MEDIUMTYPE_ID = ?", "Frm_700.Delete", intMediumTypeID) = 1 Then
             lblMelding.Text = ""
             txtNaam.Text = ""
             subRefreshList()

@@ -91,10 +91,10 @@ Public Class Frm_703
             Case enumModifyAttribute.VERSION
                 Return funcUpdateVersion(strNewValue, intID)
             Case enumModifyAttribute.LANGUAGE
-                Return funcDialogExecute("UPDATE TBL_108 SET TBL_108.TAAL = ? WHERE TBL_108.TAAL_ID = ?", "Frm_703.Rename",
+                Return funcParameterExecute("UPDATE TBL_108 SET TBL_108.TAAL = ? WHERE TBL_108.TAAL_ID = ?", "Frm_703.Rename",
                                          ReturnMaxLengte(strNewValue, 100), intID) > 0
             Case enumModifyAttribute.SHOP
-                Return funcDialogExecute("UPDATE TBL_109 SET TBL_109.WINKEL = ? WHERE TBL_109.WINKEL_ID = ?", "Frm_703.Rename",
+                Return funcParameterExecute("UPDATE TBL_109 SET TBL_109.WINKEL = ? WHERE TBL_109.WINKEL_ID = ?", "Frm_703.Rename",
                                          ReturnMaxLengte(strNewValue, 100), intID) > 0
         End Select
         Return False
@@ -126,7 +126,7 @@ Public Class Frm_703
             Case enumModifyAttribute.SHOP
                 If String.IsNullOrEmpty(strNewValue) Then Return 0
                 Dim intNewID As Integer = GetMax("WINKEL_ID", "TBL_109", "") + 1
-                If funcDialogExecute("INSERT INTO TBL_109 ( WINKEL_ID, WINKEL ) VALUES ( ?, ? )", "Frm_703.Create",
+                If funcParameterExecute("INSERT INTO TBL_109 ( WINKEL_ID, WINKEL ) VALUES ( ?, ? )", "Frm_703.Create",
                                      intNewID, ReturnMaxLengte(strNewValue, 100)) > 0 Then
                     Return intNewID
                 End If
@@ -167,7 +167,7 @@ Public Class Frm_703
         Dim dicCount As New Dictionary(Of String, Integer)
         For Each strReference As String In arrReferences
             Dim strTable As String = strReference.Substring(0, strReference.IndexOf("."c))
-            Dim dtResult As DataTable = funcDialogSelect("SELECT COUNT(*) AS AANTAL FROM " & strTable & " WHERE " & strReference & " = ?",
+            Dim dtResult As DataTable = funcParameterSelect("SELECT COUNT(*) AS AANTAL FROM " & strTable & " WHERE " & strReference & " = ?",
                                                          "Frm_703.Usage", interface_AttributeOldID)
             If dtResult IsNot Nothing AndAlso dtResult.Rows.Count > 0 Then
                 If Not dicCount.ContainsKey(strTable) Then dicCount(strTable) = 0

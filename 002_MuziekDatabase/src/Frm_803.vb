@@ -40,7 +40,7 @@ Public Class Frm_803
             Dim strTable As String = arrLocalAttributes(intAttribute, 0)
             Dim strIDColumn As String = arrLocalAttributes(intAttribute, 1)
             Dim strTextColumn As String = arrLocalAttributes(intAttribute, 2)
-            Dim dtValues As DataTable = funcDialogSelect("SELECT " & strTable & "." & strIDColumn & ", " & strTable & "." & strTextColumn & " FROM " & strTable &
+            Dim dtValues As DataTable = funcParameterSelect("SELECT " & strTable & "." & strIDColumn & ", " & strTable & "." & strTextColumn & " FROM " & strTable &
                                                          " ORDER BY " & strTable & "." & strTextColumn, "Frm_803.Preview")
             If dtValues IsNot Nothing Then
                 For Each drValue As DataRow In dtValues.Rows
@@ -71,7 +71,7 @@ Public Class Frm_803
 
         Cursor = Cursors.WaitCursor
         For Each lstvItem As ListViewItem In lstvWaarden.CheckedItems
-            If funcDialogExecute(strSQL, "Frm_803.Convert", lstvItem.SubItems(1).Text, CInt(lstvItem.Tag)) >= 0 Then
+            If funcParameterExecute(strSQL, "Frm_803.Convert", lstvItem.SubItems(1).Text, CInt(lstvItem.Tag)) >= 0 Then
                 intConverted += 1
             Else
                 intFailed += 1

@@ -91,7 +91,7 @@ Public Class Frm_806
     ''' </summary>
     Private Sub subLocalFillList()
         lstvStoredSearches.Items.Clear()
-        Dim dtSearches As DataTable = funcTrackGetDataTable("SELECT TBL_020.ID, TBL_020.NAME, TBL_020.DESCRIPTION FROM TBL_020 WHERE TBL_020.TYPE = @TYPE ORDER BY TBL_020.NAME", strType)
+        Dim dtSearches As DataTable = funcParameterSelect("SELECT TBL_020.ID, TBL_020.NAME, TBL_020.DESCRIPTION FROM TBL_020 WHERE TBL_020.TYPE = @TYPE ORDER BY TBL_020.NAME", "Frm_806.subLocalFillList", strType)
         If IsNothing(dtSearches) Then Exit Sub
         For Each dr As DataRow In dtSearches.Rows
             Dim lvwItem As New ListViewItem(NZ_str(dr("NAME"), ""))
@@ -148,15 +148,15 @@ Public Class Frm_806
         If Not IsNothing(xmlDescription) Then xmlDescription.InnerText = _Description
         strXML = xmlSource.InnerXml
 
-        Dim dtExisting As DataTable = funcTrackGetDataTable("SELECT TBL_020.ID FROM TBL_020 WHERE TBL_020.TYPE = @TYPE AND TBL_020.NAME = @NAME", strType, _Name)
+        Dim dtExisting As DataTable = funcParameterSelect("SELECT TBL_020.ID FROM TBL_020 WHERE TBL_020.TYPE = @TYPE AND TBL_020.NAME = @NAME", "Frm_806.funcSaveStoredSearch", strType, _Name)
         If IsNothing(dtExisting) Then Return False
 
         If dtExisting.Rows.Count > 0 Then
             intStoredSearchID = NZ_int(dtExisting.Rows(0)("ID"), 0)
-            funcTrackRunSQL("UPDATE TBL_020 SET DESCRIPTION = @DESCRIPTION, XML = @XML WHERE ID = @ID", _Description, strXML, intStoredSearchID)
+            funcParameterRun("UPDATE TBL_020 SET DESCRIPTION = @DESCRIPTION, XML = @XML WHERE ID = @ID", _Description, strXML, intStoredSearchID)
         Else
             intStoredSearchID = GetMax("ID", "TBL_020", "") + 1
-            funcTrackRunSQL("INSERT INTO TBL_020 (ID, TYPE, NAME, DESCRIPTION, XML) VALUES (@ID, @TYPE, @NAME, @DESCRIPTION, @XML)", intStoredSearchID, strType, _Name, _Description, strXML)
+            funcParameterRun("INSERT INTO TBL_020 (ID, TYPE, NAME, DESCRIPTION, XML) VALUES (@ID, @TYPE, @NAME, @DESCRIPTION, @XML)", intStoredSearchID, strType, _Name, _Description, strXML)
         End If
         strSearchName = _Name
         Return True
@@ -168,7 +168,7 @@ Public Class Frm_806
     ''' interface_intStoredSearchID.
     ''' </summary>
     Public Function funcOpenStoredSearch(ByVal _ID As Integer) As Boolean
-        Dim dtSearch As DataTable = funcTrackGetDataTable("SELECT TBL_020.NAME, TBL_020.XML FROM TBL_020 WHERE TBL_020.ID = @ID", _ID)
+        Dim dtSearch As DataTable = funcParameterSelect("SELECT TBL_020.NAME, TBL_020.XML FROM TBL_020 WHERE TBL_020.ID = @ID", "Frm_806.funcOpenStoredSearch", _ID)
         If IsNothing(dtSearch) OrElse dtSearch.Rows.Count = 0 Then Return False
         intStoredSearchID = _ID
         strSearchName = NZ_str(dtSearch.Rows(0)("NAME"), "")
@@ -180,7 +180,7 @@ Public Class Frm_806
         If lstvStoredSearches.SelectedItems.Count <> 1 Then Exit Sub
         Dim lvwItem As ListViewItem = lstvStoredSearches.SelectedItems(0)
         If CustomMessagebox(Me.Text, Me, "Wil je de zoekopdracht " & lvwItem.Text & " verwijderen?", enumButtonType.TypeYesNo, enumIconType.TypeQuestion) Then
-            funcTrackRunSQL("DELETE FROM TBL_020 WHERE ID = @ID", CInt(lvwItem.Tag))
+            funcParameterRun("DELETE FROM TBL_020 WHERE ID = @ID", CInt(lvwItem.Tag))
             If CInt(lvwItem.Tag) = intStoredSearchID Then intStoredSearchID = 0
             lvwItem.Remove()
             txtName.Text = ""

@@ -43,7 +43,7 @@ Public Class Frm_809
             Case 3 : strSQL = "SELECT TBL_029.SOUND_FILE AS BESTAND FROM TBL_029 WHERE TBL_029.SOUND_FILE IS NOT NULL"
         End Select
         If strSQL = "" Then Return hsUsed
-        Dim dtUsed As DataTable = funcDialogSelect(strSQL, "Frm_809.UsedNames")
+        Dim dtUsed As DataTable = funcParameterSelect(strSQL, "Frm_809.UsedNames")
         If dtUsed Is Nothing Then Return Nothing
         For Each drUsed As DataRow In dtUsed.Rows
             Dim strName As String = NZ_str(drUsed("BESTAND"), "").Trim

@@ -22,7 +22,7 @@ Friend Module _Mod_AlbumKeuze
     Friend Sub subFillAlbumComboBox(ByVal cbAlbum As ComboBox, ByVal intAlbumID As Integer)
         cbAlbum.BeginUpdate()
         cbAlbum.Items.Clear()
-        Dim dtAlbums As DataTable = funcDialogSelect("SELECT TBL_502.ALBUM_ID, TBL_101.ARTIEST, TBL_102.TITEL, TBL_502.MEDIUMJAAR, TBL_014.NAME " &
+        Dim dtAlbums As DataTable = funcParameterSelect("SELECT TBL_502.ALBUM_ID, TBL_101.ARTIEST, TBL_102.TITEL, TBL_502.MEDIUMJAAR, TBL_014.NAME " &
                                                      "FROM ((TBL_502 LEFT JOIN TBL_101 ON TBL_502.ARTIEST_ID = TBL_101.ARTIEST_ID) " &
                                                      "LEFT JOIN TBL_102 ON TBL_502.TITEL_ID = TBL_102.TITEL_ID) " &
                                                      "LEFT JOIN TBL_014 ON TBL_502.MEDIUMTYPE_ID = TBL_014.MEDIUMTYPE_ID " &
@@ -62,7 +62,7 @@ Friend Module _Mod_AlbumKeuze
     ''' </summary>
     Friend Sub subFillMediumTypeComboBox(ByVal cbMediumtype As ComboBox, ByVal intMediumTypeID As Integer)
         cbMediumtype.Items.Clear()
-        Dim dtTypes As DataTable = funcDialogSelect("SELECT TBL_014.MEDIUMTYPE_ID, TBL_014.NAME FROM TBL_014 ORDER BY TBL_014.NAME", "_Mod_AlbumKeuze.subFillMediumTypeComboBox")
+        Dim dtTypes As DataTable = funcParameterSelect("SELECT TBL_014.MEDIUMTYPE_ID, TBL_014.NAME FROM TBL_014 ORDER BY TBL_014.NAME", "_Mod_AlbumKeuze.subFillMediumTypeComboBox")
         If dtTypes Is Nothing Then Exit Sub
         For Each drType As DataRow In dtTypes.Rows
             Dim objType As New classKeuze With {.ID = NZ_int(drType("MEDIUMTYPE_ID"), 0), .Omschrijving = NZ_str(drType("NAME"), "")}

@@ -552,22 +552,10 @@ Module _Mod_Discogs
 
 #Region "Synchronised table TBL_035"
     Private Function funcLocalRunTBL035(ByVal strSQL As String, ByVal blScalar As Boolean, ByVal ParamArray arrValues As Object()) As Object
-        ' The values go in as parameters @p0, @p1, ... (OleDb takes them in order as "?").
-        If pub_DB_Server_Type = "MDB" Then
-            Dim cmd As New OleDbCommand(System.Text.RegularExpressions.Regex.Replace(strSQL, "@p\d+", "?"), pub_MDB_DatabaseVerbinding)
-            For Each m As System.Text.RegularExpressions.Match In System.Text.RegularExpressions.Regex.Matches(strSQL, "@p(\d+)")
-                cmd.Parameters.AddWithValue(m.Value, If(arrValues(CInt(m.Groups(1).Value)), DBNull.Value))
-            Next
+        Using cmd As IDbCommand = funcParameterCommand(strSQL, arrValues)
             If blScalar Then Return cmd.ExecuteScalar()
             Return cmd.ExecuteNonQuery()
-        Else
-            Dim cmd As New MySqlCommand(strSQL, pub_MySQL_DatabaseVerbinding)
-            For intCounter As Integer = 0 To arrValues.Length - 1
-                cmd.Parameters.AddWithValue("@p" & intCounter, If(arrValues(intCounter), DBNull.Value))
-            Next
-            If blScalar Then Return cmd.ExecuteScalar()
-            Return cmd.ExecuteNonQuery()
-        End If
+        End Using
     End Function
 
     ''' <summary>

@@ -139,73 +139,15 @@ Module _Mod_Track
 
         Return intRowsAffected
     End Function
-    ''' <summary>
-    ''' Runs a SELECT on the current database; the values fill the @-parameters of strSQL in the order
-    ''' they appear (Access binds by position). Returns Nothing when the query fails.
-    ''' </summary>
-    Public Function funcTrackGetDataTable(ByVal strSQL As String, ByVal ParamArray objValues() As Object) As DataTable
-        Dim dtResult As New DataTable
-        Try
-            If pub_DB_Server_Type = "MDB" Then
-                Using objCommand As New OleDb.OleDbCommand(strSQL, pub_MDB_DatabaseVerbinding)
-                    funcTrackAddParameters(objCommand, strSQL, objValues)
-                    Using objAdapter As New OleDb.OleDbDataAdapter(objCommand)
-                        objAdapter.Fill(dtResult)
-                    End Using
-                End Using
-            ElseIf pub_DB_Server_Type = "MySQL" Then
-                Using objCommand As New MySql.Data.MySqlClient.MySqlCommand(strSQL, pub_MySQL_DatabaseVerbinding)
-                    funcTrackAddParameters(objCommand, strSQL, objValues)
-                    Using objAdapter As New MySql.Data.MySqlClient.MySqlDataAdapter(objCommand)
-                        objAdapter.Fill(dtResult)
-                    End Using
-                End Using
-            End If
-        Catch ex As Exception
-            ns_Functions.WriteToLog("", "_Mod_Track.funcTrackGetDataTable", 0, ex.Message & " (" & strSQL & ")", True)
-            Return Nothing
-        End Try
-        Return dtResult
-    End Function
-
-    ''' <summary>
-    ''' Runs an INSERT/UPDATE/DELETE with @-parameters on the current database; returns the rows affected.
-    ''' </summary>
-    Public Function funcTrackRunSQL(ByVal strSQL As String, ByVal ParamArray objValues() As Object) As Integer
-        If pub_DB_Server_Type = "MDB" Then
-            Using objCommand As New OleDb.OleDbCommand(strSQL, pub_MDB_DatabaseVerbinding)
-                funcTrackAddParameters(objCommand, strSQL, objValues)
-                Return objCommand.ExecuteNonQuery()
-            End Using
-        ElseIf pub_DB_Server_Type = "MySQL" Then
-            Using objCommand As New MySql.Data.MySqlClient.MySqlCommand(strSQL, pub_MySQL_DatabaseVerbinding)
-                funcTrackAddParameters(objCommand, strSQL, objValues)
-                Return objCommand.ExecuteNonQuery()
-            End Using
-        End If
-        Return 0
-    End Function
 
     ''' <summary>
     ''' The text of one field of the row with the given ID, "" when there is none (ID 0 included).
     ''' </summary>
     Public Function funcTrackGetName(ByVal strField As String, ByVal strTable As String, ByVal strIDField As String, ByVal intID As Integer) As String
         If intID = 0 Then Return ""
-        Dim dtResult As DataTable = funcTrackGetDataTable("SELECT " & strTable & "." & strField & " FROM " & strTable & " WHERE " & strTable & "." & strIDField & " = @ID", intID)
+        Dim dtResult As DataTable = funcParameterSelect("SELECT " & strTable & "." & strField & " FROM " & strTable & " WHERE " & strTable & "." & strIDField & " = @ID", "_Mod_Track.funcTrackGetName", intID)
         If IsNothing(dtResult) OrElse dtResult.Rows.Count = 0 Then Return ""
         Return ns_Functions.NZ_str(dtResult.Rows(0)(0), "")
     End Function
 
-    Private Sub funcTrackAddParameters(ByVal objCommand As System.Data.Common.DbCommand, ByVal strSQL As String, ByVal objValues() As Object)
-        Dim lstNames As New List(Of String)
-        For Each m As System.Text.RegularExpressions.Match In System.Text.RegularExpressions.Regex.Matches(strSQL, "@[A-Za-z0-9_]+")
-            If Not lstNames.Contains(m.Value) Or pub_DB_Server_Type = "MDB" Then lstNames.Add(m.Value)
-        Next
-        For intIndex As Integer = 0 To Math.Min(lstNames.Count, objValues.Length) - 1
-            Dim objParameter As System.Data.Common.DbParameter = objCommand.CreateParameter()
-            objParameter.ParameterName = lstNames(intIndex)
-            objParameter.Value = If(objValues(intIndex), DBNull.Value)
-            objCommand.Parameters.Add(objParameter)
-        Next
-    End Sub
 End Module

@@ -39,7 +39,7 @@ Namespace MuziekDatabase.Functions
                 "AANSCHAFDATUM_SYS, ONTVANGSTDATUM_SYS, DISCOGS_ID, OPNAME_DATUM_SYS, UITVOERING_ID ) " &
                 "VALUES ( ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ? )"
 
-            Dim intRows As Integer = funcLocalExecute(strSQL, "DoSaveAlbumGegevens",
+            Dim intRows As Integer = funcParameterExecute(strSQL, "ns_Functions.DoSaveAlbumGegevens",
                 intNewAlbumID, funcLocalID(_intTitelID), funcLocalID(_intArtiestID), funcLocalID(_intMediumTypeID), funcLocalID(_intMediumNummer),
                 ReturnMaxLengte(NZ_str(_strJaar, ""), 4), funcLocalID(_intGenreID), funcLocalID(_intLabelID), dtNow, dtNow,
                 objPrice, _blIncompleet, _blGeremasterd, ReturnMaxLengte(NZ_str(_strBestelNummer, ""), 50), funcLocalID(_intKwaliteitID), _blInVerzameling,
@@ -93,7 +93,7 @@ Namespace MuziekDatabase.Functions
                 "REMSCHIJFDATUM_SYS, MUZIEKUITGEVER_ID, MOOD, UITVOERING_ID, DISC_OR_SIDE ) " &
                 "VALUES ( ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ? )"
 
-            Dim intRows As Integer = funcLocalExecute(strSQL, "DoSaveTrackGegevens",
+            Dim intRows As Integer = funcParameterExecute(strSQL, "ns_Functions.DoSaveTrackGegevens",
                 intNewTrackID, funcLocalID(_intTitelID), funcLocalID(_intArtiestID), funcLocalID(_intAlbumID), funcLocalID(_intMediumTypeID), funcLocalID(_intMediumNummer),
                 funcLocalID(_intTrackNummer), ReturnMaxLengte(NZ_str(_strTrackJaar, ""), 4), funcLocalID(_intComponistID), funcLocalID(_intGenreID),
                 objTrackTijd, dtNow, dtNow, NZ_str(_strTrackInfo, ""), _blGeremasterd, _blNummer1, _blCover, funcLocalID(_intCoverArtiestID), funcLocalID(_intCoverTitelID),
@@ -129,7 +129,7 @@ Namespace MuziekDatabase.Functions
                     "INNER JOIN TBL_101 ON " & strCredit & ".ARTIEST_ID = TBL_101.ARTIEST_ID) " &
                     "LEFT JOIN TBL_026 ON " & strCredit & ".ROL_ID = TBL_026.ROL_ID " &
                     "WHERE " & strCollection & ".CREDIT_VERZAMELING_ID = ? ORDER BY TBL_101.ARTIEST, TBL_026.ROL"
-                Dim dtCredits As DataTable = funcLocalSelect(strSQL, "subGetAlbumOrTrackCredits", intCreditVerzamelingID)
+                Dim dtCredits As DataTable = funcParameterSelect(strSQL, "ns_Functions.subGetAlbumOrTrackCredits", intCreditVerzamelingID)
                 If dtCredits IsNot Nothing Then
                     For Each drRow As DataRow In dtCredits.Rows
                         Dim intArtistID As Integer = NZ_int(drRow("ARTIEST_ID"), 0)
@@ -199,9 +199,9 @@ Namespace MuziekDatabase.Functions
 
             ' 3. A collection without credits is let go.
             If intCreditVerzamelingID <> 0 Then
-                Dim dtCount As DataTable = funcLocalSelect("SELECT COUNT(*) AS AANTAL FROM " & strCollection & " WHERE " & strCollection & ".CREDIT_VERZAMELING_ID = ?", "subSaveAlbumOrTrackCredits", intCreditVerzamelingID)
+                Dim dtCount As DataTable = funcParameterSelect("SELECT COUNT(*) AS AANTAL FROM " & strCollection & " WHERE " & strCollection & ".CREDIT_VERZAMELING_ID = ?", "ns_Functions.subSaveAlbumOrTrackCredits", intCreditVerzamelingID)
                 If dtCount IsNot Nothing AndAlso dtCount.Rows.Count > 0 AndAlso NZ_int(dtCount.Rows(0)("AANTAL"), 0) = 0 Then
-                    funcLocalExecute("UPDATE " & strOwnerTable & " SET " & strOwnerTable & "." & strOwnerField & " = NULL WHERE " & strOwnerTable & "." & strOwnerID & " = ?", "subSaveAlbumOrTrackCredits", intID)
+                    funcParameterExecute("UPDATE " & strOwnerTable & " SET " & strOwnerTable & "." & strOwnerField & " = NULL WHERE " & strOwnerTable & "." & strOwnerID & " = ?", "ns_Functions.subSaveAlbumOrTrackCredits", intID)
                     intCreditVerzamelingID = 0
                 End If
             End If
@@ -228,7 +228,7 @@ Namespace MuziekDatabase.Functions
             Dim lstToCopy As List(Of ClassTrackCredit) = lstCredits.FindAll(Function(x) x.AddAlbumCreditToAlbumTracks AndAlso x.DatabaseAction <> enumDatabaseAction.Deleted)
             If lstToCopy.Count = 0 Then Exit Sub
 
-            Dim dtTracks As DataTable = funcLocalSelect("SELECT TBL_503.TRACK_ID, TBL_503.CREDITVERZAMELING_ID FROM TBL_503 WHERE TBL_503.ALBUM_ID = ?", "subCopyAlbumCreditToAlbumTracks", intAlbumID)
+            Dim dtTracks As DataTable = funcParameterSelect("SELECT TBL_503.TRACK_ID, TBL_503.CREDITVERZAMELING_ID FROM TBL_503 WHERE TBL_503.ALBUM_ID = ?", "ns_Functions.subCopyAlbumCreditToAlbumTracks", intAlbumID)
             If dtTracks Is Nothing Then Exit Sub
 
             For Each drTrack As DataRow In dtTracks.Rows
@@ -238,8 +238,8 @@ Namespace MuziekDatabase.Functions
                     For Each objRole As classTrackCreditRoleItem In objCredit.ListOfRollen
                         If objRole.DatabaseAction = enumDatabaseAction.Deleted Then Continue For
                         If intCollectionID <> 0 Then
-                            Dim dtExisting As DataTable = funcLocalSelect("SELECT COUNT(*) AS AANTAL FROM TBL_033 INNER JOIN TBL_034 ON TBL_033.CREDIT_ID = TBL_034.CREDIT_ID " &
-                                "WHERE TBL_033.CREDIT_VERZAMELING_ID = ? AND TBL_034.ARTIEST_ID = ? AND TBL_034.ROL_ID = ?", "subCopyAlbumCreditToAlbumTracks", intCollectionID, objCredit.ArtistID, objRole.RoleID)
+                            Dim dtExisting As DataTable = funcParameterSelect("SELECT COUNT(*) AS AANTAL FROM TBL_033 INNER JOIN TBL_034 ON TBL_033.CREDIT_ID = TBL_034.CREDIT_ID " &
+                                "WHERE TBL_033.CREDIT_VERZAMELING_ID = ? AND TBL_034.ARTIEST_ID = ? AND TBL_034.ROL_ID = ?", "ns_Functions.subCopyAlbumCreditToAlbumTracks", intCollectionID, objCredit.ArtistID, objRole.RoleID)
                             If dtExisting Is Nothing OrElse dtExisting.Rows.Count = 0 OrElse NZ_int(dtExisting.Rows(0)("AANTAL"), 0) > 0 Then Continue For
                         Else
                             intCollectionID = funcLocalNewCreditCollection("TBL_033", "TBL_503", "CREDITVERZAMELING_ID", "TRACK_ID", intTrackID)
@@ -261,7 +261,7 @@ Namespace MuziekDatabase.Functions
         ''' </summary>
         Private Function funcLocalNewCreditCollection(ByVal strCollection As String, ByVal strOwnerTable As String, ByVal strOwnerField As String, ByVal strOwnerID As String, ByVal intID As Integer) As Integer
             Dim intNewID As Integer = Math.Max(GetMax("CREDIT_VERZAMELING_ID", strCollection, ""), GetMax(strOwnerField, strOwnerTable, "")) + 1
-            If funcLocalExecute("UPDATE " & strOwnerTable & " SET " & strOwnerTable & "." & strOwnerField & " = ? WHERE " & strOwnerTable & "." & strOwnerID & " = ?", "funcLocalNewCreditCollection", intNewID, intID) < 1 Then
+            If funcParameterExecute("UPDATE " & strOwnerTable & " SET " & strOwnerTable & "." & strOwnerField & " = ? WHERE " & strOwnerTable & "." & strOwnerID & " = ?", "ns_Functions.funcLocalNewCreditCollection", intNewID, intID) < 1 Then
                 Return 0
             End If
             Return intNewID
@@ -273,19 +273,19 @@ Namespace MuziekDatabase.Functions
         ''' </summary>
         Private Function funcLocalAddCredit(ByVal strCollection As String, ByVal strCredit As String, ByVal intCollectionID As Integer, ByVal intArtistID As Integer, ByVal intRoleID As Integer) As Integer
             Dim intNewCreditID As Integer = GetMax("CREDIT_ID", strCredit, "") + 1
-            If funcLocalExecute("INSERT INTO " & strCredit & " ( CREDIT_ID, ARTIEST_ID, ROL_ID ) VALUES ( ?, ?, ? )", "funcLocalAddCredit", intNewCreditID, intArtistID, funcLocalID(intRoleID)) < 1 Then
+            If funcParameterExecute("INSERT INTO " & strCredit & " ( CREDIT_ID, ARTIEST_ID, ROL_ID ) VALUES ( ?, ?, ? )", "ns_Functions.funcLocalAddCredit", intNewCreditID, intArtistID, funcLocalID(intRoleID)) < 1 Then
                 Return 0
             End If
-            If funcLocalExecute("INSERT INTO " & strCollection & " ( CREDIT_VERZAMELING_ID, CREDIT_ID ) VALUES ( ?, ? )", "funcLocalAddCredit", intCollectionID, intNewCreditID) < 1 Then
-                funcLocalExecute("DELETE FROM " & strCredit & " WHERE " & strCredit & ".CREDIT_ID = ?", "funcLocalAddCredit", intNewCreditID)
+            If funcParameterExecute("INSERT INTO " & strCollection & " ( CREDIT_VERZAMELING_ID, CREDIT_ID ) VALUES ( ?, ? )", "ns_Functions.funcLocalAddCredit", intCollectionID, intNewCreditID) < 1 Then
+                funcParameterExecute("DELETE FROM " & strCredit & " WHERE " & strCredit & ".CREDIT_ID = ?", "ns_Functions.funcLocalAddCredit", intNewCreditID)
                 Return 0
             End If
             Return intNewCreditID
         End Function
 
         Private Sub funcLocalDeleteCredit(ByVal strCollection As String, ByVal strCredit As String, ByVal intCreditID As Integer)
-            funcLocalExecute("DELETE FROM " & strCollection & " WHERE " & strCollection & ".CREDIT_ID = ?", "funcLocalDeleteCredit", intCreditID)
-            funcLocalExecute("DELETE FROM " & strCredit & " WHERE " & strCredit & ".CREDIT_ID = ?", "funcLocalDeleteCredit", intCreditID)
+            funcParameterExecute("DELETE FROM " & strCollection & " WHERE " & strCollection & ".CREDIT_ID = ?", "ns_Functions.funcLocalDeleteCredit", intCreditID)
+            funcParameterExecute("DELETE FROM " & strCredit & " WHERE " & strCredit & ".CREDIT_ID = ?", "ns_Functions.funcLocalDeleteCredit", intCreditID)
         End Sub
 
 #End Region
@@ -384,7 +384,7 @@ Namespace MuziekDatabase.Functions
         ''' </summary>
         Private Sub subLocalApplyRoles(ByVal objCredit As ClassTrackCredit, ByVal lstRoleIDs As List(Of Integer), ByVal blRemoveOthers As Boolean)
             Dim blChanged As Boolean = False
-            Dim dtRoles As DataTable = funcLocalSelect("SELECT TBL_026.ROL_ID, TBL_026.ROL FROM TBL_026", "subLocalApplyRoles")
+            Dim dtRoles As DataTable = funcParameterSelect("SELECT TBL_026.ROL_ID, TBL_026.ROL FROM TBL_026", "ns_Functions.subLocalApplyRoles")
 
             For Each intRoleID As Integer In lstRoleIDs
                 Dim intFindID As Integer = intRoleID
@@ -457,7 +457,7 @@ Namespace MuziekDatabase.Functions
         ''' </summary>
         Private Function funcLocalCreditDialog(ByVal frmCaller As Form, ByVal strKind As String, ByVal blAlbumCredit As Boolean, ByVal blNewCredit As Boolean,
                                                ByRef strArtist As String, ByRef lstRoleIDs As List(Of Integer), ByRef blForTracks As Boolean) As Boolean
-            Dim dtRoles As DataTable = funcLocalSelect("SELECT TBL_026.ROL_ID, TBL_026.ROL FROM TBL_026 ORDER BY TBL_026.ROL", "funcLocalCreditDialog")
+            Dim dtRoles As DataTable = funcParameterSelect("SELECT TBL_026.ROL_ID, TBL_026.ROL FROM TBL_026 ORDER BY TBL_026.ROL", "ns_Functions.funcLocalCreditDialog")
             If dtRoles Is Nothing Then Return False
 
             Using frmDialog As New Form
@@ -473,7 +473,7 @@ Namespace MuziekDatabase.Functions
                 If blNewCredit Then
                     cbArtist.AutoCompleteMode = AutoCompleteMode.SuggestAppend
                     cbArtist.AutoCompleteSource = AutoCompleteSource.ListItems
-                    Dim dtArtists As DataTable = funcLocalSelect("SELECT TBL_101.ARTIEST FROM TBL_101 ORDER BY TBL_101.ARTIEST", "funcLocalCreditDialog")
+                    Dim dtArtists As DataTable = funcParameterSelect("SELECT TBL_101.ARTIEST FROM TBL_101 ORDER BY TBL_101.ARTIEST", "ns_Functions.funcLocalCreditDialog")
                     If dtArtists IsNot Nothing Then
                         For Each drArtist As DataRow In dtArtists.Rows
                             cbArtist.Items.Add(NZ_str(drArtist("ARTIEST"), ""))

@@ -13,7 +13,7 @@ Namespace MuziekDatabase.Functions
         Public Function GetArtistID(ByVal strArtist As String, ByVal strServerType As String) As classTextboxSuggestionListArtist
             Dim objResult As New classTextboxSuggestionListArtist
             If String.IsNullOrEmpty(strArtist) Then Return objResult
-            Dim dtResult As DataTable = funcLocalSelect("SELECT TBL_101.ARTIEST_ID, TBL_101.ARTIEST, TBL_101.ALIAS_ARTIEST_ID FROM TBL_101 WHERE TBL_101.ARTIEST = ? ORDER BY TBL_101.ARTIEST_ID", "GetArtistID", strArtist)
+            Dim dtResult As DataTable = funcParameterSelect("SELECT TBL_101.ARTIEST_ID, TBL_101.ARTIEST, TBL_101.ALIAS_ARTIEST_ID FROM TBL_101 WHERE TBL_101.ARTIEST = ? ORDER BY TBL_101.ARTIEST_ID", "ns_Functions.GetArtistID", strArtist)
             Dim drRow As DataRow = funcLocalBestMatch(dtResult, "ARTIEST", strArtist)
             If drRow IsNot Nothing Then
                 objResult.ARTIEST_ID = NZ_int(drRow("ARTIEST_ID"), 0)
@@ -183,7 +183,7 @@ Namespace MuziekDatabase.Functions
             Else
                 strSQL = "SELECT TBL_101.ARTIEST_ID, TBL_101.ARTIEST, TBL_101.ALIAS_ARTIEST_ID FROM TBL_101 INNER JOIN TBL_502 ON TBL_101.ARTIEST_ID = TBL_502.ARTIEST_ID WHERE TBL_502.ALBUM_ID = ?"
             End If
-            Dim dtResult As DataTable = funcLocalSelect(strSQL, "GetArtiestFromAlbumOrTrack", intID)
+            Dim dtResult As DataTable = funcParameterSelect(strSQL, "ns_Functions.GetArtiestFromAlbumOrTrack", intID)
             If dtResult IsNot Nothing AndAlso dtResult.Rows.Count > 0 Then
                 objResult.ARTIEST_ID = NZ_int(dtResult.Rows(0)("ARTIEST_ID"), 0)
                 objResult.ARTIEST = NZ_str(dtResult.Rows(0)("ARTIEST"), "")
@@ -199,7 +199,7 @@ Namespace MuziekDatabase.Functions
             Else
                 strSQL = "SELECT TBL_102.TITEL FROM TBL_102 INNER JOIN TBL_502 ON TBL_102.TITEL_ID = TBL_502.TITEL_ID WHERE TBL_502.ALBUM_ID = ?"
             End If
-            Dim dtResult As DataTable = funcLocalSelect(strSQL, "GetTitelFromAlbumOrTrack", intID)
+            Dim dtResult As DataTable = funcParameterSelect(strSQL, "ns_Functions.GetTitelFromAlbumOrTrack", intID)
             If dtResult Is Nothing OrElse dtResult.Rows.Count = 0 Then Return ""
             Return NZ_str(dtResult.Rows(0)("TITEL"), "")
         End Function
@@ -344,7 +344,7 @@ Namespace MuziekDatabase.Functions
                 strSQL &= " AND TBL_502.ALBUM_ID <> ?"
                 lstValues.Add(intAlbumID)
             End If
-            Dim dtResult As DataTable = funcLocalSelect(strSQL, "CheckAlbum", lstValues.ToArray)
+            Dim dtResult As DataTable = funcParameterSelect(strSQL, "ns_Functions.CheckAlbum", lstValues.ToArray)
             If dtResult Is Nothing OrElse dtResult.Rows.Count = 0 Then Return False
             Return NZ_int(dtResult.Rows(0)("AANTAL"), 0) > 0
         End Function
@@ -360,13 +360,13 @@ Namespace MuziekDatabase.Functions
                 strSQL &= " AND TBL_503.TITEL_ID = ?"
                 lstValues.Add(intTitleID)
             End If
-            Dim dtResult As DataTable = funcLocalSelect(strSQL, "CheckTrack", lstValues.ToArray)
+            Dim dtResult As DataTable = funcParameterSelect(strSQL, "ns_Functions.CheckTrack", lstValues.ToArray)
             If dtResult Is Nothing OrElse dtResult.Rows.Count = 0 Then Return False
             Return NZ_int(dtResult.Rows(0)("AANTAL"), 0) > 0
         End Function
 
         Public Function GetCountOfTrackOfAlbum(ByVal intAlbumID As Integer, ByVal strServerType As String) As Integer
-            Dim dtResult As DataTable = funcLocalSelect("SELECT COUNT(TBL_503.TRACK_ID) AS AANTAL FROM TBL_503 WHERE TBL_503.ALBUM_ID = ?", "GetCountOfTrackOfAlbum", intAlbumID)
+            Dim dtResult As DataTable = funcParameterSelect("SELECT COUNT(TBL_503.TRACK_ID) AS AANTAL FROM TBL_503 WHERE TBL_503.ALBUM_ID = ?", "ns_Functions.GetCountOfTrackOfAlbum", intAlbumID)
             If dtResult Is Nothing OrElse dtResult.Rows.Count = 0 Then Return 0
             Return NZ_int(dtResult.Rows(0)("AANTAL"), 0)
         End Function
@@ -379,7 +379,7 @@ Namespace MuziekDatabase.Functions
         ''' The properties of a medium type (TBL_014); Nothing when the ID is not found.
         ''' </summary>
         Public Function GetMediumtypePropertiesNEW(ByVal intMediumTypeID As Integer) As ClassOfMediumType
-            Dim dtResult As DataTable = funcLocalSelect("SELECT TBL_014.MEDIUMTYPE_ID, TBL_014.NAME, TBL_014.MEDIUM_TYPE, TBL_014.COUNT_OF_DISCS_OR_SIDES FROM TBL_014 WHERE TBL_014.MEDIUMTYPE_ID = ?", "GetMediumtypePropertiesNEW", intMediumTypeID)
+            Dim dtResult As DataTable = funcParameterSelect("SELECT TBL_014.MEDIUMTYPE_ID, TBL_014.NAME, TBL_014.MEDIUM_TYPE, TBL_014.COUNT_OF_DISCS_OR_SIDES FROM TBL_014 WHERE TBL_014.MEDIUMTYPE_ID = ?", "ns_Functions.GetMediumtypePropertiesNEW", intMediumTypeID)
             If dtResult Is Nothing OrElse dtResult.Rows.Count = 0 Then Return Nothing
             Dim drRow As DataRow = dtResult.Rows(0)
             Dim objMediumType As New ClassOfMediumType
@@ -404,7 +404,7 @@ Namespace MuziekDatabase.Functions
         ''' least 1.
         ''' </summary>
         Public Function funcGetHarddiskAudioAlbumCountOfDiscs(ByVal intAlbumID As Integer) As Integer
-            Dim dtResult As DataTable = funcLocalSelect("SELECT MAX(TBL_503.DISC_OR_SIDE) AS AANTAL FROM TBL_503 WHERE TBL_503.ALBUM_ID = ?", "funcGetHarddiskAudioAlbumCountOfDiscs", intAlbumID)
+            Dim dtResult As DataTable = funcParameterSelect("SELECT MAX(TBL_503.DISC_OR_SIDE) AS AANTAL FROM TBL_503 WHERE TBL_503.ALBUM_ID = ?", "ns_Functions.funcGetHarddiskAudioAlbumCountOfDiscs", intAlbumID)
             Dim intCount As Integer = 0
             If dtResult IsNot Nothing AndAlso dtResult.Rows.Count > 0 Then intCount = NZ_int(dtResult.Rows(0)("AANTAL"), 0)
             Return Math.Max(intCount, 1)
@@ -426,7 +426,7 @@ Namespace MuziekDatabase.Functions
         ''' The number of different moods in TBL_503 (empty moods not counted).
         ''' </summary>
         Public Function DoCountMood() As Integer
-            Dim dtResult As DataTable = funcLocalSelect("SELECT COUNT(*) AS AANTAL FROM (SELECT TBL_503.MOOD FROM TBL_503 WHERE TBL_503.MOOD IS NOT NULL AND TBL_503.MOOD <> ? GROUP BY TBL_503.MOOD) AS TBL_MOODS", "DoCountMood", "")
+            Dim dtResult As DataTable = funcParameterSelect("SELECT COUNT(*) AS AANTAL FROM (SELECT TBL_503.MOOD FROM TBL_503 WHERE TBL_503.MOOD IS NOT NULL AND TBL_503.MOOD <> ? GROUP BY TBL_503.MOOD) AS TBL_MOODS", "ns_Functions.DoCountMood", "")
             If dtResult Is Nothing OrElse dtResult.Rows.Count = 0 Then Return 0
             Return NZ_int(dtResult.Rows(0)("AANTAL"), 0)
         End Function
@@ -440,7 +440,7 @@ Namespace MuziekDatabase.Functions
         ''' </summary>
         Private Function funcLocalFindText(ByVal strTable As String, ByVal strIDField As String, ByVal strTextField As String, ByVal strText As String) As DataRow
             If String.IsNullOrEmpty(strText) Then Return Nothing
-            Dim dtResult As DataTable = funcLocalSelect("SELECT " & strTable & "." & strIDField & ", " & strTable & "." & strTextField & " FROM " & strTable & " WHERE " & strTable & "." & strTextField & " = ? ORDER BY " & strTable & "." & strIDField, "Get" & strTextField, strText)
+            Dim dtResult As DataTable = funcParameterSelect("SELECT " & strTable & "." & strIDField & ", " & strTable & "." & strTextField & " FROM " & strTable & " WHERE " & strTable & "." & strTextField & " = ? ORDER BY " & strTable & "." & strIDField, "ns_Functions.Get" & strTextField, strText)
             Return funcLocalBestMatch(dtResult, strTextField, strText)
         End Function
 
@@ -457,7 +457,7 @@ Namespace MuziekDatabase.Functions
         ''' </summary>
         Private Function funcLocalFindValue(ByVal strTable As String, ByVal strField As String, ByVal strIDField As String, ByVal intID As Integer) As Object
             If intID = 0 Then Return Nothing
-            Dim dtResult As DataTable = funcLocalSelect("SELECT " & strTable & "." & strField & " FROM " & strTable & " WHERE " & strTable & "." & strIDField & " = ?", "Get" & strField, intID)
+            Dim dtResult As DataTable = funcParameterSelect("SELECT " & strTable & "." & strField & " FROM " & strTable & " WHERE " & strTable & "." & strIDField & " = ?", "ns_Functions.Get" & strField, intID)
             If dtResult Is Nothing OrElse dtResult.Rows.Count = 0 Then Return Nothing
             If IsDBNull(dtResult.Rows(0)(0)) Then Return Nothing
             Return dtResult.Rows(0)(0)
@@ -470,7 +470,7 @@ Namespace MuziekDatabase.Functions
             If drExisting IsNot Nothing Then Return NZ_int(drExisting(strIDField), 0)
 
             Dim intNewID As Integer = GetMax(strIDField, strTable, "") + 1
-            If funcLocalExecute("INSERT INTO " & strTable & " ( " & strIDField & ", " & strTextField & " ) VALUES ( ?, ? )", "funcCreate" & strTextField, intNewID, strValue) < 0 Then
+            If funcParameterExecute("INSERT INTO " & strTable & " ( " & strIDField & ", " & strTextField & " ) VALUES ( ?, ? )", "ns_Functions.funcCreate" & strTextField, intNewID, strValue) < 0 Then
                 Return 0
             End If
             Return intNewID
@@ -478,7 +478,7 @@ Namespace MuziekDatabase.Functions
 
         Private Function funcLocalUpdateAttribute(ByVal strTable As String, ByVal strIDField As String, ByVal strTextField As String, ByVal strNewText As String, ByVal intID As Integer?, ByVal intMaxLength As Integer) As Boolean
             If Not intID.HasValue OrElse intID.Value = 0 OrElse String.IsNullOrEmpty(strNewText) Then Return False
-            Return funcLocalExecute("UPDATE " & strTable & " SET " & strTable & "." & strTextField & " = ? WHERE " & strTable & "." & strIDField & " = ?", "funcUpdate" & strTextField, ReturnMaxLengte(strNewText, intMaxLength), intID.Value) > 0
+            Return funcParameterExecute("UPDATE " & strTable & " SET " & strTable & "." & strTextField & " = ? WHERE " & strTable & "." & strIDField & " = ?", "ns_Functions.funcUpdate" & strTextField, ReturnMaxLengte(strNewText, intMaxLength), intID.Value) > 0
         End Function
 
         Private Sub subLocalCleanUpAttribute(ByVal strTable As String, ByVal strIDField As String, ByVal lstIDs As List(Of Integer), ByVal arrReferences() As String)
@@ -488,7 +488,7 @@ Namespace MuziekDatabase.Functions
                 Dim blInUse As Boolean = False
                 For Each strReference As String In arrReferences
                     Dim strRefTable As String = strReference.Substring(0, strReference.IndexOf("."c))
-                    Dim dtResult As DataTable = funcLocalSelect("SELECT COUNT(*) AS AANTAL FROM " & strRefTable & " WHERE " & strReference & " = ?", "subCleanUpAttribute" & strTable, intID)
+                    Dim dtResult As DataTable = funcParameterSelect("SELECT COUNT(*) AS AANTAL FROM " & strRefTable & " WHERE " & strReference & " = ?", "ns_Functions.subCleanUpAttribute" & strTable, intID)
                     ' A failed count keeps the value: nothing is deleted on doubt.
                     If dtResult Is Nothing OrElse dtResult.Rows.Count = 0 OrElse NZ_int(dtResult.Rows(0)("AANTAL"), 0) > 0 Then
                         blInUse = True
@@ -496,90 +496,10 @@ Namespace MuziekDatabase.Functions
                     End If
                 Next
                 If Not blInUse Then
-                    funcLocalExecute("DELETE FROM " & strTable & " WHERE " & strTable & "." & strIDField & " = ?", "subCleanUpAttribute" & strTable, intID)
+                    funcParameterExecute("DELETE FROM " & strTable & " WHERE " & strTable & "." & strIDField & " = ?", "ns_Functions.subCleanUpAttribute" & strTable, intID)
                 End If
             Next
         End Sub
-
-        ''' <summary>
-        ''' Runs a SELECT with "?" placeholders on the current database and returns its rows, or
-        ''' Nothing when it fails (the failure is logged).
-        ''' </summary>
-        Private Function funcLocalSelect(ByVal strSQL As String, ByVal strSource As String, ByVal ParamArray arrValues() As Object) As DataTable
-            Dim swWatch As Stopwatch = Stopwatch.StartNew
-            Try
-                Using cmdSelect As IDbCommand = funcLocalCreateCommand(strSQL, arrValues)
-                    If cmdSelect Is Nothing Then Return Nothing
-                    Dim dsResult As New DataSet
-                    dsResult.EnforceConstraints = False
-                    dsResult.Tables.Add("Temp")
-                    Using rdrResult As IDataReader = cmdSelect.ExecuteReader()
-                        dsResult.Tables(0).Load(rdrResult)
-                    End Using
-                    WriteToLog("SQL", "ns_Functions." & strSource, swWatch.ElapsedMilliseconds, "Count of records = " & dsResult.Tables(0).Rows.Count & "; SQL = " & strSQL, False)
-                    Return dsResult.Tables(0)
-                End Using
-            Catch ex As Exception
-                WriteToLog("SQL", "ns_Functions." & strSource, swWatch.ElapsedMilliseconds, "EXCEPTION: " & ex.Message & "; SQL = " & strSQL, True)
-                Return Nothing
-            End Try
-        End Function
-
-        ''' <summary>
-        ''' Runs an INSERT/UPDATE/DELETE with "?" placeholders on the current database and returns
-        ''' the number of rows affected, or -1 when it fails (the failure is logged).
-        ''' </summary>
-        Private Function funcLocalExecute(ByVal strSQL As String, ByVal strSource As String, ByVal ParamArray arrValues() As Object) As Integer
-            Dim swWatch As Stopwatch = Stopwatch.StartNew
-            Try
-                Using cmdExecute As IDbCommand = funcLocalCreateCommand(strSQL, arrValues)
-                    If cmdExecute Is Nothing Then Return -1
-                    Dim intRows As Integer = cmdExecute.ExecuteNonQuery()
-                    WriteToLog("SQL", "ns_Functions." & strSource, swWatch.ElapsedMilliseconds, "SQL executed succesfully, rows modified: " & intRows & "; SQL = " & strSQL, False)
-                    Return intRows
-                End Using
-            Catch ex As Exception
-                WriteToLog("SQL", "ns_Functions." & strSource, swWatch.ElapsedMilliseconds, "EXCEPTION: " & ex.Message & "; SQL = " & strSQL, True)
-                Return -1
-            End Try
-        End Function
-
-        ''' <summary>
-        ''' A command on the current connection (pub_DB_Server_Type) with the values bound to the
-        ''' "?" placeholders in order. Nothing stands for NULL.
-        ''' </summary>
-        Private Function funcLocalCreateCommand(ByVal strSQL As String, ByVal arrValues() As Object) As IDbCommand
-            If arrValues Is Nothing Then arrValues = New Object() {}
-            If pub_DB_Server_Type = "MDB" Then
-                Dim cmdMDB As New OleDb.OleDbCommand(strSQL, pub_MDB_DatabaseVerbinding)
-                cmdMDB.CommandTimeout = pub_DB_DefaultCommandTimeOut
-                For intIndex As Integer = 0 To arrValues.Length - 1
-                    Dim objValue As Object = If(arrValues(intIndex) Is Nothing, DBNull.Value, arrValues(intIndex))
-                    Dim parValue As OleDb.OleDbParameter = cmdMDB.Parameters.AddWithValue("@p" & intIndex, objValue)
-                    ' Access refuses a DBTimeStamp with fractions of a second.
-                    If TypeOf objValue Is Date Then parValue.OleDbType = OleDb.OleDbType.Date
-                Next
-                Return cmdMDB
-            ElseIf pub_DB_Server_Type = "MySQL" Then
-                Dim sbSQL As New System.Text.StringBuilder
-                Dim intParameter As Integer = 0
-                For Each c As Char In strSQL
-                    If c = "?"c Then
-                        sbSQL.Append("@p" & intParameter)
-                        intParameter += 1
-                    Else
-                        sbSQL.Append(c)
-                    End If
-                Next
-                Dim cmdMySQL As New MySql.Data.MySqlClient.MySqlCommand(sbSQL.ToString, pub_MySQL_DatabaseVerbinding)
-                cmdMySQL.CommandTimeout = pub_DB_DefaultCommandTimeOut
-                For intIndex As Integer = 0 To arrValues.Length - 1
-                    cmdMySQL.Parameters.AddWithValue("@p" & intIndex, If(arrValues(intIndex) Is Nothing, DBNull.Value, arrValues(intIndex)))
-                Next
-                Return cmdMySQL
-            End If
-            Return Nothing
-        End Function
 
 #End Region
 

@@ -213,6 +213,133 @@ Namespace MuziekDatabase.Functions
 
         Private ReadOnly objLogLock As New Object
 
+        ' ===========================================================================================
+        ' Statements whose values go in as parameters (new SQL), on the current connection. The SQL
+        ' marks each value with "?" (the n-th "?" takes the n-th value), "@pN" (value N) or another
+        ' "@name" (the names take the values in the order they first appear). Nothing is written as
+        ' NULL. Backslashes in the values are NOT doubled: that is only for SQL built as text.
+        ' ===========================================================================================
+
+        ''' <summary>
+        ''' The rows of a SELECT, or Nothing when it fails (the failure is logged under strSource).
+        ''' </summary>
+        Friend Function funcParameterSelect(ByVal strSQL As String, ByVal strSource As String, ByVal ParamArray arrValues() As Object) As DataTable
+            Dim swWatch As Stopwatch = Stopwatch.StartNew
+            Try
+                Dim dtResult As DataTable = funcParameterTable(strSQL, arrValues)
+                WriteToLog("SQL", strSource, swWatch.ElapsedMilliseconds, "Count of records = " & dtResult.Rows.Count & "; SQL = " & strSQL, False)
+                Return dtResult
+            Catch ex As Exception
+                WriteToLog("SQL", strSource, swWatch.ElapsedMilliseconds, "EXCEPTION: " & ex.Message & "; SQL = " & strSQL, True)
+                Return Nothing
+            End Try
+        End Function
+
+        ''' <summary>
+        ''' The number of rows an INSERT/UPDATE/DELETE changed, or -1 when it fails (logged under strSource).
+        ''' </summary>
+        Friend Function funcParameterExecute(ByVal strSQL As String, ByVal strSource As String, ByVal ParamArray arrValues() As Object) As Integer
+            Dim swWatch As Stopwatch = Stopwatch.StartNew
+            Try
+                Dim intRows As Integer = funcParameterRun(strSQL, arrValues)
+                WriteToLog("SQL", strSource, swWatch.ElapsedMilliseconds, "SQL executed succesfully, rows modified: " & intRows & "; SQL = " & strSQL, False)
+                Return intRows
+            Catch ex As Exception
+                WriteToLog("SQL", strSource, swWatch.ElapsedMilliseconds, "EXCEPTION: " & ex.Message & "; SQL = " & strSQL, True)
+                Return -1
+            End Try
+        End Function
+
+        ''' <summary>
+        ''' The rows of a SELECT (an empty table when no server type is set); a failure is thrown.
+        ''' </summary>
+        Friend Function funcParameterTable(ByVal strSQL As String, ByVal ParamArray arrValues() As Object) As DataTable
+            Dim dtResult As New DataTable
+            Using cmdSelect As IDbCommand = funcParameterCommand(strSQL, arrValues)
+                If TypeOf cmdSelect Is OleDbCommand Then
+                    Using daSelect As New OleDbDataAdapter(CType(cmdSelect, OleDbCommand))
+                        daSelect.Fill(dtResult)
+                    End Using
+                ElseIf TypeOf cmdSelect Is MySqlCommand Then
+                    Using daSelect As New MySqlDataAdapter(CType(cmdSelect, MySqlCommand))
+                        daSelect.Fill(dtResult)
+                    End Using
+                End If
+            End Using
+            Return dtResult
+        End Function
+
+        ''' <summary>
+        ''' The number of rows an INSERT/UPDATE/DELETE changed (0 when no server type is set); a failure is thrown.
+        ''' </summary>
+        Friend Function funcParameterRun(ByVal strSQL As String, ByVal ParamArray arrValues() As Object) As Integer
+            Using cmdExecute As IDbCommand = funcParameterCommand(strSQL, arrValues)
+                If cmdExecute Is Nothing Then Return 0
+                Return cmdExecute.ExecuteNonQuery()
+            End Using
+        End Function
+
+        ''' <summary>
+        ''' A command on the current connection (pub_DB_Server_Type) with the values bound to its
+        ''' placeholders, or Nothing when no server type is set. Access binds by position, so there
+        ''' every placeholder becomes "?" with its own parameter.
+        ''' </summary>
+        Friend Function funcParameterCommand(ByVal strSQL As String, ByVal ParamArray arrValues() As Object) As IDbCommand
+            If arrValues Is Nothing Then arrValues = New Object() {}
+            Dim lstNames As New List(Of String)     ' per placeholder: its MySQL name
+            Dim lstIndexes As New List(Of Integer)  ' per placeholder: the index of its value
+            Dim intQuestionMarks As Integer = 0
+            Dim intOtherNames As Integer = 0
+            Dim sbMDB As New System.Text.StringBuilder
+            Dim sbMySQL As New System.Text.StringBuilder
+            Dim intPosition As Integer = 0
+            For Each m As System.Text.RegularExpressions.Match In System.Text.RegularExpressions.Regex.Matches(strSQL, "\?|@[A-Za-z0-9_]+")
+                Dim strName As String = m.Value
+                Dim intIndex As Integer
+                If m.Value = "?" Then
+                    intIndex = intQuestionMarks
+                    intQuestionMarks += 1
+                    strName = "@p" & intIndex
+                ElseIf System.Text.RegularExpressions.Regex.IsMatch(m.Value, "^@p\d+$") Then
+                    intIndex = CInt(m.Value.Substring(2))
+                ElseIf lstNames.Contains(m.Value) Then
+                    intIndex = lstIndexes(lstNames.IndexOf(m.Value))
+                Else
+                    intIndex = intOtherNames
+                    intOtherNames += 1
+                End If
+                sbMDB.Append(strSQL, intPosition, m.Index - intPosition).Append("?"c)
+                sbMySQL.Append(strSQL, intPosition, m.Index - intPosition).Append(strName)
+                intPosition = m.Index + m.Length
+                lstNames.Add(strName)
+                lstIndexes.Add(intIndex)
+            Next
+            sbMDB.Append(strSQL, intPosition, strSQL.Length - intPosition)
+            sbMySQL.Append(strSQL, intPosition, strSQL.Length - intPosition)
+
+            If pub_DB_Server_Type = "MDB" Then
+                Dim cmdMDB As New OleDbCommand(sbMDB.ToString, pub_MDB_DatabaseVerbinding)
+                cmdMDB.CommandTimeout = pub_DB_DefaultCommandTimeOut
+                For intPlaceholder As Integer = 0 To lstNames.Count - 1
+                    If lstIndexes(intPlaceholder) >= arrValues.Length Then Continue For
+                    Dim objValue As Object = If(arrValues(lstIndexes(intPlaceholder)), DBNull.Value)
+                    Dim parValue As OleDbParameter = cmdMDB.Parameters.AddWithValue("@p" & intPlaceholder, objValue)
+                    ' Access refuses a DBTimeStamp with fractions of a second.
+                    If TypeOf objValue Is Date Then parValue.OleDbType = OleDbType.Date
+                Next
+                Return cmdMDB
+            ElseIf pub_DB_Server_Type = "MySQL" Then
+                Dim cmdMySQL As New MySqlCommand(sbMySQL.ToString, pub_MySQL_DatabaseVerbinding)
+                cmdMySQL.CommandTimeout = pub_DB_DefaultCommandTimeOut
+                For intPlaceholder As Integer = 0 To lstNames.Count - 1
+                    If lstIndexes(intPlaceholder) >= arrValues.Length OrElse cmdMySQL.Parameters.Contains(lstNames(intPlaceholder)) Then Continue For
+                    cmdMySQL.Parameters.AddWithValue(lstNames(intPlaceholder), If(arrValues(lstIndexes(intPlaceholder)), DBNull.Value))
+                Next
+                Return cmdMySQL
+            End If
+            Return Nothing
+        End Function
+
     End Module
 
 End Namespace

@@ -65,7 +65,7 @@ Namespace MuziekDatabase.Functions
         ''' </summary>
         Public Function DoCheckFolderIsPartOfBronMap(ByVal strPath As String) As Boolean
             If String.IsNullOrEmpty(strPath) Then Return False
-            Dim dtBronmappen As DataTable = funcLocalSelect("SELECT TBL_009.BRONMAP_PATH FROM TBL_009", "DoCheckFolderIsPartOfBronMap")
+            Dim dtBronmappen As DataTable = funcParameterSelect("SELECT TBL_009.BRONMAP_PATH FROM TBL_009", "ns_Functions.DoCheckFolderIsPartOfBronMap")
             If dtBronmappen Is Nothing Then Return False
             Dim strCheck As String = funcLocalComparablePath(ReturnUniformPad(strPath))
             For Each drRow As DataRow In dtBronmappen.Rows

@@ -83,9 +83,9 @@ Namespace MuziekDatabase.Functions
                 intWidth = -2
                 intHeight = -2
             End If
-            funcLocalExecute("DELETE FROM TBL_016 WHERE TBL_016.FORMNAAM = ? AND TBL_016.HOSTNAME = ? AND TBL_016.WIN_USER = ?", "subSaveFormPositionAndSize",
+            funcParameterExecute("DELETE FROM TBL_016 WHERE TBL_016.FORMNAAM = ? AND TBL_016.HOSTNAME = ? AND TBL_016.WIN_USER = ?", "ns_Functions.subSaveFormPositionAndSize",
                              ReturnMaxLengte(strFormName, 75), ReturnMaxLengte(NZ_str(strHostName, ""), 45), ReturnMaxLengte(NZ_str(strWinUser, ""), 45))
-            funcLocalExecute("INSERT INTO TBL_016 ( FORMNAAM, POS_TOP, POS_LEFT, WIDTH, HEIGHT, HOSTNAME, WIN_USER ) VALUES ( ?, ?, ?, ?, ?, ?, ? )", "subSaveFormPositionAndSize",
+            funcParameterExecute("INSERT INTO TBL_016 ( FORMNAAM, POS_TOP, POS_LEFT, WIDTH, HEIGHT, HOSTNAME, WIN_USER ) VALUES ( ?, ?, ?, ?, ?, ?, ? )", "ns_Functions.subSaveFormPositionAndSize",
                              ReturnMaxLengte(strFormName, 75), funcLocalSmallInt(intTop), funcLocalSmallInt(intLeft), funcLocalSmallInt(intWidth), funcLocalSmallInt(intHeight),
                              ReturnMaxLengte(NZ_str(strHostName, ""), 45), ReturnMaxLengte(NZ_str(strWinUser, ""), 45))
         End Sub
@@ -101,8 +101,8 @@ Namespace MuziekDatabase.Functions
             objResult.Left = -1
             objResult.Width = 0
             objResult.Height = 0
-            Dim dtResult As DataTable = funcLocalSelect("SELECT TBL_016.POS_TOP, TBL_016.POS_LEFT, TBL_016.WIDTH, TBL_016.HEIGHT FROM TBL_016 WHERE TBL_016.FORMNAAM = ? AND TBL_016.HOSTNAME = ? AND TBL_016.WIN_USER = ?",
-                                                        "funcGetFormSizeAndPosition", ReturnMaxLengte(strFormName, 75), ReturnMaxLengte(NZ_str(strHostName, ""), 45), ReturnMaxLengte(NZ_str(strWinUser, ""), 45))
+            Dim dtResult As DataTable = funcParameterSelect("SELECT TBL_016.POS_TOP, TBL_016.POS_LEFT, TBL_016.WIDTH, TBL_016.HEIGHT FROM TBL_016 WHERE TBL_016.FORMNAAM = ? AND TBL_016.HOSTNAME = ? AND TBL_016.WIN_USER = ?",
+                                                        "ns_Functions.funcGetFormSizeAndPosition", ReturnMaxLengte(strFormName, 75), ReturnMaxLengte(NZ_str(strHostName, ""), 45), ReturnMaxLengte(NZ_str(strWinUser, ""), 45))
             If dtResult IsNot Nothing AndAlso dtResult.Rows.Count > 0 Then
                 Dim drRow As DataRow = dtResult.Rows(0)
                 objResult.Top = funcLocalSmallInt(NZ_int(drRow("POS_TOP"), -1))
@@ -181,7 +181,7 @@ Namespace MuziekDatabase.Functions
         ''' </summary>
         Public Sub GetArtiestTabPagesOrder(ByVal strFormName As String, ByVal blVariant As Boolean, ByVal tcTabControl As TabControl)
             If tcTabControl Is Nothing Then Exit Sub
-            Dim dtResult As DataTable = funcLocalSelect("SELECT TBL_018.ITEM_VALUE FROM TBL_018 WHERE TBL_018.ITEM = ?", "GetArtiestTabPagesOrder", funcLocalTabOrderItem(strFormName, blVariant, tcTabControl))
+            Dim dtResult As DataTable = funcParameterSelect("SELECT TBL_018.ITEM_VALUE FROM TBL_018 WHERE TBL_018.ITEM = ?", "ns_Functions.GetArtiestTabPagesOrder", funcLocalTabOrderItem(strFormName, blVariant, tcTabControl))
             If dtResult Is Nothing OrElse dtResult.Rows.Count = 0 Then Exit Sub
             Dim strOrder As String = NZ_str(dtResult.Rows(0)("ITEM_VALUE"), "")
             If strOrder.Length = 0 Then Exit Sub
@@ -215,8 +215,8 @@ Namespace MuziekDatabase.Functions
                 lstNames.Add(tpgPage.Name)
             Next
             Dim strItem As String = funcLocalTabOrderItem(strFormName, blVariant, tcTabControl)
-            funcLocalExecute("DELETE FROM TBL_018 WHERE TBL_018.ITEM = ?", "DoSaveArtiestTabPagesOrder", strItem)
-            funcLocalExecute("INSERT INTO TBL_018 ( ITEM, ITEM_VALUE ) VALUES ( ?, ? )", "DoSaveArtiestTabPagesOrder", strItem, ReturnMaxLengte(String.Join(",", lstNames), 255))
+            funcParameterExecute("DELETE FROM TBL_018 WHERE TBL_018.ITEM = ?", "ns_Functions.DoSaveArtiestTabPagesOrder", strItem)
+            funcParameterExecute("INSERT INTO TBL_018 ( ITEM, ITEM_VALUE ) VALUES ( ?, ? )", "ns_Functions.DoSaveArtiestTabPagesOrder", strItem, ReturnMaxLengte(String.Join(",", lstNames), 255))
         End Sub
 
         Private Function funcLocalTabOrderItem(ByVal strFormName As String, ByVal blVariant As Boolean, ByVal tcTabControl As TabControl) As String

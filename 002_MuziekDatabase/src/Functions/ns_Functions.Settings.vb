@@ -81,38 +81,12 @@ Namespace MuziekDatabase.Functions
         End Sub
 
         ''' <summary>
-        ''' Runs a statement with values as parameters (@p0, @p1, ...) on the current database.
-        ''' </summary>
-        Private Function funcLocalRunParameterSQL(ByVal strSQL As String, ByVal ParamArray arrValues() As Object) As Integer
-            Try
-                If pub_DB_Server_Type = "MDB" Then
-                    Using cmd As New OleDbCommand(strSQL, pub_MDB_DatabaseVerbinding)
-                        For i As Integer = 0 To arrValues.Length - 1
-                            cmd.Parameters.AddWithValue("@p" & i, arrValues(i))
-                        Next
-                        Return cmd.ExecuteNonQuery()
-                    End Using
-                ElseIf pub_DB_Server_Type = "MySQL" Then
-                    Using cmd As New MySqlCommand(strSQL, pub_MySQL_DatabaseVerbinding)
-                        For i As Integer = 0 To arrValues.Length - 1
-                            cmd.Parameters.AddWithValue("@p" & i, arrValues(i))
-                        Next
-                        Return cmd.ExecuteNonQuery()
-                    End Using
-                End If
-            Catch ex As Exception
-                WriteToLog("SQL", "ns_Functions.funcLocalRunParameterSQL", 0, "EXCEPTION: " & ex.Message & "; SQL-statement: " & strSQL & ".", True)
-            End Try
-            Return -1
-        End Function
-
-        ''' <summary>
         ''' Writes one TBL_018 row: updates ITEM when it exists, else adds it.
         ''' </summary>
         Private Sub subLocalParameterWrite(ByVal strItem As String, ByVal strValue As String)
-            If funcLocalRunParameterSQL("UPDATE TBL_018 SET ITEM_VALUE = @p0 WHERE ITEM = @p1", strValue, strItem) < 1 Then
+            If funcParameterExecute("UPDATE TBL_018 SET ITEM_VALUE = @p0 WHERE ITEM = @p1", "ns_Functions.subLocalParameterWrite", strValue, strItem) < 1 Then
                 If DoCount("ITEM", "TBL_018", "ITEM = '" & Replace(strItem, "'", "''") & "'", pub_DB_Server_Type) = 0 Then
-                    funcLocalRunParameterSQL("INSERT INTO TBL_018 ( ITEM, ITEM_VALUE ) VALUES ( @p0, @p1 )", strItem, strValue)
+                    funcParameterExecute("INSERT INTO TBL_018 ( ITEM, ITEM_VALUE ) VALUES ( @p0, @p1 )", "ns_Functions.subLocalParameterWrite", strItem, strValue)
                 End If
             End If
         End Sub
@@ -146,7 +120,7 @@ Namespace MuziekDatabase.Functions
                 Dim strItem As String = funcLocalParameterItemName(strField)
                 If Not lstParameters.Exists(Function(p) String.Equals(p.strItem, strItem, StringComparison.OrdinalIgnoreCase)) Then
                     If DoCount("ITEM", "TBL_018", "ITEM = '" & strItem & "'", pub_DB_Server_Type) = 0 Then
-                        funcLocalRunParameterSQL("INSERT INTO TBL_018 ( ITEM, ITEM_VALUE ) VALUES ( @p0, @p1 )", strItem, funcLocalParameterValueToText(funcLocalParameterField(strField).GetValue(Nothing)))
+                        funcParameterExecute("INSERT INTO TBL_018 ( ITEM, ITEM_VALUE ) VALUES ( @p0, @p1 )", "ns_Functions.ParameterCheckAndConvert", strItem, funcLocalParameterValueToText(funcLocalParameterField(strField).GetValue(Nothing)))
                     End If
                 End If
             Next
