@@ -1,4 +1,3 @@
-Imports System.Data.OleDb
 Imports Un4seen.Bass
 Imports MuziekDatabase.MuziekDatabase.Functions.ns_Functions
 
@@ -227,36 +226,12 @@ Public Class Frm_013
         Dim strSQL As String = "SELECT TBL_503.HDA_BESTAND_LOCATIE, TBL_503.HDA_BESTAND_NAAM, TBL_101.ARTIEST, TBL_102.TITEL " &
                                "FROM (TBL_503 LEFT JOIN TBL_101 ON TBL_101.ARTIEST_ID = TBL_503.ARTIEST_ID) " &
                                "LEFT JOIN TBL_102 ON TBL_102.TITEL_ID = TBL_503.TITEL_ID WHERE TBL_503.TRACK_ID = @TrackID;"
-        Dim arrResult As String() = Nothing
-
         If blConnectStatus = False Then Return Nothing
 
-        Try
-            If pub_DB_Server_Type = "MDB" Then
-                Using cmdTrack As New OleDbCommand(strSQL, pub_MDB_DatabaseVerbinding)
-                    cmdTrack.Parameters.AddWithValue("@TrackID", _TrackID)
-                    Using rdrTrack As OleDbDataReader = cmdTrack.ExecuteReader()
-                        If rdrTrack.Read() Then
-                            arrResult = {NZ_str(rdrTrack("HDA_BESTAND_LOCATIE"), ""), NZ_str(rdrTrack("HDA_BESTAND_NAAM"), ""), NZ_str(rdrTrack("ARTIEST"), ""), NZ_str(rdrTrack("TITEL"), "")}
-                        End If
-                    End Using
-                End Using
-            ElseIf pub_DB_Server_Type = "MySQL" Then
-                Using cmdTrack As New MySql.Data.MySqlClient.MySqlCommand(strSQL, pub_MySQL_DatabaseVerbinding)
-                    cmdTrack.Parameters.AddWithValue("@TrackID", _TrackID)
-                    Using rdrTrack As MySql.Data.MySqlClient.MySqlDataReader = cmdTrack.ExecuteReader()
-                        If rdrTrack.Read() Then
-                            arrResult = {NZ_str(rdrTrack("HDA_BESTAND_LOCATIE"), ""), NZ_str(rdrTrack("HDA_BESTAND_NAAM"), ""), NZ_str(rdrTrack("ARTIEST"), ""), NZ_str(rdrTrack("TITEL"), "")}
-                        End If
-                    End Using
-                End Using
-            End If
-        Catch ex As Exception
-            WriteToLog("", "Frm_013.funcLocalGetTrack", 0, "EXCEPTION: TRACK_ID = " & _TrackID & "; " & ex.Message, True)
-            arrResult = Nothing
-        End Try
-
-        Return arrResult
+        Dim dtTrack As DataTable = funcParameterSelect(strSQL, "Frm_013.funcLocalGetTrack", _TrackID)
+        If dtTrack Is Nothing OrElse dtTrack.Rows.Count = 0 Then Return Nothing
+        Dim drTrack As DataRow = dtTrack.Rows(0)
+        Return {NZ_str(drTrack("HDA_BESTAND_LOCATIE"), ""), NZ_str(drTrack("HDA_BESTAND_NAAM"), ""), NZ_str(drTrack("ARTIEST"), ""), NZ_str(drTrack("TITEL"), "")}
     End Function
 
     ''' <summary>
