@@ -529,33 +529,7 @@ Partial Public Class Frm_243
 
     Private Sub btnFilmEdit_Click(sender As Object, e As EventArgs) Handles btnFilmEdit.Click
 
-        Dim _frm604 As New Frm_604
-        Select Case cbFilmType.Text
-            Case "TV-serie" : _frm604.interface_strFilmType = "TVSERIE"
-            Case "Musical" : _frm604.interface_strFilmType = "MUSICAL"
-            Case "(Rock)opera" : _frm604.interface_strFilmType = "OPERA"
-            Case Else : _frm604.interface_strFilmType = "FILM"
-        End Select
-        _frm604.interface_intFilmID = intFilmID
-        _frm604.interface_strFilmNaam = cbFilmTitel.Text
-        _frm604.interface_strFilmJaar = txtFilmJaar.Text
-        _frm604.interface_FormMode = enumFormMode.Edit
-        DoCenterPopupForm(_frm604, Me)
-        _frm604.ShowDialog()
-
-        If _frm604.DialogResult = DialogResult.OK Then
-            Dim _intFilmID As Integer = _frm604.interface_intFilmID
-            Select Case _frm604.interface_strFilmType
-                Case "FILM" : cbFilmType.Text = "Film"
-                Case "TVSERIE" : cbFilmType.Text = "TV-serie"
-                Case "MUSICAL" : cbFilmType.Text = "Musical"
-                Case "OPERA" : cbFilmType.Text = "(Rock)opera"
-            End Select
-            subPopulateComboBoxAutoCompleteSource(cbFilmTitel, "SELECT TBL_111.FILM_NAAM FROM TBL_111 WHERE TBL_111.FILMTYPE = '" & _frm604.interface_strFilmType & "' ORDER BY TBL_111.FILM_NAAM;")
-            cbFilmTitel.Items.Insert(0, "")
-            cbFilmTitel.Text = _frm604.interface_strFilmNaam
-            txtFilmJaar.Text = _frm604.interface_strFilmJaar
-            intFilmID = _intFilmID
+        If funcFilmEditDialog(Me, cbFilmType, cbFilmTitel, txtFilmJaar, intFilmID) Then
             OpmaakTabControl(tpgDetails.Name)
         End If
 

@@ -128,4 +128,42 @@ Module _Mod_Film
         Return _ReturnValue
     End Function
 
+    ''' <summary>
+    ''' The film button of the track and album forms: opens Frm_604 on the film shown in the three
+    ''' boxes; after OK the boxes show the film as saved and intFilmID holds its ID. True after OK.
+    ''' </summary>
+    Friend Function funcFilmEditDialog(ByVal frmOwner As Form, ByVal cbFilmType As ComboBox, ByVal cbFilmTitel As ComboBox, ByVal txtFilmJaar As TextBox, ByRef intFilmID As Integer) As Boolean
+
+        Dim _frm604 As New Frm_604
+        Select Case cbFilmType.Text
+            Case "TV-serie" : _frm604.interface_strFilmType = "TVSERIE"
+            Case "Musical" : _frm604.interface_strFilmType = "MUSICAL"
+            Case "(Rock)opera" : _frm604.interface_strFilmType = "OPERA"
+            Case Else : _frm604.interface_strFilmType = "FILM"
+        End Select
+        _frm604.interface_intFilmID = intFilmID
+        _frm604.interface_strFilmNaam = cbFilmTitel.Text
+        _frm604.interface_strFilmJaar = txtFilmJaar.Text
+        _frm604.interface_FormMode = enumFormMode.Edit
+        DoCenterPopupForm(_frm604, frmOwner)
+        _frm604.ShowDialog()
+
+        If _frm604.DialogResult <> DialogResult.OK Then Return False
+        Dim _intFilmID As Integer = _frm604.interface_intFilmID
+        Select Case _frm604.interface_strFilmType
+            Case "FILM" : cbFilmType.Text = "Film"
+            Case "TVSERIE" : cbFilmType.Text = "TV-serie"
+            Case "MUSICAL" : cbFilmType.Text = "Musical"
+            Case "OPERA" : cbFilmType.Text = "(Rock)opera"
+        End Select
+        subPopulateComboBoxAutoCompleteSource(cbFilmTitel, "SELECT TBL_111.FILM_NAAM FROM TBL_111 WHERE TBL_111.FILMTYPE = '" & _frm604.interface_strFilmType & "' ORDER BY TBL_111.FILM_NAAM;")
+        cbFilmTitel.Items.Insert(0, "")
+        intFilmID = _intFilmID
+        cbFilmTitel.Text = _frm604.interface_strFilmNaam
+        txtFilmJaar.Text = _frm604.interface_strFilmJaar
+        intFilmID = _intFilmID
+        Return True
+
+    End Function
+
 End Module
