@@ -97,18 +97,7 @@ Public Class Frm_012
         pub_DB_Password = ""
         blGlobalHostedMySQLIsUsed = False
 
-        My.Settings.db_server_type = "MDB"
-        My.Settings.db_connectionstring = pub_DB_ConnectionString
-        My.Settings.db_host = ""
-        My.Settings.db_port = ""
-        My.Settings.db_databasename = ""
-        My.Settings.db_user = ""
-        My.Settings.db_password = ""
-        My.Settings.db_hosted_mysqldatabase = False
-        My.Settings.db_hostedmysqldatabaseuser = ""
-        My.Settings.Save()
-
-        CreateEntryRecentlyUsedDatabase("MDB", pub_DB_ConnectionString, "", 0, "", "", False, False)
+        subRememberOpenedDatabase("MDB", "", "", "", "", "")
         Return True
     End Function
 
@@ -168,18 +157,7 @@ Public Class Frm_012
         pub_DB_Password = _Password
         blGlobalHostedMySQLIsUsed = False
 
-        My.Settings.db_server_type = "MySQL"
-        My.Settings.db_connectionstring = ""
-        My.Settings.db_host = _Host
-        My.Settings.db_port = _Port
-        My.Settings.db_databasename = _Database
-        My.Settings.db_user = _User
-        My.Settings.db_password = _Password
-        My.Settings.db_hosted_mysqldatabase = False
-        My.Settings.db_hostedmysqldatabaseuser = ""
-        My.Settings.Save()
-
-        CreateEntryRecentlyUsedDatabase("MySQL", _Database, _Host, intPort, _User, _Password, False, False)
+        subRememberOpenedDatabase("MySQL", _Host, _Port, _Database, _User, _Password)
         Return True
     End Function
 

@@ -170,6 +170,27 @@ Namespace MuziekDatabase.Functions
         Private Const intMaxRecentlyUsedDatabases As Integer = 10
 
         ''' <summary>
+        ''' A database opened or made by hand (not the hosted one) becomes the database of the next
+        ''' start and goes on top of the recently used list: an Access file (pub_DB_ConnectionString)
+        ''' when strServerType is "MDB", else the MySQL database with the given login.
+        ''' </summary>
+        Public Sub subRememberOpenedDatabase(ByVal strServerType As String, ByVal strHost As String, ByVal strPort As String, ByVal strDatabase As String, ByVal strUser As String, ByVal strPassword As String)
+            Dim blMDB As Boolean = strServerType = "MDB"
+            My.Settings.db_server_type = strServerType
+            My.Settings.db_connectionstring = If(blMDB, pub_DB_ConnectionString, "")
+            My.Settings.db_host = strHost
+            My.Settings.db_port = strPort
+            My.Settings.db_databasename = strDatabase
+            My.Settings.db_user = strUser
+            My.Settings.db_password = strPassword
+            My.Settings.db_hosted_mysqldatabase = False
+            My.Settings.db_hostedmysqldatabaseuser = ""
+            My.Settings.Save()
+
+            CreateEntryRecentlyUsedDatabase(strServerType, If(blMDB, pub_DB_ConnectionString, strDatabase), strHost, If(blMDB, 0, CInt(Val(strPort))), strUser, strPassword, False, False)
+        End Sub
+
+        ''' <summary>
         ''' Puts the database on top of the recently used list; blRemove = True drops its entry instead
         ''' (a database that could not be opened).
         ''' </summary>
