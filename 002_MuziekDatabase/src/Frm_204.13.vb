@@ -501,57 +501,42 @@ Partial Public Class Frm_204
 #Region "Film"
 
     Private Sub cbAlbumFilmType_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cbAlbumFilmType.SelectedIndexChanged
-        If cbAlbumFilmType.Text.Length > 0 Then
-            cbAlbumFilmTitel.Enabled = True
-            txtAlbumFilmJaar.Enabled = True
-        Else
-            intAlbumFilmID = 0
-            cbAlbumFilmTitel.Text = ""
-            txtAlbumFilmJaar.Text = ""
-            cbAlbumFilmTitel.Enabled = False
-            txtAlbumFilmJaar.Enabled = False
-            btnAlbumFilmEdit.Enabled = False
-        End If
-
-        If CStr(cbAlbumFilmType.Tag) <> cbAlbumFilmType.Text Then
-            intAlbumFilmID = 0
-            cbAlbumFilmTitel.Text = ""
-            txtAlbumFilmJaar.Text = ""
-            btnAlbumFilmEdit.Enabled = False
-            cbAlbumFilmType.Tag = cbAlbumFilmType.Text
-            If cbAlbumFilmType.Text.Length > 0 Then
-                subLocalFillFilmTitles(cbAlbumFilmTitel, funcLocalFilmTypeCode(cbAlbumFilmType.Text))
-            End If
-        End If
-
+        subLocalFilmTypeChanged(cbAlbumFilmType, cbAlbumFilmTitel, txtAlbumFilmJaar, btnAlbumFilmEdit, intAlbumFilmID)
         OpmaakTabControlAlbum(tpgAlbumDetails.Name)
     End Sub
 
     Private Sub cbTrackFilmType_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cbTrackFilmType.SelectedIndexChanged
-        If cbTrackFilmType.Text.Length > 0 Then
-            cbTrackFilmTitel.Enabled = True
-            txtTrackFilmJaar.Enabled = True
+        subLocalFilmTypeChanged(cbTrackFilmType, cbTrackFilmTitel, txtTrackFilmJaar, btnTrackFilmEdit, intTrackFilmID)
+        OpmaakTabControlTrack(tpgDetails.Name)
+    End Sub
+
+    ''' <summary>
+    ''' A film type chosen for the album or the track: title and year are open only with a type;
+    ''' another type clears the film and lists the titles of that type.
+    ''' </summary>
+    Private Sub subLocalFilmTypeChanged(_FilmType As ComboBox, _FilmTitel As ComboBox, _FilmJaar As TextBox, _FilmEdit As Button, ByRef _FilmID As Integer)
+        If _FilmType.Text.Length > 0 Then
+            _FilmTitel.Enabled = True
+            _FilmJaar.Enabled = True
         Else
-            intTrackFilmID = 0
-            cbTrackFilmTitel.Text = ""
-            txtTrackFilmJaar.Text = ""
-            cbTrackFilmTitel.Enabled = False
-            txtTrackFilmJaar.Enabled = False
-            btnTrackFilmEdit.Enabled = False
+            _FilmID = 0
+            _FilmTitel.Text = ""
+            _FilmJaar.Text = ""
+            _FilmTitel.Enabled = False
+            _FilmJaar.Enabled = False
+            _FilmEdit.Enabled = False
         End If
 
-        If CStr(cbTrackFilmType.Tag) <> cbTrackFilmType.Text Then
-            intTrackFilmID = 0
-            cbTrackFilmTitel.Text = ""
-            txtTrackFilmJaar.Text = ""
-            btnTrackFilmEdit.Enabled = False
-            cbTrackFilmType.Tag = cbTrackFilmType.Text
-            If cbTrackFilmType.Text.Length > 0 Then
-                subLocalFillFilmTitles(cbTrackFilmTitel, funcLocalFilmTypeCode(cbTrackFilmType.Text))
+        If CStr(_FilmType.Tag) <> _FilmType.Text Then
+            _FilmID = 0
+            _FilmTitel.Text = ""
+            _FilmJaar.Text = ""
+            _FilmEdit.Enabled = False
+            _FilmType.Tag = _FilmType.Text
+            If _FilmType.Text.Length > 0 Then
+                subLocalFillFilmTitles(_FilmTitel, funcLocalFilmTypeCode(_FilmType.Text))
             End If
         End If
-
-        OpmaakTabControlTrack(tpgDetails.Name)
     End Sub
 
     ''' <summary>
