@@ -403,18 +403,7 @@ Partial Public Class Frm_101
         Dim _Info As classTrackInfo = funcLocalSelectedInfo()
         If IsNothing(_Info) OrElse _Info.MULTIPLETRACKS Then Exit Sub
 
-        For Each frm_open As Form In Application.OpenForms
-            If frm_open.Name = "Frm_203" AndAlso CType(frm_open, Frm_203).interface_intTrackID = _Info.TRACK_ID Then
-                frm_open.BringToFront()
-                Exit Sub
-            End If
-        Next
-        Dim frmTrackInfo As New Frm_203
-        frmTrackInfo.interface_intTrackID = _Info.TRACK_ID
-        frmTrackInfo.interface_intEditingTrackID = _Info.TRACK_ID
-        frmTrackInfo.interface_frmCallingForm = Me
-        frmTrackInfo.MdiParent = Me.MdiParent
-        frmTrackInfo.Show()
+        Frm_105.subOpenTrack(_Info.TRACK_ID, Me)
     End Sub
 
     Private Sub ftvZoekResultaat_DoubleClick(sender As Object, e As EventArgs) Handles ftvZoekResultaat.DoubleClick

@@ -162,18 +162,7 @@ Public Class Frm_104
     Private Sub tsmiTrackInfo_Click(sender As Object, e As EventArgs) Handles tsmiTrackInfo.Click
         Dim _Row As classTrackRow = funcLocalSelectedRow()
         If IsNothing(_Row) Then Exit Sub
-        For Each frm_open As Form In Application.OpenForms
-            If frm_open.Name = "Frm_203" AndAlso CType(frm_open, Frm_203).interface_intTrackID = _Row.TRACK_ID Then
-                frm_open.BringToFront()
-                Exit Sub
-            End If
-        Next
-        Dim frmTrackInfo As New Frm_203
-        frmTrackInfo.interface_intTrackID = _Row.TRACK_ID
-        frmTrackInfo.interface_intEditingTrackID = _Row.TRACK_ID
-        frmTrackInfo.interface_frmCallingForm = Me
-        frmTrackInfo.MdiParent = Me.MdiParent
-        frmTrackInfo.Show()
+        Frm_105.subOpenTrack(_Row.TRACK_ID, Me)
     End Sub
 
     Private Sub tsmiArtiestInfo_Click(sender As Object, e As EventArgs) Handles tsmiArtiestInfo.Click

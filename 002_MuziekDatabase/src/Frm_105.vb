@@ -361,6 +361,24 @@ Public Class Frm_105
     End Sub
 
     ''' <summary>
+    ''' Opens track _TrackID in the track window, or brings its open window to the front.
+    ''' </summary>
+    Friend Shared Sub subOpenTrack(ByVal _TrackID As Integer, ByVal frmCaller As Form)
+        For Each frm_open As Form In Application.OpenForms
+            If frm_open.Name = "Frm_203" AndAlso CType(frm_open, Frm_203).interface_intTrackID = _TrackID Then
+                frm_open.BringToFront()
+                Exit Sub
+            End If
+        Next
+        Dim frmTrackInfo As New Frm_203
+        frmTrackInfo.interface_intTrackID = _TrackID
+        frmTrackInfo.interface_intEditingTrackID = _TrackID
+        frmTrackInfo.interface_frmCallingForm = frmCaller
+        frmTrackInfo.MdiParent = frmCaller.MdiParent
+        frmTrackInfo.Show()
+    End Sub
+
+    ''' <summary>
     ''' Opens album _AlbumID in the album window, or brings its open window to the front.
     ''' </summary>
     Friend Shared Sub subOpenAlbum(ByVal _AlbumID As Integer, ByVal frmCaller As Form)

@@ -576,21 +576,6 @@ Partial Public Class Frm_108
 
 #Region "Contextmenu's"
 
-    Private Sub subLocalOpenTrack(ByVal intTrackID As Integer)
-        For Each frm_open As Form In Application.OpenForms
-            If frm_open.Name = "Frm_203" AndAlso CType(frm_open, Frm_203).interface_intTrackID = intTrackID Then
-                frm_open.BringToFront()
-                Exit Sub
-            End If
-        Next
-        Dim frmTrackInfo As New Frm_203
-        frmTrackInfo.interface_intTrackID = intTrackID
-        frmTrackInfo.interface_intEditingTrackID = intTrackID
-        frmTrackInfo.interface_frmCallingForm = Me
-        frmTrackInfo.MdiParent = Me.MdiParent
-        frmTrackInfo.Show()
-    End Sub
-
     Private Sub subLocalOpenAlbum(ByVal intAlbumID As Integer)
         If intAlbumID = 0 Then Exit Sub
         Dim frmAlbum As New Frm_243
@@ -652,7 +637,7 @@ Partial Public Class Frm_108
     End Function
 
     Private Sub tsmiTrackTrackInfo_Click(sender As Object, e As EventArgs) Handles tsmiTrackTrackInfo.Click, lstvSearchResultsTrack.DoubleClick
-        If lstvSearchResultsTrack.SelectedItems.Count = 1 Then subLocalOpenTrack(DirectCast(lstvSearchResultsTrack.SelectedItems(0), cstmListviewItemTrack_108).TrackID)
+        If lstvSearchResultsTrack.SelectedItems.Count = 1 Then Frm_105.subOpenTrack(DirectCast(lstvSearchResultsTrack.SelectedItems(0), cstmListviewItemTrack_108).TrackID, Me)
     End Sub
 
     Private Sub tsmiTrackAlbumInfo_Click(sender As Object, e As EventArgs) Handles tsmiTrackAlbumInfo.Click, tsmiTrackAlbumInhoud.Click
