@@ -34,6 +34,27 @@ Public Class Frm_013
     Private Const strStatusNotPlayable As String = "Niet af te spelen"
 
 #Region "Interface"
+    ''' <summary>
+    ''' Plays the list in the open player, or in a new one inside the main window.
+    ''' </summary>
+    Friend Shared Sub subPlay(ByVal lstItems As List(Of classPlaylistItem))
+        Dim frmAudioPlayer As Frm_013 = Nothing
+        For Each frmTmp As Form In Application.OpenForms
+            If frmTmp.Name = "Frm_013" Then frmAudioPlayer = frmTmp
+        Next
+        If Not IsNothing(frmAudioPlayer) Then
+            frmAudioPlayer.interface_ListPlaylistItems = lstItems
+            frmAudioPlayer.StartUp(False)
+        Else
+            frmAudioPlayer = New Frm_013
+            frmAudioPlayer.interface_ListPlaylistItems = lstItems
+            frmAudioPlayer.TopLevel = False
+            frmAudioPlayer.MdiParent = Frm_000
+            frmAudioPlayer.Show()
+            frmAudioPlayer.StartUp(True)
+        End If
+    End Sub
+
     Public Property interface_ListPlaylistItems As List(Of classPlaylistItem)
         Get
             Return lstPlaylistItems

@@ -494,21 +494,7 @@ Partial Public Class Frm_101
             Exit Sub
         End If
 
-        Dim frmAudioPlayer As Frm_013 = Nothing
-        For Each frmTmp As Form In Application.OpenForms
-            If frmTmp.Name = "Frm_013" Then frmAudioPlayer = frmTmp
-        Next
-        If Not IsNothing(frmAudioPlayer) Then
-            frmAudioPlayer.interface_ListPlaylistItems = _List_PlaylistItems
-            frmAudioPlayer.StartUp(False)
-        Else
-            frmAudioPlayer = New Frm_013
-            frmAudioPlayer.interface_ListPlaylistItems = _List_PlaylistItems
-            frmAudioPlayer.TopLevel = False
-            frmAudioPlayer.MdiParent = Frm_000
-            frmAudioPlayer.Show()
-            frmAudioPlayer.StartUp(True)
-        End If
+        Frm_013.subPlay(_List_PlaylistItems)
 
     End Sub
 

@@ -664,21 +664,7 @@ Partial Public Class Frm_108
             If objItem.IsHDA Then _List_PlaylistItems.Add(New Frm_013.classPlaylistItem With {.TrackID = objItem.TrackID, .FileName = ""})
         Next
         If _List_PlaylistItems.Count = 0 Then Exit Sub
-        Dim frmAudioPlayer As Frm_013 = Nothing
-        For Each frmTmp As Form In Application.OpenForms
-            If frmTmp.Name = "Frm_013" Then frmAudioPlayer = frmTmp
-        Next
-        If Not IsNothing(frmAudioPlayer) Then
-            frmAudioPlayer.interface_ListPlaylistItems = _List_PlaylistItems
-            frmAudioPlayer.StartUp(False)
-        Else
-            frmAudioPlayer = New Frm_013
-            frmAudioPlayer.interface_ListPlaylistItems = _List_PlaylistItems
-            frmAudioPlayer.TopLevel = False
-            frmAudioPlayer.MdiParent = Frm_000
-            frmAudioPlayer.Show()
-            frmAudioPlayer.StartUp(True)
-        End If
+        Frm_013.subPlay(_List_PlaylistItems)
     End Sub
 
     Private Sub tsmiTrackAllesSelecteren_Click(sender As Object, e As EventArgs) Handles tsmiTrackAllesSelecteren.Click
