@@ -293,7 +293,10 @@ Namespace MuziekDatabase.Functions
             Dim sbMDB As New System.Text.StringBuilder
             Dim sbMySQL As New System.Text.StringBuilder
             Dim intPosition As Integer = 0
-            For Each m As System.Text.RegularExpressions.Match In System.Text.RegularExpressions.Regex.Matches(strSQL, "\?|@[A-Za-z0-9_]+")
+            ' Text between quotes is skipped (MySQL escapes with a backslash there, Access does not).
+            Dim strLiteral As String = If(pub_DB_Server_Type = "MySQL", "'(?:[^'\\]|\\.)*'|""(?:[^""\\]|\\.)*""", "'[^']*'|""[^""]*""")
+            For Each m As System.Text.RegularExpressions.Match In System.Text.RegularExpressions.Regex.Matches(strSQL, strLiteral & "|\?|@[A-Za-z0-9_]+")
+                If arrValues.Length = 0 OrElse m.Value.StartsWith("'") OrElse m.Value.StartsWith("""") Then Continue For
                 Dim strName As String = m.Value
                 Dim intIndex As Integer
                 If m.Value = "?" Then
