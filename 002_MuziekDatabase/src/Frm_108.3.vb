@@ -492,17 +492,33 @@ Partial Public Class Frm_108
         End If
     End Sub
 
-    Public Sub subSearchTrack()
-        lstvSearchResultsTrack.Items.Clear()
+    ''' <summary>
+    ''' Fills a result list with one item per row of the search (strIncludeQuery in strSQL); an
+    ''' empty search leaves it empty, a failed one is reported.
+    ''' </summary>
+    Private Sub subLocalShowResults(ByVal lvResults As ListView, ByVal strSQL As String, ByVal strSource As String, ByVal funcItem As Func(Of DataRow, ListViewItem))
+        lvResults.Items.Clear()
         If strIncludeQuery.Length = 0 Then Exit Sub
         Me.Cursor = Cursors.WaitCursor
-        Dim dtResult As DataTable = funcParameterSelect("SELECT TBL_503.TRACK_ID, TBL_503.ALBUM_ID, TBL_503.IS_HDA, TBL_503.TRACKJAAR, TBL_101.ARTIEST, TBL_102.TITEL, TBL_113.UITVOERING, TBL_104.GENRE " &
-                                                          "FROM (((TBL_503 INNER JOIN TBL_101 ON TBL_503.ARTIEST_ID = TBL_101.ARTIEST_ID) INNER JOIN TBL_102 ON TBL_503.TITEL_ID = TBL_102.TITEL_ID) " &
-                                                          "LEFT JOIN TBL_113 ON TBL_503.UITVOERING_ID = TBL_113.UITVOERING_ID) LEFT JOIN TBL_104 ON TBL_503.GENRE_ID = TBL_104.GENRE_ID " &
-                                                          "WHERE " & strIncludeQuery.Replace("{ID}", "TBL_503.TRACK_ID") & " ORDER BY TBL_101.ARTIEST, TBL_102.TITEL", "Frm_108.subSearchTrack")
+        Dim dtResult As DataTable = funcParameterSelect(strSQL, strSource)
         If Not IsNothing(dtResult) Then
-            lstvSearchResultsTrack.BeginUpdate()
+            lvResults.BeginUpdate()
             For Each dr As DataRow In dtResult.Rows
+                lvResults.Items.Add(funcItem(dr))
+            Next
+            lvResults.EndUpdate()
+        Else
+            ErrorHandling(30301, Me.Text, Me, "")
+        End If
+        Me.Cursor = Cursors.Arrow
+    End Sub
+
+    Public Sub subSearchTrack()
+        subLocalShowResults(lstvSearchResultsTrack, "SELECT TBL_503.TRACK_ID, TBL_503.ALBUM_ID, TBL_503.IS_HDA, TBL_503.TRACKJAAR, TBL_101.ARTIEST, TBL_102.TITEL, TBL_113.UITVOERING, TBL_104.GENRE " &
+                                                    "FROM (((TBL_503 INNER JOIN TBL_101 ON TBL_503.ARTIEST_ID = TBL_101.ARTIEST_ID) INNER JOIN TBL_102 ON TBL_503.TITEL_ID = TBL_102.TITEL_ID) " &
+                                                    "LEFT JOIN TBL_113 ON TBL_503.UITVOERING_ID = TBL_113.UITVOERING_ID) LEFT JOIN TBL_104 ON TBL_503.GENRE_ID = TBL_104.GENRE_ID " &
+                                                    "WHERE " & strIncludeQuery.Replace("{ID}", "TBL_503.TRACK_ID") & " ORDER BY TBL_101.ARTIEST, TBL_102.TITEL", "Frm_108.subSearchTrack",
+            Function(dr As DataRow)
                 Dim objItem As New cstmListviewItemTrack_108
                 objItem.TrackID = NZ_int(dr("TRACK_ID"), 0)
                 objItem.AlbumID = NZ_int(dr("ALBUM_ID"), 0)
@@ -512,26 +528,16 @@ Partial Public Class Frm_108
                 objItem.SubItems.Add(NZ_str(dr("UITVOERING"), ""))
                 objItem.SubItems.Add(NZ_str(dr("GENRE"), ""))
                 objItem.SubItems.Add(NZ_str(dr("TRACKJAAR"), ""))
-                lstvSearchResultsTrack.Items.Add(objItem)
-            Next
-            lstvSearchResultsTrack.EndUpdate()
-        Else
-            ErrorHandling(30301, Me.Text, Me, "")
-        End If
-        Me.Cursor = Cursors.Arrow
+                Return objItem
+            End Function)
     End Sub
 
     Public Sub subSearchAlbum()
-        lstvSearchResultsAlbum.Items.Clear()
-        If strIncludeQuery.Length = 0 Then Exit Sub
-        Me.Cursor = Cursors.WaitCursor
-        Dim dtResult As DataTable = funcParameterSelect("SELECT TBL_502.ALBUM_ID, TBL_502.IS_HDA, TBL_502.MEDIUMJAAR, TBL_101.ARTIEST, TBL_102.TITEL, TBL_014.NAME " &
-                                                          "FROM ((TBL_502 INNER JOIN TBL_101 ON TBL_502.ARTIEST_ID = TBL_101.ARTIEST_ID) INNER JOIN TBL_102 ON TBL_502.TITEL_ID = TBL_102.TITEL_ID) " &
-                                                          "LEFT JOIN TBL_014 ON TBL_502.MEDIUMTYPE_ID = TBL_014.MEDIUMTYPE_ID " &
-                                                          "WHERE " & strIncludeQuery.Replace("{ID}", "TBL_502.ALBUM_ID") & " ORDER BY TBL_101.ARTIEST, TBL_102.TITEL", "Frm_108.subSearchAlbum")
-        If Not IsNothing(dtResult) Then
-            lstvSearchResultsAlbum.BeginUpdate()
-            For Each dr As DataRow In dtResult.Rows
+        subLocalShowResults(lstvSearchResultsAlbum, "SELECT TBL_502.ALBUM_ID, TBL_502.IS_HDA, TBL_502.MEDIUMJAAR, TBL_101.ARTIEST, TBL_102.TITEL, TBL_014.NAME " &
+                                                    "FROM ((TBL_502 INNER JOIN TBL_101 ON TBL_502.ARTIEST_ID = TBL_101.ARTIEST_ID) INNER JOIN TBL_102 ON TBL_502.TITEL_ID = TBL_102.TITEL_ID) " &
+                                                    "LEFT JOIN TBL_014 ON TBL_502.MEDIUMTYPE_ID = TBL_014.MEDIUMTYPE_ID " &
+                                                    "WHERE " & strIncludeQuery.Replace("{ID}", "TBL_502.ALBUM_ID") & " ORDER BY TBL_101.ARTIEST, TBL_102.TITEL", "Frm_108.subSearchAlbum",
+            Function(dr As DataRow)
                 Dim objItem As New cstmListviewItemAlbum_108
                 objItem.AlbumID = NZ_int(dr("ALBUM_ID"), 0)
                 objItem.IsHDA = NZ_bl(dr("IS_HDA"), False)
@@ -539,37 +545,22 @@ Partial Public Class Frm_108
                 objItem.SubItems.Add(NZ_str(dr("TITEL"), ""))
                 objItem.SubItems.Add(NZ_str(dr("MEDIUMJAAR"), ""))
                 objItem.SubItems.Add(NZ_str(dr("NAME"), ""))
-                lstvSearchResultsAlbum.Items.Add(objItem)
-            Next
-            lstvSearchResultsAlbum.EndUpdate()
-        Else
-            ErrorHandling(30301, Me.Text, Me, "")
-        End If
-        Me.Cursor = Cursors.Arrow
+                Return objItem
+            End Function)
     End Sub
 
     Public Sub subSearchArtist()
-        lstvSearchResultsArtiest.Items.Clear()
-        If strIncludeQuery.Length = 0 Then Exit Sub
-        Me.Cursor = Cursors.WaitCursor
-        Dim dtResult As DataTable = funcParameterSelect("SELECT TBL_501.ARTIEST_ID, TBL_501.STATUS, TBL_101.ARTIEST " &
-                                                          "FROM TBL_501 INNER JOIN TBL_101 ON TBL_501.ARTIEST_ID = TBL_101.ARTIEST_ID " &
-                                                          "WHERE " & strIncludeQuery.Replace("{ID}", "TBL_501.ARTIEST_ID") & " ORDER BY TBL_101.ARTIEST", "Frm_108.subSearchArtist")
-        If Not IsNothing(dtResult) Then
-            lstvSearchResultsArtiest.BeginUpdate()
-            For Each dr As DataRow In dtResult.Rows
+        subLocalShowResults(lstvSearchResultsArtiest, "SELECT TBL_501.ARTIEST_ID, TBL_501.STATUS, TBL_101.ARTIEST " &
+                                                      "FROM TBL_501 INNER JOIN TBL_101 ON TBL_501.ARTIEST_ID = TBL_101.ARTIEST_ID " &
+                                                      "WHERE " & strIncludeQuery.Replace("{ID}", "TBL_501.ARTIEST_ID") & " ORDER BY TBL_101.ARTIEST", "Frm_108.subSearchArtist",
+            Function(dr As DataRow)
                 Dim objItem As New cstmListviewItemArtist_108
                 objItem.ArtistID = NZ_int(dr("ARTIEST_ID"), 0)
                 objItem.Verified = (NZ_str(dr("STATUS"), "") = "GECONTROLEERD")
                 objItem.Text = NZ_str(dr("ARTIEST"), "")
                 objItem.SubItems.Add(If(objItem.Verified, "Geaccordeerd", "Niet geaccordeerd"))
-                lstvSearchResultsArtiest.Items.Add(objItem)
-            Next
-            lstvSearchResultsArtiest.EndUpdate()
-        Else
-            ErrorHandling(30301, Me.Text, Me, "")
-        End If
-        Me.Cursor = Cursors.Arrow
+                Return objItem
+            End Function)
     End Sub
 
 #End Region
