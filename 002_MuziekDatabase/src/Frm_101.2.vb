@@ -58,7 +58,7 @@ Partial Public Class Frm_101
         txtArgumentTitel.Text = _ArgumentTitle
 
         ' The caller checks this right after construction: a lost connection is found here.
-        Dim dtTest As DataTable = funcTrackGetDataTable("SELECT COUNT(*) FROM TBL_503 WHERE TBL_503.TRACK_ID = @TRACK_ID", 0)
+        Dim dtTest As DataTable = funcParameterSelect("SELECT COUNT(*) FROM TBL_503 WHERE TBL_503.TRACK_ID = @TRACK_ID", "Frm_101.New", 0)
         blConnectionErrorDuringLoad = IsNothing(dtTest)
 
     End Sub
@@ -88,7 +88,7 @@ Partial Public Class Frm_101
     ''' The user check boxes show as columns only when they are in use (TBL_012).
     ''' </summary>
     Private Sub subLocalSetColumnLabels()
-        Dim dtLabels As DataTable = funcTrackGetDataTable("SELECT TBL_012.* FROM TBL_012")
+        Dim dtLabels As DataTable = funcParameterSelect("SELECT TBL_012.* FROM TBL_012", "Frm_101.subLocalSetColumnLabels")
         If IsNothing(dtLabels) OrElse dtLabels.Rows.Count = 0 Then Exit Sub
         Dim dr As DataRow = dtLabels.Rows(0)
         Dim nchk() As NodeControls.NodeCheckBox = {nchk1, nchk2, nchk3, nchk4, nchk5}
@@ -200,7 +200,7 @@ Partial Public Class Frm_101
             "WHERE " & String.Join(" AND ", lstWhere) & " " &
             "ORDER BY ALBUMTITEL.TITEL, TBL_503.ALBUM_ID, TBL_503.DISC_OR_SIDE, TBL_503.TRACKNUMMER, TBL_101.ARTIEST, TBL_102.TITEL"
 
-        Dim dtResult As DataTable = funcTrackGetDataTable(strSQL, lstValues.ToArray)
+        Dim dtResult As DataTable = funcParameterSelect(strSQL, "Frm_101.subLocalSearch", lstValues.ToArray)
         If IsNothing(dtResult) Then
             Me.Cursor = Cursors.Arrow
             blDatabaseConnectionLost = True
@@ -315,7 +315,7 @@ Partial Public Class Frm_101
         Dim intAlbumID As Integer = _Info.ALBUM_ID
 
         If Not _Info.MULTIPLETRACKS Then
-            Dim dtTrack As DataTable = funcTrackGetDataTable("SELECT * FROM TBL_503 WHERE TBL_503.TRACK_ID = @TRACK_ID", _Info.TRACK_ID)
+            Dim dtTrack As DataTable = funcParameterSelect("SELECT * FROM TBL_503 WHERE TBL_503.TRACK_ID = @TRACK_ID", "Frm_101.subLocalSectionDetailsPopulate", _Info.TRACK_ID)
             If IsNothing(dtTrack) OrElse dtTrack.Rows.Count = 0 Then Exit Sub
             Dim dr As DataRow = dtTrack.Rows(0)
             txtArtiest.Text = funcTrackGetName("ARTIEST", "TBL_101", "ARTIEST_ID", NZ_int(dr("ARTIEST_ID"), 0))
@@ -338,7 +338,7 @@ Partial Public Class Frm_101
         End If
 
         If intAlbumID <> 0 Then
-            Dim dtAlbum As DataTable = funcTrackGetDataTable("SELECT * FROM TBL_502 WHERE TBL_502.ALBUM_ID = @ALBUM_ID", intAlbumID)
+            Dim dtAlbum As DataTable = funcParameterSelect("SELECT * FROM TBL_502 WHERE TBL_502.ALBUM_ID = @ALBUM_ID", "Frm_101.subLocalSectionDetailsPopulate", intAlbumID)
             If Not IsNothing(dtAlbum) AndAlso dtAlbum.Rows.Count > 0 Then
                 Dim dr As DataRow = dtAlbum.Rows(0)
                 txtAlbumArtiest.Text = funcTrackGetName("ARTIEST", "TBL_101", "ARTIEST_ID", NZ_int(dr("ARTIEST_ID"), 0))
@@ -403,18 +403,7 @@ Partial Public Class Frm_101
         Dim _Info As classTrackInfo = funcLocalSelectedInfo()
         If IsNothing(_Info) OrElse _Info.MULTIPLETRACKS Then Exit Sub
 
-        For Each frm_open As Form In Application.OpenForms
-            If frm_open.Name = "Frm_203" AndAlso CType(frm_open, Frm_203).interface_intTrackID = _Info.TRACK_ID Then
-                frm_open.BringToFront()
-                Exit Sub
-            End If
-        Next
-        Dim frmTrackInfo As New Frm_203
-        frmTrackInfo.interface_intTrackID = _Info.TRACK_ID
-        frmTrackInfo.interface_intEditingTrackID = _Info.TRACK_ID
-        frmTrackInfo.interface_frmCallingForm = Me
-        frmTrackInfo.MdiParent = Me.MdiParent
-        frmTrackInfo.Show()
+        Frm_105.subOpenTrack(_Info.TRACK_ID, Me)
     End Sub
 
     Private Sub ftvZoekResultaat_DoubleClick(sender As Object, e As EventArgs) Handles ftvZoekResultaat.DoubleClick
@@ -505,21 +494,7 @@ Partial Public Class Frm_101
             Exit Sub
         End If
 
-        Dim frmAudioPlayer As Frm_013 = Nothing
-        For Each frmTmp As Form In Application.OpenForms
-            If frmTmp.Name = "Frm_013" Then frmAudioPlayer = frmTmp
-        Next
-        If Not IsNothing(frmAudioPlayer) Then
-            frmAudioPlayer.interface_ListPlaylistItems = _List_PlaylistItems
-            frmAudioPlayer.StartUp(False)
-        Else
-            frmAudioPlayer = New Frm_013
-            frmAudioPlayer.interface_ListPlaylistItems = _List_PlaylistItems
-            frmAudioPlayer.TopLevel = False
-            frmAudioPlayer.MdiParent = Frm_000
-            frmAudioPlayer.Show()
-            frmAudioPlayer.StartUp(True)
-        End If
+        Frm_013.subPlay(_List_PlaylistItems)
 
     End Sub
 
