@@ -134,7 +134,10 @@ Partial Public Class Frm_204
         lstHDAFilesSelectedByUser = New List(Of String)
         lstAlbumCredits = New List(Of ClassTrackCredit)
         lstTrackCredits = New List(Of ClassTrackCredit)
-        lstDiscogsCollectionFolders = New List(Of class_DiscogsCollectionFolders)
+        lstDiscogsCollectionFolders = If(blGlobalDiscogsAuthorizedForAccount, funcDiscogsGetCollectionFolders(strGlobalDiscogsUserName, strConsumerSecret, strDiscogsUserToken, strDiscogsUserTokenSecret), New List(Of class_DiscogsCollectionFolders))
+        For Each dcf As class_DiscogsCollectionFolders In lstDiscogsCollectionFolders
+            cbDiscogsFolder.Items.Add(dcf.name)
+        Next
         MyAlbumArtistData = New class_ArtistData
         caicX = New class_AlbumImageCollection
         caicX.ImageCollectionID = intImageCollectionID
