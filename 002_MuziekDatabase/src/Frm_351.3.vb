@@ -273,7 +273,7 @@ Partial Public Class Frm_351
         CustomMessagebox(Me.Text, Me, "De back-up is succesvol gemaakt!", enumButtonType.TypeOK, enumIconType.TypeInformation)
 
     End Sub
-    Private Sub btnMakenLocatie_Click(sender As Object, e As EventArgs) Handles btnMakenLocatie.Click
+    Private Sub btnMakenLocatie_Click(sender As Object, e As EventArgs) Handles btnMakenLocatie.Click, AndereLocatieToolStripMenuItem.Click
 
         'Backup-locatie instellen
         ' Lees naar de geselecteerde map.

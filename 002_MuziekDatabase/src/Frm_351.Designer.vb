@@ -547,6 +547,7 @@ Partial Class Frm_351
         'lstvBackups
         '
         Me.lstvBackups.Columns.AddRange(New System.Windows.Forms.ColumnHeader() {Me.clmDatabaseType, Me.clmFileName, Me.clmFileDate, Me.clmFileSize})
+        Me.lstvBackups.ContextMenuStrip = Me.ContextMenuStrip1
         Me.lstvBackups.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.lstvBackups.FullRowSelect = True
         Me.lstvBackups.HideSelection = False

@@ -17,7 +17,7 @@ Partial Public Class Frm_351
     ''' appended directly to strTemlBackUpLocation, so that folder value must end with a path
     ''' separator.
     ''' </summary>
-    Private Sub btnVerwijderen_Click(sender As Object, e As EventArgs) Handles btnBackUpAccessDeleteBackup.Click
+    Private Sub btnVerwijderen_Click(sender As Object, e As EventArgs) Handles btnBackUpAccessDeleteBackup.Click, VerwijderenToolStripMenuItem.Click
         Dim strSelectedBackUp As String
         For Each lviListviewitem As ListViewItem In lstvBackups.SelectedItems
             strSelectedBackUp = lviListviewitem.SubItems(1).Text
@@ -468,7 +468,7 @@ Partial Public Class Frm_351
     ''' server type, because that restore switches to Access. A MySQL backup is refused while an
     ''' Access database is active.
     ''' </summary>
-    Private Sub btnTerugzetten_Click(sender As Object, e As EventArgs) Handles btnBackUpAccessRestoreBackup.Click
+    Private Sub btnTerugzetten_Click(sender As Object, e As EventArgs) Handles btnBackUpAccessRestoreBackup.Click, TerugzettenToolStripMenuItem.Click
         Dim lviBackupListViewItem As New cstmListviewItemBackup
         ' SelectedItems(0) must be a cstmListviewItemBackup. Exactly one item is selected whenever
         ' the restore button is enabled.
@@ -500,6 +500,13 @@ Partial Public Class Frm_351
             btnBackUpAccessDeleteBackup.Enabled = True
             btnBackUpAccessRestoreBackup.Enabled = False
         End If
+    End Sub
+    ''' <summary>
+    ''' The menu items follow the buttons they stand for.
+    ''' </summary>
+    Private Sub ContextMenuStrip1_Opening(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles ContextMenuStrip1.Opening
+        TerugzettenToolStripMenuItem.Enabled = btnBackUpAccessRestoreBackup.Enabled
+        VerwijderenToolStripMenuItem.Enabled = btnBackUpAccessDeleteBackup.Enabled
     End Sub
 
 
