@@ -208,6 +208,32 @@ Public Class TrackTests
             End Sub)
     End Sub
 
+    ' An invalid time in a "Tijd" rule is refused with a message: no rule is added, nothing throws.
+    <Fact>
+    Public Sub InvalidTimeRuleIsRefused()
+        RunOnUiThread(
+            Sub()
+                Dim tmrDialogs As New Timer With {.Interval = 200}
+                AddHandler tmrDialogs.Tick, Sub() Application.OpenForms.Cast(Of Form).Where(Function(f) f.Modal).ToList().ForEach(Sub(f) f.Close())
+                tmrDialogs.Start()
+                Try
+                    Dim frm As New Frm_108
+                    frm.Show()
+                    frm.tbcMain.SelectedTab = frm.tbpTrack
+                    frm.cbFieldTrack.SelectedItem = "Tijd"
+                    frm.cbConditionTrack.SelectedItem = "Is gelijk aan"
+                    frm.txtValueTrack.Text = "abc"
+                    GetType(Frm_108).GetMethod("txtValueTrack_Leave", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(frm, {frm.txtValueTrack, EventArgs.Empty})
+                    Assert.False(frm.funcAddRuleTrack())
+                    Assert.Equal(0, frm.lstvRulesTrack.Items.Count)
+                    frm.Close()
+                Finally
+                    tmrDialogs.Stop()
+                    tmrDialogs.Dispose()
+                End Try
+            End Sub)
+    End Sub
+
     ' The rules are stored under a name (Frm_806) and, after the window is emptied, opened again:
     ' the same rules give the same result.
     <Fact>

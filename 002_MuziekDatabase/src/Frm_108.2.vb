@@ -331,7 +331,7 @@ Partial Public Class Frm_108
 			End If
 			txtValueTrack.Text = DoDeleteHaakje(txtValueTrack.Text)
 			txtValueTrack.Text = ReturnTrackTijd(txtValueTrack.Text, Me)
-			strValueTrack = CStr(ConvertTrackDurationFromStringToInteger(txtValueTrack.Text).Value)
+			strValueTrack = NZ_str(ConvertTrackDurationFromStringToInteger(txtValueTrack.Text), "")
 		Else
 			strValueTrack = txtValueTrack.Text
 		End If
