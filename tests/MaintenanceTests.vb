@@ -118,7 +118,7 @@ Public Class MaintenanceTests
         Dim intGenreID As Integer = funcCreateGenre("Blues")
         Dim artist As New class_ArtistData With {.strArtist = "Muddy Waters", .intGenreID = intGenreID}
         ModDatabaseActions.funcArtistCreate(artist)
-        Run("INSERT INTO TBL_102 ( TITEL_ID, TITEL ) VALUES ( 911, ""Folk Singer"" )")
+        Run("INSERT INTO TBL_102 ( TITEL_ID, TITEL ) VALUES ( 911, 'Folk Singer ""Live""' )")
         Run("INSERT INTO TBL_502 ( ALBUM_ID, ARTIEST_ID, TITEL_ID, GENRE_ID, MEDIUMJAAR ) VALUES ( 911, " & artist.intArtistID & ", 911, " & intGenreID & ", ""1964"" )")
         Dim strArtists As String = db.Folder & "Artiesten.csv"
         Dim strAlbums As String = db.Folder & "Albums.csv"
@@ -143,7 +143,7 @@ Public Class MaintenanceTests
         Assert.Contains("""Blues""", artistRows(1))
         Dim albumRows() As String = File.ReadAllLines(strAlbums, System.Text.Encoding.Unicode)
         Assert.Equal(2, albumRows.Length)
-        Assert.Contains("""Folk Singer""", albumRows(1))
+        Assert.Contains(";""Folk Singer """"Live"""""";", albumRows(1))
         Assert.Contains("1964", albumRows(1))
     End Sub
 

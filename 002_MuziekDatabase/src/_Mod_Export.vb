@@ -1119,9 +1119,9 @@ Module _Mod_Export
         Else
             Select Case _Type
                 Case Is = "TEXT"
-                    ' TEXT is always quoted, so semicolons inside the value stay in one column. A
-                    ' Nothing input yields an empty quoted field.
-                    strReturn = Chr(34) & strInput & Chr(34)
+                    ' TEXT is always quoted, so semicolons inside the value stay in one column; quotes
+                    ' inside it are doubled. A Nothing input yields an empty quoted field.
+                    strReturn = Chr(34) & Replace(strInput, Chr(34), Chr(34) & Chr(34)) & Chr(34)
                 Case Is = "BOOL"
                     ' Only the exact strings "True" and "False" are mapped. Any other input,
                     ' including an empty string, is returned unchanged.
