@@ -514,6 +514,7 @@ Partial Class Frm_000
         'tsbtnDatabaseOverzicht
         '
         Me.tsbtnDatabaseOverzicht.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
+        Me.tsbtnDatabaseOverzicht.Image = Global.MuziekDatabase.My.Resources.Resources.placeholder_record
         Me.tsbtnDatabaseOverzicht.ImageTransparentColor = System.Drawing.Color.Magenta
         Me.tsbtnDatabaseOverzicht.Name = "tsbtnDatabaseOverzicht"
         Me.tsbtnDatabaseOverzicht.Size = New System.Drawing.Size(23, 22)
@@ -642,6 +643,7 @@ Partial Class Frm_000
         'tsbtnLabelSearch
         '
         Me.tsbtnLabelSearch.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
+        Me.tsbtnLabelSearch.Image = Global.MuziekDatabase.My.Resources.Resources.placeholder_record
         Me.tsbtnLabelSearch.ImageTransparentColor = System.Drawing.Color.Magenta
         Me.tsbtnLabelSearch.Name = "tsbtnLabelSearch"
         Me.tsbtnLabelSearch.Size = New System.Drawing.Size(23, 22)
@@ -650,6 +652,7 @@ Partial Class Frm_000
         'tsbtnZoekenAlbum
         '
         Me.tsbtnZoekenAlbum.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
+        Me.tsbtnZoekenAlbum.Image = Global.MuziekDatabase.My.Resources.Resources.placeholder_record
         Me.tsbtnZoekenAlbum.ImageTransparentColor = System.Drawing.Color.Magenta
         Me.tsbtnZoekenAlbum.Name = "tsbtnZoekenAlbum"
         Me.tsbtnZoekenAlbum.Size = New System.Drawing.Size(23, 22)
@@ -658,6 +661,7 @@ Partial Class Frm_000
         'tsbtnZoekenTrack
         '
         Me.tsbtnZoekenTrack.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
+        Me.tsbtnZoekenTrack.Image = Global.MuziekDatabase.My.Resources.Resources.placeholder_record
         Me.tsbtnZoekenTrack.ImageTransparentColor = System.Drawing.Color.Magenta
         Me.tsbtnZoekenTrack.Name = "tsbtnZoekenTrack"
         Me.tsbtnZoekenTrack.Size = New System.Drawing.Size(23, 22)
@@ -666,6 +670,7 @@ Partial Class Frm_000
         'tsmiSearchAdvanced
         '
         Me.tsmiSearchAdvanced.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
+        Me.tsmiSearchAdvanced.Image = Global.MuziekDatabase.My.Resources.Resources.placeholder_record
         Me.tsmiSearchAdvanced.ImageTransparentColor = System.Drawing.Color.Magenta
         Me.tsmiSearchAdvanced.Name = "tsmiSearchAdvanced"
         Me.tsmiSearchAdvanced.Size = New System.Drawing.Size(23, 22)
@@ -678,6 +683,7 @@ Partial Class Frm_000
         'tsbDiscogs
         '
         Me.tsbDiscogs.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
+        Me.tsbDiscogs.Image = Global.MuziekDatabase.My.Resources.Resources.placeholder_record
         Me.tsbDiscogs.ImageTransparentColor = System.Drawing.Color.Magenta
         Me.tsbDiscogs.Name = "tsbDiscogs"
         Me.tsbDiscogs.Size = New System.Drawing.Size(23, 22)
@@ -690,6 +696,7 @@ Partial Class Frm_000
         'tsbtnVerlanglijstOverzicht
         '
         Me.tsbtnVerlanglijstOverzicht.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
+        Me.tsbtnVerlanglijstOverzicht.Image = Global.MuziekDatabase.My.Resources.Resources.placeholder_record
         Me.tsbtnVerlanglijstOverzicht.ImageTransparentColor = System.Drawing.Color.Magenta
         Me.tsbtnVerlanglijstOverzicht.Name = "tsbtnVerlanglijstOverzicht"
         Me.tsbtnVerlanglijstOverzicht.Size = New System.Drawing.Size(23, 22)
@@ -698,6 +705,7 @@ Partial Class Frm_000
         'tsbtnVerlanglijstItemToevoegen
         '
         Me.tsbtnVerlanglijstItemToevoegen.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
+        Me.tsbtnVerlanglijstItemToevoegen.Image = Global.MuziekDatabase.My.Resources.Resources.placeholder_record
         Me.tsbtnVerlanglijstItemToevoegen.ImageTransparentColor = System.Drawing.Color.Magenta
         Me.tsbtnVerlanglijstItemToevoegen.Name = "tsbtnVerlanglijstItemToevoegen"
         Me.tsbtnVerlanglijstItemToevoegen.Size = New System.Drawing.Size(23, 22)
@@ -710,6 +718,7 @@ Partial Class Frm_000
         'tsbtnInstellingen
         '
         Me.tsbtnInstellingen.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
+        Me.tsbtnInstellingen.Image = Global.MuziekDatabase.My.Resources.Resources.placeholder_record
         Me.tsbtnInstellingen.ImageTransparentColor = System.Drawing.Color.Magenta
         Me.tsbtnInstellingen.Name = "tsbtnInstellingen"
         Me.tsbtnInstellingen.Size = New System.Drawing.Size(23, 22)
@@ -718,6 +727,7 @@ Partial Class Frm_000
         'tsbtnHelp
         '
         Me.tsbtnHelp.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Image
+        Me.tsbtnHelp.Image = Global.MuziekDatabase.My.Resources.Resources.placeholder_record
         Me.tsbtnHelp.ImageTransparentColor = System.Drawing.Color.Magenta
         Me.tsbtnHelp.Name = "tsbtnHelp"
         Me.tsbtnHelp.Size = New System.Drawing.Size(23, 22)

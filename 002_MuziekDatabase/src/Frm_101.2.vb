@@ -168,13 +168,12 @@ Partial Public Class Frm_101
                     lstWhere.Add("(" & String.Join(" OR ", lstOr) & ")")
                 Next
             End If
+            ' Google-like splits the artist and the title into words, as in the other search windows.
             If Trim(txtArgumentArtiest.Text).Length > 0 Then
-                lstWhere.Add(funcLocalCondition("TBL_101.ARTIEST", Trim(txtArgumentArtiest.Text), "@P" & intParameter, lstValues))
-                intParameter += 1
+                lstWhere.Add(Frm_105.funcSearchCondition(New String() {"TBL_101.ARTIEST"}, Trim(txtArgumentArtiest.Text), chkBegintMet, chkExacteWaarden, lstValues))
             End If
             If Trim(txtArgumentTitel.Text).Length > 0 Then
-                lstWhere.Add(funcLocalCondition("TBL_102.TITEL", Trim(txtArgumentTitel.Text), "@P" & intParameter, lstValues))
-                intParameter += 1
+                lstWhere.Add(Frm_105.funcSearchCondition(New String() {"TBL_102.TITEL"}, Trim(txtArgumentTitel.Text), chkBegintMet, chkExacteWaarden, lstValues))
             End If
         End If
 

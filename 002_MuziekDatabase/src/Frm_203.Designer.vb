@@ -290,6 +290,7 @@ Partial Class Frm_203
         '
         'lblArtiest
         '
+        Me.lblArtiest.AutoSize = True
         Me.lblArtiest.Location = New System.Drawing.Point(3, 6)
         Me.lblArtiest.Size = New System.Drawing.Size(80, 13)
         Me.lblArtiest.Name = "lblArtiest"
@@ -306,6 +307,7 @@ Partial Class Frm_203
         '
         'lblTitel
         '
+        Me.lblTitel.AutoSize = True
         Me.lblTitel.Location = New System.Drawing.Point(3, 28)
         Me.lblTitel.Size = New System.Drawing.Size(80, 13)
         Me.lblTitel.Name = "lblTitel"
@@ -322,6 +324,7 @@ Partial Class Frm_203
         '
         'lblUitvoering
         '
+        Me.lblUitvoering.AutoSize = True
         Me.lblUitvoering.Location = New System.Drawing.Point(3, 50)
         Me.lblUitvoering.Size = New System.Drawing.Size(80, 13)
         Me.lblUitvoering.Name = "lblUitvoering"
@@ -338,6 +341,7 @@ Partial Class Frm_203
         '
         'lblComponist
         '
+        Me.lblComponist.AutoSize = True
         Me.lblComponist.Location = New System.Drawing.Point(3, 72)
         Me.lblComponist.Size = New System.Drawing.Size(80, 13)
         Me.lblComponist.Name = "lblComponist"
@@ -354,6 +358,7 @@ Partial Class Frm_203
         '
         'lblGenre
         '
+        Me.lblGenre.AutoSize = True
         Me.lblGenre.Location = New System.Drawing.Point(3, 94)
         Me.lblGenre.Size = New System.Drawing.Size(80, 13)
         Me.lblGenre.Name = "lblGenre"
@@ -377,6 +382,7 @@ Partial Class Frm_203
         '
         'lblAlbum
         '
+        Me.lblAlbum.AutoSize = True
         Me.lblAlbum.Location = New System.Drawing.Point(3, 116)
         Me.lblAlbum.Size = New System.Drawing.Size(80, 13)
         Me.lblAlbum.Name = "lblAlbum"
@@ -392,6 +398,7 @@ Partial Class Frm_203
         '
         'lblJaar
         '
+        Me.lblJaar.AutoSize = True
         Me.lblJaar.Location = New System.Drawing.Point(3, 138)
         Me.lblJaar.Size = New System.Drawing.Size(80, 13)
         Me.lblJaar.Name = "lblJaar"
@@ -406,6 +413,7 @@ Partial Class Frm_203
         '
         'lblTrefwoord
         '
+        Me.lblTrefwoord.AutoSize = True
         Me.lblTrefwoord.Location = New System.Drawing.Point(3, 160)
         Me.lblTrefwoord.Size = New System.Drawing.Size(80, 13)
         Me.lblTrefwoord.Name = "lblTrefwoord"
@@ -420,6 +428,7 @@ Partial Class Frm_203
         '
         'lblTaal
         '
+        Me.lblTaal.AutoSize = True
         Me.lblTaal.Location = New System.Drawing.Point(3, 182)
         Me.lblTaal.Size = New System.Drawing.Size(80, 13)
         Me.lblTaal.Name = "lblTaal"
@@ -462,6 +471,7 @@ Partial Class Frm_203
         '
         'lblMediumType
         '
+        Me.lblMediumType.AutoSize = True
         Me.lblMediumType.Location = New System.Drawing.Point(6, 19)
         Me.lblMediumType.Size = New System.Drawing.Size(100, 13)
         Me.lblMediumType.Name = "lblMediumType"
@@ -469,12 +479,14 @@ Partial Class Frm_203
         '
         'LabelMediumType
         '
+        Me.LabelMediumType.AutoSize = True
         Me.LabelMediumType.Location = New System.Drawing.Point(110, 19)
         Me.LabelMediumType.Size = New System.Drawing.Size(200, 13)
         Me.LabelMediumType.Name = "LabelMediumType"
         '
         'lblMediumNummer
         '
+        Me.lblMediumNummer.AutoSize = True
         Me.lblMediumNummer.Location = New System.Drawing.Point(6, 41)
         Me.lblMediumNummer.Size = New System.Drawing.Size(100, 13)
         Me.lblMediumNummer.Name = "lblMediumNummer"
@@ -482,6 +494,7 @@ Partial Class Frm_203
         '
         'LabelMediumNummer
         '
+        Me.LabelMediumNummer.AutoSize = True
         Me.LabelMediumNummer.Location = New System.Drawing.Point(110, 41)
         Me.LabelMediumNummer.Size = New System.Drawing.Size(60, 13)
         Me.LabelMediumNummer.Name = "LabelMediumNummer"
@@ -495,6 +508,7 @@ Partial Class Frm_203
         '
         'lblDiscKant
         '
+        Me.lblDiscKant.AutoSize = True
         Me.lblDiscKant.Location = New System.Drawing.Point(6, 63)
         Me.lblDiscKant.Size = New System.Drawing.Size(100, 13)
         Me.lblDiscKant.Name = "lblDiscKant"
@@ -509,6 +523,7 @@ Partial Class Frm_203
         '
         'lblTrackNummer
         '
+        Me.lblTrackNummer.AutoSize = True
         Me.lblTrackNummer.Location = New System.Drawing.Point(6, 85)
         Me.lblTrackNummer.Size = New System.Drawing.Size(100, 13)
         Me.lblTrackNummer.Name = "lblTrackNummer"
@@ -523,6 +538,7 @@ Partial Class Frm_203
         '
         'lblTijd
         '
+        Me.lblTijd.AutoSize = True
         Me.lblTijd.Location = New System.Drawing.Point(6, 107)
         Me.lblTijd.Size = New System.Drawing.Size(100, 13)
         Me.lblTijd.Name = "lblTijd"
@@ -537,6 +553,7 @@ Partial Class Frm_203
         '
         'lblKwaliteit
         '
+        Me.lblKwaliteit.AutoSize = True
         Me.lblKwaliteit.Location = New System.Drawing.Point(6, 129)
         Me.lblKwaliteit.Size = New System.Drawing.Size(100, 13)
         Me.lblKwaliteit.Name = "lblKwaliteit"
@@ -689,6 +706,7 @@ Partial Class Frm_203
         '
         'lblEigenSchijfDatum
         '
+        Me.lblEigenSchijfDatum.AutoSize = True
         Me.lblEigenSchijfDatum.Location = New System.Drawing.Point(6, 44)
         Me.lblEigenSchijfDatum.Size = New System.Drawing.Size(45, 13)
         Me.lblEigenSchijfDatum.Name = "lblEigenSchijfDatum"
@@ -742,6 +760,7 @@ Partial Class Frm_203
         '
         'Label19
         '
+        Me.Label19.AutoSize = True
         Me.Label19.Location = New System.Drawing.Point(200, 76)
         Me.Label19.Size = New System.Drawing.Size(80, 13)
         Me.Label19.Name = "Label19"
@@ -786,6 +805,7 @@ Partial Class Frm_203
         '
         'lblMuziekUitgever
         '
+        Me.lblMuziekUitgever.AutoSize = True
         Me.lblMuziekUitgever.Location = New System.Drawing.Point(200, 124)
         Me.lblMuziekUitgever.Size = New System.Drawing.Size(100, 13)
         Me.lblMuziekUitgever.Name = "lblMuziekUitgever"
@@ -801,6 +821,7 @@ Partial Class Frm_203
         '
         'lblMood
         '
+        Me.lblMood.AutoSize = True
         Me.lblMood.Location = New System.Drawing.Point(200, 150)
         Me.lblMood.Size = New System.Drawing.Size(100, 13)
         Me.lblMood.Name = "lblMood"
@@ -828,6 +849,7 @@ Partial Class Frm_203
         '
         'lblIntro
         '
+        Me.lblIntro.AutoSize = True
         Me.lblIntro.Location = New System.Drawing.Point(6, 20)
         Me.lblIntro.Size = New System.Drawing.Size(45, 13)
         Me.lblIntro.Name = "lblIntro"
@@ -842,6 +864,7 @@ Partial Class Frm_203
         '
         'lblEinde
         '
+        Me.lblEinde.AutoSize = True
         Me.lblEinde.Location = New System.Drawing.Point(6, 44)
         Me.lblEinde.Size = New System.Drawing.Size(45, 13)
         Me.lblEinde.Name = "lblEinde"
@@ -870,6 +893,7 @@ Partial Class Frm_203
         '
         'Label11
         '
+        Me.Label11.AutoSize = True
         Me.Label11.Location = New System.Drawing.Point(520, 64)
         Me.Label11.Size = New System.Drawing.Size(150, 13)
         Me.Label11.Name = "Label11"
@@ -1222,6 +1246,7 @@ Partial Class Frm_203
         '
         'lblAudioFileName
         '
+        Me.lblAudioFileName.AutoSize = True
         Me.lblAudioFileName.Location = New System.Drawing.Point(5, 8)
         Me.lblAudioFileName.Size = New System.Drawing.Size(770, 13)
         Me.lblAudioFileName.Name = "lblAudioFileName"
@@ -1229,36 +1254,42 @@ Partial Class Frm_203
         '
         'lblAudioFileType
         '
+        Me.lblAudioFileType.AutoSize = True
         Me.lblAudioFileType.Location = New System.Drawing.Point(5, 32)
         Me.lblAudioFileType.Size = New System.Drawing.Size(200, 13)
         Me.lblAudioFileType.Name = "lblAudioFileType"
         '
         'lblAudioFileGrootte
         '
+        Me.lblAudioFileGrootte.AutoSize = True
         Me.lblAudioFileGrootte.Location = New System.Drawing.Point(5, 52)
         Me.lblAudioFileGrootte.Size = New System.Drawing.Size(200, 13)
         Me.lblAudioFileGrootte.Name = "lblAudioFileGrootte"
         '
         'lblAudioFileBitrate
         '
+        Me.lblAudioFileBitrate.AutoSize = True
         Me.lblAudioFileBitrate.Location = New System.Drawing.Point(5, 72)
         Me.lblAudioFileBitrate.Size = New System.Drawing.Size(200, 13)
         Me.lblAudioFileBitrate.Name = "lblAudioFileBitrate"
         '
         'lblAudioFileBitrateMode
         '
+        Me.lblAudioFileBitrateMode.AutoSize = True
         Me.lblAudioFileBitrateMode.Location = New System.Drawing.Point(5, 92)
         Me.lblAudioFileBitrateMode.Size = New System.Drawing.Size(200, 13)
         Me.lblAudioFileBitrateMode.Name = "lblAudioFileBitrateMode"
         '
         'lblAudioFileMode
         '
+        Me.lblAudioFileMode.AutoSize = True
         Me.lblAudioFileMode.Location = New System.Drawing.Point(5, 112)
         Me.lblAudioFileMode.Size = New System.Drawing.Size(200, 13)
         Me.lblAudioFileMode.Name = "lblAudioFileMode"
         '
         'lblAudioFileFrequentie
         '
+        Me.lblAudioFileFrequentie.AutoSize = True
         Me.lblAudioFileFrequentie.Location = New System.Drawing.Point(5, 132)
         Me.lblAudioFileFrequentie.Size = New System.Drawing.Size(200, 13)
         Me.lblAudioFileFrequentie.Name = "lblAudioFileFrequentie"
@@ -1325,6 +1356,7 @@ Partial Class Frm_203
         '
         'lblTagArtiest
         '
+        Me.lblTagArtiest.AutoSize = True
         Me.lblTagArtiest.Location = New System.Drawing.Point(5, 8)
         Me.lblTagArtiest.Size = New System.Drawing.Size(95, 13)
         Me.lblTagArtiest.Name = "lblTagArtiest"
@@ -1338,6 +1370,7 @@ Partial Class Frm_203
         '
         'lblTagTitel
         '
+        Me.lblTagTitel.AutoSize = True
         Me.lblTagTitel.Location = New System.Drawing.Point(5, 30)
         Me.lblTagTitel.Size = New System.Drawing.Size(95, 13)
         Me.lblTagTitel.Name = "lblTagTitel"
@@ -1351,6 +1384,7 @@ Partial Class Frm_203
         '
         'lblTagOndertitel
         '
+        Me.lblTagOndertitel.AutoSize = True
         Me.lblTagOndertitel.Location = New System.Drawing.Point(5, 52)
         Me.lblTagOndertitel.Size = New System.Drawing.Size(95, 13)
         Me.lblTagOndertitel.Name = "lblTagOndertitel"
@@ -1364,6 +1398,7 @@ Partial Class Frm_203
         '
         'lblTagComponist
         '
+        Me.lblTagComponist.AutoSize = True
         Me.lblTagComponist.Location = New System.Drawing.Point(5, 74)
         Me.lblTagComponist.Size = New System.Drawing.Size(95, 13)
         Me.lblTagComponist.Name = "lblTagComponist"
@@ -1377,6 +1412,7 @@ Partial Class Frm_203
         '
         'lblTagGenre
         '
+        Me.lblTagGenre.AutoSize = True
         Me.lblTagGenre.Location = New System.Drawing.Point(5, 96)
         Me.lblTagGenre.Size = New System.Drawing.Size(95, 13)
         Me.lblTagGenre.Name = "lblTagGenre"
@@ -1390,6 +1426,7 @@ Partial Class Frm_203
         '
         'lblTagJaar
         '
+        Me.lblTagJaar.AutoSize = True
         Me.lblTagJaar.Location = New System.Drawing.Point(5, 118)
         Me.lblTagJaar.Size = New System.Drawing.Size(95, 13)
         Me.lblTagJaar.Name = "lblTagJaar"
@@ -1403,6 +1440,7 @@ Partial Class Frm_203
         '
         'lblTagAlbumArtiest
         '
+        Me.lblTagAlbumArtiest.AutoSize = True
         Me.lblTagAlbumArtiest.Location = New System.Drawing.Point(5, 140)
         Me.lblTagAlbumArtiest.Size = New System.Drawing.Size(95, 13)
         Me.lblTagAlbumArtiest.Name = "lblTagAlbumArtiest"
@@ -1416,6 +1454,7 @@ Partial Class Frm_203
         '
         'lblTagAlbumTitel
         '
+        Me.lblTagAlbumTitel.AutoSize = True
         Me.lblTagAlbumTitel.Location = New System.Drawing.Point(5, 162)
         Me.lblTagAlbumTitel.Size = New System.Drawing.Size(95, 13)
         Me.lblTagAlbumTitel.Name = "lblTagAlbumTitel"
@@ -1429,6 +1468,7 @@ Partial Class Frm_203
         '
         'lblTagTrackNummer
         '
+        Me.lblTagTrackNummer.AutoSize = True
         Me.lblTagTrackNummer.Location = New System.Drawing.Point(5, 184)
         Me.lblTagTrackNummer.Size = New System.Drawing.Size(95, 13)
         Me.lblTagTrackNummer.Name = "lblTagTrackNummer"
@@ -1442,6 +1482,7 @@ Partial Class Frm_203
         '
         'lblTagComment
         '
+        Me.lblTagComment.AutoSize = True
         Me.lblTagComment.Location = New System.Drawing.Point(5, 206)
         Me.lblTagComment.Size = New System.Drawing.Size(95, 13)
         Me.lblTagComment.Name = "lblTagComment"

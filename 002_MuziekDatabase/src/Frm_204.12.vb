@@ -138,6 +138,10 @@ Partial Public Class Frm_204
         For Each dcf As class_DiscogsCollectionFolders In lstDiscogsCollectionFolders
             cbDiscogsFolder.Items.Add(dcf.name)
         Next
+        For Each cbFilmType As ComboBox In {cbAlbumFilmType, cbTrackFilmType}
+            cbFilmType.Items.Clear()
+            cbFilmType.Items.AddRange(New Object() {"", "Film", "TV-serie", "Musical", "(Rock)opera"})
+        Next
         MyAlbumArtistData = New class_ArtistData
         caicX = New class_AlbumImageCollection
         caicX.ImageCollectionID = intImageCollectionID

@@ -1160,21 +1160,12 @@ Partial Public Class Frm_204
         OpenFileDialog1.FilterIndex = 1
         If OpenFileDialog1.ShowDialog() <> DialogResult.OK Then Exit Sub
 
-        Dim intDiffSeconds As Integer = DateDiff("s", "#1-Jan-1970#", Now)
-        Dim intSequence As Integer = 0
         caicX.lstAlbumImages.RemoveAll(Function(x) x.IsResourceImage = True)
 
         For Each strFile As String In OpenFileDialog1.FileNames
-            Dim strNewName As String
-            Do
-                strNewName = intDiffSeconds & "-" & intSequence & Path.GetExtension(strFile).ToLower
-                intSequence += 1
-            Loop While File.Exists(strGlobalFolderAlbumCover & strNewName)
-            File.Copy(strFile, strGlobalFolderAlbumCover & strNewName)
-
             Dim ami As New class_AlbumImage
             ami.ImageID = 0
-            ami.ImageName = strNewName
+            ami.ImageName = funcCopyImageToAlbumCoverFolder(strFile)
             ami.IsMainImage = Not caicX.lstAlbumImages.Exists(Function(x) x.DatabaseAction <> enumDatabaseAction.Deleted)
             ami.IsResourceImage = False
             ami.Label = ""

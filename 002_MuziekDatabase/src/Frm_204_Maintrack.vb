@@ -299,9 +299,14 @@ Partial Public Class Frm_204
         End If
         ' This runs on every pass, including when nothing was copied or the dialog was cancelled.
         ' In Windows Forms, moving focus into a control whose CausesValidation is False does not
-        ' validate the control being left.
+        ' validate the control being left. txtTrackTitle_Enter switches it back on.
         txtTrackTitle.CausesValidation = False
 
+    End Sub
+
+    Private Sub txtTrackTitle_Enter(sender As Object, e As EventArgs) Handles txtTrackTitle.Enter
+        ' Validation is switched back on for the title box whenever it gets focus, as for the composer box.
+        txtTrackTitle.CausesValidation = True
     End Sub
 
     Private Sub txtTrackUitvoering_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txtTrackUitvoering.Validating

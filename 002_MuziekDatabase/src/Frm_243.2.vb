@@ -649,9 +649,15 @@ Partial Public Class Frm_243
     End Sub
 
     ''' <summary>
-    ''' Picks an image file and adds it before the placeholder; it is stored when the album is saved.
+    ''' Picks an image file, copies it into the album cover folder and adds it before the placeholder;
+    ''' it is stored when the album is saved.
     ''' </summary>
     Public Sub subLocalImageCollectionAdd()
+        If NZ_str(strGlobalFolderAlbumCover, "").Length = 0 OrElse CheckFolderExistence(strGlobalFolderAlbumCover) = False Then
+            ErrorHandling(30165, Me.Text, Me, "")
+            Exit Sub
+        End If
+
         OpenFileDialog1.Multiselect = False
         OpenFileDialog1.FileName = ""
         OpenFileDialog1.Filter = "Afbeeldingen (*.jpg;*.jpeg;*.png;*.bmp;*.gif)|*.jpg;*.jpeg;*.png;*.bmp;*.gif"
@@ -659,7 +665,7 @@ Partial Public Class Frm_243
 
         Dim ami As New class_AlbumImage
         ami.ImageID = 0
-        ami.ImageName = OpenFileDialog1.FileName
+        ami.ImageName = funcCopyImageToAlbumCoverFolder(OpenFileDialog1.FileName)
         ami.IsMainImage = Not caicX.lstAlbumImages.Exists(Function(x) x.IsMainImage And x.DatabaseAction <> enumDatabaseAction.Deleted)
         ami.IsResourceImage = False
         ami.Label = ""

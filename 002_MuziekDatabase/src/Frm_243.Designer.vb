@@ -205,6 +205,7 @@ Partial Class Frm_243
         '
         'lblArtist
         '
+        Me.lblArtist.AutoSize = True
         Me.lblArtist.Location = New System.Drawing.Point(145, 9)
         Me.lblArtist.Size = New System.Drawing.Size(70, 13)
         Me.lblArtist.Name = "lblArtist"
@@ -221,6 +222,7 @@ Partial Class Frm_243
         '
         'lblTitle
         '
+        Me.lblTitle.AutoSize = True
         Me.lblTitle.Location = New System.Drawing.Point(145, 33)
         Me.lblTitle.Size = New System.Drawing.Size(70, 13)
         Me.lblTitle.Name = "lblTitle"
@@ -237,6 +239,7 @@ Partial Class Frm_243
         '
         'lblGenre
         '
+        Me.lblGenre.AutoSize = True
         Me.lblGenre.Location = New System.Drawing.Point(145, 57)
         Me.lblGenre.Size = New System.Drawing.Size(70, 13)
         Me.lblGenre.Name = "lblGenre"
@@ -253,6 +256,7 @@ Partial Class Frm_243
         '
         'lblLabel
         '
+        Me.lblLabel.AutoSize = True
         Me.lblLabel.Location = New System.Drawing.Point(145, 81)
         Me.lblLabel.Size = New System.Drawing.Size(70, 13)
         Me.lblLabel.Name = "lblLabel"
@@ -307,6 +311,7 @@ Partial Class Frm_243
         '
         'lblWaardering
         '
+        Me.lblWaardering.AutoSize = True
         Me.lblWaardering.Location = New System.Drawing.Point(10, 14)
         Me.lblWaardering.Size = New System.Drawing.Size(100, 13)
         Me.lblWaardering.Name = "lblWaardering"
@@ -320,6 +325,7 @@ Partial Class Frm_243
         '
         'Label11
         '
+        Me.Label11.AutoSize = True
         Me.Label11.Location = New System.Drawing.Point(10, 48)
         Me.Label11.Size = New System.Drawing.Size(100, 13)
         Me.Label11.Name = "Label11"
@@ -364,6 +370,7 @@ Partial Class Frm_243
         '
         'Label18
         '
+        Me.Label18.AutoSize = True
         Me.Label18.Location = New System.Drawing.Point(10, 80)
         Me.Label18.Size = New System.Drawing.Size(100, 13)
         Me.Label18.Name = "Label18"
@@ -378,6 +385,7 @@ Partial Class Frm_243
         '
         'lblAanschafDatum
         '
+        Me.lblAanschafDatum.AutoSize = True
         Me.lblAanschafDatum.Location = New System.Drawing.Point(10, 106)
         Me.lblAanschafDatum.Size = New System.Drawing.Size(100, 13)
         Me.lblAanschafDatum.Name = "lblAanschafDatum"
@@ -392,6 +400,7 @@ Partial Class Frm_243
         '
         'lblOntvangstDatum
         '
+        Me.lblOntvangstDatum.AutoSize = True
         Me.lblOntvangstDatum.Location = New System.Drawing.Point(10, 132)
         Me.lblOntvangstDatum.Size = New System.Drawing.Size(100, 13)
         Me.lblOntvangstDatum.Name = "lblOntvangstDatum"
@@ -406,6 +415,7 @@ Partial Class Frm_243
         '
         'lblAanschafPrijs
         '
+        Me.lblAanschafPrijs.AutoSize = True
         Me.lblAanschafPrijs.Location = New System.Drawing.Point(10, 158)
         Me.lblAanschafPrijs.Size = New System.Drawing.Size(100, 13)
         Me.lblAanschafPrijs.Name = "lblAanschafPrijs"
@@ -782,6 +792,7 @@ Partial Class Frm_243
         '
         'lblDiscogsInfo
         '
+        Me.lblDiscogsInfo.AutoSize = True
         Me.lblDiscogsInfo.Location = New System.Drawing.Point(10, 10)
         Me.lblDiscogsInfo.Size = New System.Drawing.Size(600, 13)
         Me.lblDiscogsInfo.Name = "lblDiscogsInfo"
@@ -789,6 +800,7 @@ Partial Class Frm_243
         '
         'Label23
         '
+        Me.Label23.AutoSize = True
         Me.Label23.Location = New System.Drawing.Point(10, 40)
         Me.Label23.Size = New System.Drawing.Size(100, 13)
         Me.Label23.Name = "Label23"
@@ -833,6 +845,7 @@ Partial Class Frm_243
         '
         'lblDiscogsWantedlist
         '
+        Me.lblDiscogsWantedlist.AutoSize = True
         Me.lblDiscogsWantedlist.Location = New System.Drawing.Point(10, 10)
         Me.lblDiscogsWantedlist.Size = New System.Drawing.Size(600, 13)
         Me.lblDiscogsWantedlist.Name = "lblDiscogsWantedlist"
@@ -875,6 +888,7 @@ Partial Class Frm_243
         '
         'lblDiscogsInCollection
         '
+        Me.lblDiscogsInCollection.AutoSize = True
         Me.lblDiscogsInCollection.Location = New System.Drawing.Point(10, 10)
         Me.lblDiscogsInCollection.Size = New System.Drawing.Size(600, 13)
         Me.lblDiscogsInCollection.Name = "lblDiscogsInCollection"
@@ -891,6 +905,7 @@ Partial Class Frm_243
         '
         'Label24
         '
+        Me.Label24.AutoSize = True
         Me.Label24.Location = New System.Drawing.Point(10, 26)
         Me.Label24.Size = New System.Drawing.Size(50, 13)
         Me.Label24.Name = "Label24"

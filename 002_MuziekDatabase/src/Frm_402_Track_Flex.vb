@@ -9,7 +9,8 @@ Imports MuziekDatabase.MuziekDatabase.Functions
 Partial Public Class Frm_402
     Inherits System.Windows.Forms.Form
 
-    Private Sub cbSourceFolder_TextChanged(sender As Object, e As EventArgs) Handles cbSourceFolder.TextChanged
+    ' Also on the selection: under Mono a drop-down list raises no TextChanged when an item is chosen.
+    Private Sub cbSourceFolder_TextChanged(sender As Object, e As EventArgs) Handles cbSourceFolder.TextChanged, cbSourceFolder.SelectedIndexChanged
         Dim _pntNodeKey As TreeNode
         trvwFolders.Nodes.Clear()
         Dim _intCounter As Integer = 0

@@ -194,7 +194,8 @@ Partial Public Class Frm_804
             End If
         Else
             If MuziekDatabase.Functions.ns_Functions.CheckIfFormIsOpened("Frm_005") = True Then
-                My.Application.OpenForms.Item("Frm_005").Close()
+                ' Disposed, not closed: Mono ignores Close on a window while this modal dialog is open.
+                My.Application.OpenForms.Item("Frm_005").Dispose()
             End If
         End If
     End Sub

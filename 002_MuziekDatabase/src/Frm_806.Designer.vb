@@ -37,6 +37,7 @@ Partial Class Frm_806
         '
         'lblStoredSearches
         '
+        Me.lblStoredSearches.AutoSize = True
         Me.lblStoredSearches.Location = New System.Drawing.Point(10, 10)
         Me.lblStoredSearches.Size = New System.Drawing.Size(300, 13)
         Me.lblStoredSearches.Name = "lblStoredSearches"
@@ -65,6 +66,7 @@ Partial Class Frm_806
         '
         'lblName
         '
+        Me.lblName.AutoSize = True
         Me.lblName.Location = New System.Drawing.Point(10, 240)
         Me.lblName.Size = New System.Drawing.Size(90, 13)
         Me.lblName.Name = "lblName"
@@ -79,6 +81,7 @@ Partial Class Frm_806
         '
         'lblDescription
         '
+        Me.lblDescription.AutoSize = True
         Me.lblDescription.Location = New System.Drawing.Point(10, 266)
         Me.lblDescription.Size = New System.Drawing.Size(90, 13)
         Me.lblDescription.Name = "lblDescription"

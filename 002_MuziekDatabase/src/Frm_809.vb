@@ -96,10 +96,11 @@ Public Class Frm_809
         lstvBestanden.EndUpdate()
     End Sub
 
-    Private Sub lstvBestanden_ItemCheck(sender As Object, e As System.Windows.Forms.ItemCheckEventArgs) Handles lstvBestanden.ItemCheck
-        ' Only files the database does not use can be ticked for deletion.
-        If e.NewValue = CheckState.Checked AndAlso lstvBestanden.Items(e.Index).SubItems.Count > 2 AndAlso lstvBestanden.Items(e.Index).SubItems(2).Text = "Ja" Then
-            e.NewValue = CheckState.Unchecked
+    Private Sub lstvBestanden_ItemChecked(sender As Object, e As System.Windows.Forms.ItemCheckedEventArgs) Handles lstvBestanden.ItemChecked
+        ' Only files the database does not use can be ticked for deletion: the tick is undone once set
+        ' (Mono ignores a NewValue changed in ItemCheck).
+        If e.Item.Checked AndAlso e.Item.SubItems.Count > 2 AndAlso e.Item.SubItems(2).Text = "Ja" Then
+            e.Item.Checked = False
         End If
     End Sub
 

@@ -258,11 +258,11 @@ Public Module Mod_Foutafhandeling
             Case 30279
                 Return "Er is geen account gevonden met deze gebruikersnaam en dit wachtwoord, of de accountserver is niet bereikbaar."
             Case 30280
-                Return "Aanmelden is mislukt. Controleer je gebruikersnaam en wachtwoord."
-            Case 30281
                 Return "Dit account is verwijderd. Vraag een nieuw account aan."
-            Case 30282
+            Case 30281
                 Return "Dit account is aangevraagd maar nog niet geactiveerd."
+            Case 30282
+                Return "Aanmelden is mislukt. Controleer je gebruikersnaam en wachtwoord."
             Case 30283
                 Return "Aanmelden bij de licentieserver is mislukt."
             Case 30284

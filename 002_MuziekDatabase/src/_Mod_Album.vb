@@ -101,6 +101,22 @@ Module _Mod_Album
 
     End Function
 
+    ''' <summary>
+    ''' Copies an image file into the album cover folder under a new name (seconds since 1970, a
+    ''' sequence number and the file's extension) and returns that name.
+    ''' </summary>
+    Public Function funcCopyImageToAlbumCoverFolder(ByVal strFile As String) As String
+        Dim intDiffSeconds As Integer = DateDiff("s", "#1-Jan-1970#", Now)
+        Dim intSequence As Integer = 0
+        Dim strNewName As String
+        Do
+            strNewName = intDiffSeconds & "-" & intSequence & Path.GetExtension(strFile).ToLower
+            intSequence += 1
+        Loop While File.Exists(strGlobalFolderAlbumCover & strNewName)
+        File.Copy(strFile, strGlobalFolderAlbumCover & strNewName)
+        Return strNewName
+    End Function
+
     Public Sub subCorrectAlbumImageName(ByRef _AlbumImageCollection As class_AlbumImageCollection)
 
         'Strip the album cover folder from image names that contain it and mark them as updated

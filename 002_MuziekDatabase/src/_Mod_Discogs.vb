@@ -26,11 +26,11 @@ Module _Mod_Discogs
     ''' The base address without a trailing "/", e.g. "https://api.discogs.com".
     ''' </summary>
     Public Function funcDiscogsBaseURL() As String
-        ' The start of the stand-in environment (stubs/discogs/start-discogs.sh) points the setting
-        ' at the local Discogs replacement through MUZIEKDATABASE_DISCOGS_API_URL.
-        Dim strPointed As String = Environment.GetEnvironmentVariable("MUZIEKDATABASE_DISCOGS_API_URL")
-        If Not String.IsNullOrEmpty(strPointed) AndAlso My.Settings.discogs_api_url <> strPointed Then My.Settings.discogs_api_url = strPointed
-        Dim strBase As String = My.Settings.discogs_api_url
+        ' The start of the stand-in environment (stubs/discogs/start-discogs.sh) points the program
+        ' at the local Discogs replacement through MUZIEKDATABASE_DISCOGS_API_URL, which overrides the
+        ' setting without being stored in it.
+        Dim strBase As String = Environment.GetEnvironmentVariable("MUZIEKDATABASE_DISCOGS_API_URL")
+        If String.IsNullOrEmpty(strBase) Then strBase = My.Settings.discogs_api_url
         If String.IsNullOrEmpty(strBase) Then strBase = "https://api.discogs.com"
         Return strBase.TrimEnd("/"c)
     End Function

@@ -69,6 +69,11 @@ Public Module mod_Database
         Dim stpWatch As Stopwatch = Stopwatch.StartNew()
 
         If strType = "MDB" Then
+            ' Mono has no OleDb: a half-built OleDbConnection's finalizer would end the whole program.
+            If pub_MDB_DatabaseVerbinding Is Nothing AndAlso Type.GetType("Mono.Runtime") IsNot Nothing Then
+                CustomMessagebox("Access database", frmCaller, "De Microsoft Access database engine is op deze computer niet beschikbaar.", enumButtonType.TypeOK, enumIconType.TypeError)
+                Return False
+            End If
             Try
                 Dim strConnection As String = "Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" & strMDBPath
                 If LCase(IO.Path.GetExtension(strMDBPath)) = ".accdb" Then
@@ -336,8 +341,8 @@ Public Module mod_Database
     End Sub
 
     ''' <summary>
-    ''' Creates database strDatabaseName on the server of cn with all tables of version 45 and the
-    ''' version row in TBL_018, advancing pgbProgress by one step per table.
+    ''' Creates database strDatabaseName on the server of cn with all tables of version 45, the
+    ''' version and text-editor font rows in TBL_018 and the roles in TBL_026, advancing pgbProgress by one step per table.
     ''' </summary>
     Public Function DoCreateMySQLDatabase(ByVal strDatabaseName As String, ByVal pgbProgress As ProgressBar, ByVal cn As MySqlConnection) As Boolean
         Dim blOpened As Boolean = False
@@ -363,11 +368,25 @@ Public Module mod_Database
                 Application.DoEvents()
             Next
 
-            strSQL = "INSERT INTO TBL_018 ( ITEM, ITEM_VALUE ) VALUES ( 'DB_VERSION', @Version )"
+            ' The text editor's font and size start at the values the program falls back to.
+            strSQL = "INSERT INTO TBL_018 ( ITEM, ITEM_VALUE ) VALUES ( 'DB_VERSION', @Version ), ( 'TxtEditor_Font', @Font ), ( 'TxtEditor_FontSize', @FontSize )"
             Using cmd As New MySqlCommand(strSQL, cn)
                 cmd.Parameters.AddWithValue("@Version", intDBVersie.ToString)
+                cmd.Parameters.AddWithValue("@Font", "Times New Roman")
+                cmd.Parameters.AddWithValue("@FontSize", "8")
                 cmd.ExecuteNonQuery()
             End Using
+
+            ' No window adds a role, so a new database starts with a short list for the credits.
+            strSQL = "INSERT INTO TBL_026 ( ROL_ID, ROL ) VALUES ( @RolID, @Rol )"
+            Dim arrRoles As String() = {"Zang", "Gitaar", "Basgitaar", "Drums", "Toetsen", "Producer", "Componist", "Tekstschrijver"}
+            For intRol As Integer = 0 To arrRoles.Length - 1
+                Using cmd As New MySqlCommand(strSQL, cn)
+                    cmd.Parameters.AddWithValue("@RolID", intRol + 1)
+                    cmd.Parameters.AddWithValue("@Rol", arrRoles(intRol))
+                    cmd.ExecuteNonQuery()
+                End Using
+            Next
             subLocalProgress(pgbProgress)
 
             If Not blOpened AndAlso strDatabaseBefore <> "" Then cn.ChangeDatabase(strDatabaseBefore)

@@ -1,8 +1,8 @@
 #!/usr/bin/env bash
 # Builds and starts the Discogs stand-in (DiscogsServer, see DiscogsServer.vb) on 127.0.0.1:<port>
 # in the background (pid in /tmp/discogs-stand-in.pid, log in /tmp/discogs-stand-in.log) and prints
-# the line that points the program at it: the program sets its setting discogs_api_url from
-# MUZIEKDATABASE_DISCOGS_API_URL when that is set. Use: eval "$(stubs/discogs/start-discogs.sh 8765)"
+# the line that points the program at it: the program reads MUZIEKDATABASE_DISCOGS_API_URL, when
+# set, in place of its setting discogs_api_url. Use: eval "$(stubs/discogs/start-discogs.sh 8765)"
 set -euo pipefail
 here=$(cd "$(dirname "$0")" && pwd)
 port=${1:-8765}

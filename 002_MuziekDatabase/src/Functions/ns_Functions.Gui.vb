@@ -266,11 +266,18 @@ Namespace MuziekDatabase.Functions
         End Sub
 
         ''' <summary>
-        ''' Fills the auto-complete list of a combo box with the first column of the query.
+        ''' Fills the list and the auto-complete list of a combo box with the first column of the query.
         ''' </summary>
         Public Sub subPopulateComboBoxAutoCompleteSource(ByVal cbBox As ComboBox, ByVal strSQL As String)
             If cbBox Is Nothing Then Exit Sub
-            cbBox.AutoCompleteCustomSource = funcLocalAutoCompleteList(strSQL, "subPopulateComboBoxAutoCompleteSource")
+            Dim acsList As AutoCompleteStringCollection = funcLocalAutoCompleteList(strSQL, "subPopulateComboBoxAutoCompleteSource")
+            cbBox.Items.Clear()
+            For Each strValue As String In acsList
+                cbBox.Items.Add(strValue)
+            Next
+            ' A drop-down list takes no auto-complete list of its own (Windows refuses it).
+            If cbBox.DropDownStyle = ComboBoxStyle.DropDownList Then Exit Sub
+            cbBox.AutoCompleteCustomSource = acsList
             cbBox.AutoCompleteMode = AutoCompleteMode.SuggestAppend
             cbBox.AutoCompleteSource = AutoCompleteSource.CustomSource
         End Sub

@@ -38,7 +38,7 @@ Namespace MuziekDatabase.Functions
             "blGlobalACY_AutoCompleteYear", "chrGlobalACY_AutoCompleteYearChar", "blGlobalClusterIdenticalTracks", "blGlobalClusterIdenticalTracksExpanded",
             "blGlobalMediumnummerPerMediumtype", "intGlobalMaxResultItems", "strGlobalExternalAudioEditor", "blGlobalConfirmOnClosingApp",
             "blGlobalAutoResizeMainAlbumImage", "intGlobalTrackNotation_Value", "intGlobalBirthdayNotation", "intGlobalDeceasedNotation",
-            "blGlobalUseGoogleLikeSearch", "blGlobalConcatArtistTitleVersionTrack",
+            "blGlobalUseGoogleLikeSearch", "blGlobalConcatArtistTitleVersionTrack", "blGlobalConcatArtistTitleVersionAlbum",
             "strGlobalTxtEditor_Font", "strGlobalTxtEditor_FontSize", "strGlobalTxtEditor_FontColor",
             "strGlobalDiscogsSynchronizedDateTime", "intGlobalDiscogsDownloadImages", "blGlobalEnableMoveTracks",
             "strGlobalModifyMultipleTracks_ARTIEST", "strGlobalModifyMultipleTracks_TITEL", "strGlobalModifyMultipleTracks_UITVOERING", "strGlobalModifyMultipleTracks_COMPONIST",
