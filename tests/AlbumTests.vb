@@ -2,6 +2,7 @@ Imports System.IO
 Imports System.Reflection
 Imports MySql.Data.MySqlClient
 Imports MuziekDatabase
+Imports MuziekDatabase.MuziekDatabase.Functions.ns_Functions
 
 ''' <summary>
 ''' One MariaDB database (frm204_albums) for the album wizard tests, made with the program's own
@@ -34,9 +35,9 @@ Public Class AlbumDatabaseFixture
         Run("INSERT INTO TBL_102 (TITEL_ID, TITEL) VALUES (1, 'Frm204 Album'), (2, 'Song One'), (3, 'Song Two'), (4, 'Old Album'), (5, 'Song Three')")
         Run("INSERT INTO TBL_502 (ALBUM_ID, TITEL_ID, ARTIEST_ID, GENRE_ID, MEDIUMTYPE_ID, MEDIUMNUMMER, IN_VERZAMELING, INCOMPLEET, IS_HDA) VALUES (50, 4, 1, 1, 1, 7, 1, 1, 0)")
 
-        strGlobalTxtEditor_Font = "Arial"
-        strGlobalTxtEditor_FontSize = "10"
-        strGlobalTxtEditor_FontColor = "Black"
+        ' The text editor's font comes from the new database, as at the program's first start.
+        strGlobalTxtEditor_Font = "" : strGlobalTxtEditor_FontSize = ""
+        ParameterCheckAndConvert()
         strGlobalBNI_SectionDiscriminator = " - "
         intGlobalBNI_ImportSequence = 1
         intGlobalHDA_ArtiestGenreID = 1
@@ -178,6 +179,9 @@ Public Class AlbumTests
                 End If
                 f.trvwAlbum.SelectedNode = ndAlbum.LastNode
                 Assert.True(f.gbTrackData.Visible)
+                f.cbTrackFilmType.SelectedItem = "TV-serie"
+                Assert.Equal("TV-serie", f.cbTrackFilmType.Text)
+                f.cbTrackFilmType.SelectedItem = ""
                 f.txtTrackArtist.Text = "Frm204 Artiest"
                 f.txtTrackTitle.Text = strTitle
                 f.txtTrackGenre.Text = "Rock"

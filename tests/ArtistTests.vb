@@ -209,6 +209,7 @@ Public Class ArtistTests
 
                 Assert.Equal(2, lstNames.Count)
                 Assert.True(lstNames(0).StartsWith("Jarige Een"))
+                Assert.Contains((Today.Year - 1950) & " jaar", lstNames(0))
                 Assert.True(lstNames(1).StartsWith("Jarige Twee"))
             End Sub)
     End Sub

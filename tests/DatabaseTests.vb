@@ -65,6 +65,7 @@ Public Class DatabaseTests
         Assert.True(mod_Database.DoCheckMySQLServerVersion(pub_MySQL_DatabaseVerbinding, False))
         Assert.True(mod_Database.Check_DB_Format("MySQL"))
         Assert.Equal(CShort(45), Get_DB_Version("MySQL"))
+        Assert.Equal("Zang", Scalar(db.Name, "SELECT ROL FROM TBL_026 WHERE ROL_ID = 1"))
         Assert.False(mod_Database.DoCheckDatabaseName("MySQL", db.Name, DatabaseTestServer.AdminConnection()))
     End Sub
 
@@ -101,6 +102,17 @@ Public Class DatabaseTests
         Assert.Equal("C:\Foto's\map.jpg", Scalar(db.Name, "SELECT FOTO FROM TBL_501 WHERE ARTIEST_ID = " & artist.intArtistID))
         Assert.Equal("{\rtf1 ""x""}", Scalar(db.Name, "SELECT BIO FROM TBL_501 WHERE ARTIEST_ID = " & artist.intArtistID))
         Assert.Equal(2, ModDatabaseActions.funcCheckArtistExistence("Foto\Map", pub_DB_Server_Type))
+    End Sub
+
+    ' Choosing an Access database where the Access engine is missing (Mono) tells the user so,
+    ' without a half-built OleDb connection whose finalizer would end the program.
+    <Fact>
+    Public Sub AccessDatabaseIsRefusedWhereTheAccessEngineIsMissing()
+        Using answers As New MessageBoxAnswerer
+            Assert.False(mod_Database.funcOpenConnectionWithDatabase("MDB", "/tmp/geen.accdb", "", "", "", "", "", "", Nothing))
+            Assert.Contains(answers.Texts, Function(t) t.Contains("Access database engine"))
+        End Using
+        Assert.Null(pub_MDB_DatabaseVerbinding)
     End Sub
 
     <Fact>

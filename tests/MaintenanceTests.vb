@@ -199,9 +199,13 @@ Public Class MaintenanceTests
         intGlobalHDA_TrackGenreID = funcCreateGenre("Rock")
         subAudioStartUp()
 
-        Using frm As New Frm_402, answers As New MessageBoxAnswerer
+        Using frmMain As New Form With {.IsMdiContainer = True}, frm As New Frm_402 With {.MdiParent = frmMain}, answers As New MessageBoxAnswerer
             frm.interface_lstNewHarddiskaudioTracks = New List(Of String) From {strFolder & "01 - Golden Earring - Radar Love.wav", strFolder & "02 - Golden Earring - Twilight Zone.wav"}
+            frmMain.Show()
             frm.Show()
+            ' Choosing the source folder shows it in the folder tree.
+            frm.cbSourceFolder.SelectedIndex = 0
+            Assert.Equal(1, frm.trvwFolders.Nodes.Count)
             frm.rbHDATrackBNI.Checked = True
             frm.btnCancelOrNext.PerformClick()
             Assert.True(frm.pnlFileNameImportSummary.Visible)
@@ -218,5 +222,26 @@ Public Class MaintenanceTests
         Dim intTitleID As Integer = CInt(DoLookUp("TITEL_ID", "TBL_102", "TITEL = ""Radar Love"""))
         Assert.Equal("01 - Golden Earring - Radar Love.wav", DoLookUp("HDA_BESTAND_NAAM", "TBL_503", "TITEL_ID = " & intTitleID))
         Assert.Equal(ReturnUniformPad(strFolder), DoLookUp("HDA_BESTAND_LOCATIE", "TBL_503", "TITEL_ID = " & intTitleID))
+    End Sub
+
+    ' Bestanden beheren: a cover the database uses cannot be ticked for deletion, an unused one is deleted.
+    <Fact>
+    Public Sub UnusedCoverIsDeletedAndACoverInUseIsKept()
+        Dim strFolder As String = db.Folder & "covers/"
+        Directory.CreateDirectory(strFolder)
+        File.WriteAllText(strFolder & "inuse.jpg", "") : File.WriteAllText(strFolder & "unused.jpg", "")
+        Run("INSERT INTO TBL_041 ( IMAGE_COLLECTION_ID, IMAGE_NAME, IS_MAIN_IMAGE ) VALUES ( 1, ""inuse.jpg"", TRUE )")
+        strGlobalFolderAlbumCover = strFolder
+
+        Using frm As New Frm_809, answers As New MessageBoxAnswerer
+            frm.Show()
+            For Each lvi As ListViewItem In frm.lstvBestanden.Items
+                lvi.Checked = True
+            Next
+            Assert.Equal(1, frm.lstvBestanden.CheckedItems.Count)
+            frm.btnVerwijderen.PerformClick()
+        End Using
+        Assert.True(File.Exists(strFolder & "inuse.jpg"))
+        Assert.False(File.Exists(strFolder & "unused.jpg"))
     End Sub
 End Class

@@ -51,7 +51,8 @@ Public Class SettingsTests
         fx = fixture
         Assert.True(fx.Created)
         DatabaseTestServer.OpenAsCurrent(fx.Name)
-        Global.MuziekDatabase.My.MySettings.Default.discogs_api_url = fx.BaseUrl
+        ' The variable points the program at the replacement; the setting keeps the real address.
+        Global.MuziekDatabase.My.MySettings.Default.discogs_api_url = "https://api.discogs.com"
         Environment.SetEnvironmentVariable("MUZIEKDATABASE_DISCOGS_API_URL", fx.BaseUrl)
         blGlobalDiscogsAuthorizedForAccount = False
         blGlobalMDV_Gallery_IsShown_Birthday = False : blGlobalMDV_Gallery_IsShown_Deceased = False : blGlobalMDV_Gallery_IsShown_QuickSearch = False
@@ -113,12 +114,13 @@ Public Class SettingsTests
                     frm.cbTrackNotation.SelectedIndex = 3
                     frm.cbModifyMultipleTracks_ARTIEST.Text = "Vervangen"
                     frm.chkConfirmOnClosingApp.Checked = True
+                    frm.chkConcatArtistTitleVersionAlbum.Checked = True
                     frm.btnOpslaan.PerformClick()
                     Assert.True(frm.IsDisposed)
                 End Using
 
                 strGlobalTxtEditor_FontColor = "" : strGlobalTxtEditor_FontSize = "" : blGlobalUseGoogleLikeSearch = False
-                intGlobalDiscogsDownloadImages = 0 : intGlobalTrackNotation_Value = 0 : strGlobalModifyMultipleTracks_ARTIEST = "" : blGlobalConfirmOnClosingApp = False
+                intGlobalDiscogsDownloadImages = 0 : intGlobalTrackNotation_Value = 0 : strGlobalModifyMultipleTracks_ARTIEST = "" : blGlobalConfirmOnClosingApp = False : blGlobalConcatArtistTitleVersionAlbum = False
                 subParameterLoadFromConfigTable()
 
                 Using frm As New Frm_804
@@ -130,6 +132,7 @@ Public Class SettingsTests
                     Assert.Equal(3, frm.cbTrackNotation.SelectedIndex)
                     Assert.Equal("Vervangen", frm.cbModifyMultipleTracks_ARTIEST.Text)
                     Assert.True(frm.chkConfirmOnClosingApp.Checked)
+                    Assert.True(frm.chkConcatArtistTitleVersionAlbum.Checked)
                     frm.Close()
                 End Using
             End Sub)
@@ -168,6 +171,7 @@ Public Class SettingsTests
                     Assert.True(blGlobalDiscogsAuthorizedForAccount)
                     Assert.Equal("muziekfan", Global.MuziekDatabase.My.MySettings.Default.discogs_account_username)
                     Assert.Equal(strDiscogsUserToken, Global.MuziekDatabase.My.MySettings.Default.discogs_account_token)
+                    Assert.Equal("https://api.discogs.com", Global.MuziekDatabase.My.MySettings.Default.discogs_api_url)
 
                     frm.btnDiscogsCheckAuthorization.PerformClick()
                     Assert.Equal("muziekfan", frm.lblDiscogsIdentity.Text)

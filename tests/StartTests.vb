@@ -220,6 +220,22 @@ Public Class StartTests
         frm.Close()
     End Sub
 
+    ' Logging on in the setup wizard with an account the accounts server does not know says that
+    ' logging on failed.
+    <Fact>
+    Public Sub UnknownAccountIsToldThatLoggingOnFailed()
+        RunOnUiThread(
+            Sub()
+                Using frm As New Frm_002, answers As New MessageBoxAnswerer
+                    frm.Show()
+                    frm.txtExistingAccountUserName.Text = "onbekend@example.org"
+                    frm.txtExistingAccountPassword.Text = "Fout12345"
+                    GetType(Frm_002).GetMethod("btn_4_LogOn_Aanmelden_Click", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(frm, {frm, EventArgs.Empty})
+                    Assert.Contains(answers.Texts, Function(t) t.Contains("Aanmelden is mislukt"))
+                End Using
+            End Sub)
+    End Sub
+
     Private Shared Sub RunOnUiThread(body As Action)
         Dim exError As Exception = Nothing
         Dim t As New Threading.Thread(

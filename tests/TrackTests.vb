@@ -47,13 +47,14 @@ Public Class TrackTests
         _blConnectStatus = True
         blGlobalUseGoogleLikeSearch = False
         For Each strSQL As String In New String() {
-            "DELETE FROM TBL_020", "DELETE FROM TBL_503", "DELETE FROM TBL_502", "DELETE FROM TBL_501", "DELETE FROM TBL_101", "DELETE FROM TBL_102", "DELETE FROM TBL_104",
+            "DELETE FROM TBL_020", "DELETE FROM TBL_503", "DELETE FROM TBL_502", "DELETE FROM TBL_501", "DELETE FROM TBL_101", "DELETE FROM TBL_102", "DELETE FROM TBL_104", "DELETE FROM TBL_108",
+            "INSERT INTO TBL_108 (TAAL_ID, TAAL) VALUES (1, 'Nederlands')",
             "INSERT INTO TBL_101 (ARTIEST_ID, ARTIEST, IS_ALIAS, ALIAS_ARTIEST_ID) VALUES (1, 'Queen', 0, 1), (2, 'Abba', 0, 2)",
             "INSERT INTO TBL_501 (ARTIEST_ID, PERSOON) VALUES (1, 0), (2, 0)",
             "INSERT INTO TBL_102 (TITEL_ID, TITEL) VALUES (1, 'Bohemian Rhapsody'), (2, 'Waterloo'), (3, 'Radio Ga Ga'), (4, 'Dancing Queen'), (5, 'Greatest Hits')",
             "INSERT INTO TBL_104 (GENRE_ID, GENRE) VALUES (1, 'Rock'), (2, 'Pop')",
             "INSERT INTO TBL_502 (ALBUM_ID, TITEL_ID, ARTIEST_ID, GENRE_ID) VALUES (1, 5, 1, 1)",
-            "INSERT INTO TBL_503 (TRACK_ID, ARTIEST_ID, TITEL_ID, GENRE_ID, ALBUM_ID, TRACKNUMMER) VALUES (1, 1, 1, 1, 1, 1), (2, 1, 1, 1, NULL, NULL), (3, 1, 3, 1, 1, 2), (4, 2, 2, 2, NULL, NULL), (5, 2, 4, 2, NULL, NULL)"}
+            "INSERT INTO TBL_503 (TRACK_ID, ARTIEST_ID, TITEL_ID, GENRE_ID, ALBUM_ID, TRACKNUMMER, TRACKJAAR) VALUES (1, 1, 1, 1, 1, 1, '1975'), (2, 1, 1, 1, NULL, NULL, ''), (3, 1, 3, 1, 1, 2, '1984'), (4, 2, 2, 2, NULL, NULL, '1974'), (5, 2, 4, 2, NULL, NULL, '2001')"}
             DoRunSQL(strSQL, pub_DB_Server_Type)
         Next
     End Sub
@@ -80,6 +81,7 @@ Public Class TrackTests
                 Dim frm = OpenTrack(3)
                 Assert.Equal("Radio Ga Ga", frm.txtTitle.Text)
                 Assert.Equal("Rock", frm.txtGenre.Text)
+                Assert.True(frm.cbTaal.Items.Contains("Nederlands"))
                 Assert.Equal("Greatest Hits", frm.txtAlbum.Text)
 
                 frm.txtTitle.Text = "Waterloo"
@@ -177,6 +179,14 @@ Public Class TrackTests
                 Assert.Equal(0, frm.subLocalSearch())
                 Assert.Equal(0, frm.ftvZoekResultaat.Nodes.Count)
                 frm.Close()
+
+                ' Google-like: the words of the title may stand anywhere in it.
+                blGlobalUseGoogleLikeSearch = True
+                Dim frmGoogleLike As New Frm_101("", "")
+                frmGoogleLike.Show()
+                frmGoogleLike.txtArgumentTitel.Text = "ga radio"
+                Assert.Equal(1, frmGoogleLike.subLocalSearch())
+                frmGoogleLike.Close()
             End Sub)
     End Sub
 
@@ -205,6 +215,15 @@ Public Class TrackTests
                 Assert.Equal(1, frm.lstvSearchResultsTrack.Items.Count)
                 Assert.Equal("Radio Ga Ga", frm.lstvSearchResultsTrack.Items(0).SubItems(1).Text)
                 frm.Close()
+
+                ' A year before 1976: the tracks of 1974 and 1975, not the one without a year.
+                Dim frmYear As New Frm_108
+                frmYear.Show()
+                frmYear.tbcMain.SelectedTab = frmYear.tbpTrack
+                AddTrackRule(frmYear, "Jaar", "Ligt voor", "1976")
+                frmYear.btnSearchTrack.PerformClick()
+                Assert.Equal(2, frmYear.lstvSearchResultsTrack.Items.Count)
+                frmYear.Close()
             End Sub)
     End Sub
 

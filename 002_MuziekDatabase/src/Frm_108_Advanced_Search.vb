@@ -294,7 +294,7 @@ Partial Public Class Frm_108
                     Case "Bevat niet"
                         objItemValidatedRule.Query = StartOfQuery & "NOT LIKE ""%" & strValueTrack & "%"" GROUP BY TBL_503.TRACK_ID"
                     Case "Ligt voor"
-                        objItemValidatedRule.Query = StartOfQuery & "< """ & strValueTrack & """ GROUP BY TBL_503.TRACK_ID"
+                        objItemValidatedRule.Query = StartOfQuery & "< """ & strValueTrack & """ AND TBL_503.TRACKJAAR <> '' GROUP BY TBL_503.TRACK_ID"
                     Case "Ligt na"
                         objItemValidatedRule.Query = StartOfQuery & "> """ & strValueTrack & """ GROUP BY TBL_503.TRACK_ID"
                     Case "Is leeg"
