@@ -194,8 +194,8 @@ Partial Public Class Frm_804
             End If
         Else
             If MuziekDatabase.Functions.ns_Functions.CheckIfFormIsOpened("Frm_005") = True Then
-                ' Disposed, not closed: Mono ignores Close on a window while this modal dialog is open.
-                My.Application.OpenForms.Item("Frm_005").Dispose()
+                ' Closed once this modal dialog lets it: Mono ignores a Close while the dialog is open.
+                Frm_000.BeginInvoke(New MethodInvoker(AddressOf My.Application.OpenForms.Item("Frm_005").Close))
             End If
         End If
     End Sub

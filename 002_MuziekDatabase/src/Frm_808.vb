@@ -29,8 +29,8 @@ Public Class Frm_808
         If blConnectStatus Then subParameterSaveToConfigTable()
 
         ' The desktop builds its panels when it opens, so it is opened again.
-        ' Disposed, not closed: Mono ignores Close on a window while this modal dialog is open.
-        If CheckIfFormIsOpened("Frm_005") Then Application.OpenForms("Frm_005").Dispose()
+        ' Closed once this modal dialog lets it: Mono ignores a Close while the dialog is open.
+        If CheckIfFormIsOpened("Frm_005") Then Frm_000.BeginInvoke(New MethodInvoker(AddressOf Application.OpenForms("Frm_005").Close))
         If blConnectStatus AndAlso (chkGalerijArtiest.Checked Or chkGalerijAlbum.Checked Or chkVerjaardagen.Checked Or chkOverleden.Checked Or chkSnelZoeken.Checked) Then
             Dim frm005 As New Frm_005
             frm005.MdiParent = Frm_000

@@ -342,7 +342,8 @@ Public Module mod_Database
 
     ''' <summary>
     ''' Creates database strDatabaseName on the server of cn with all tables of version 45, the
-    ''' version and text-editor font rows in TBL_018 and the roles in TBL_026, advancing pgbProgress by one step per table.
+    ''' version and text-editor font rows in TBL_018 and the roles in TBL_026, advancing
+    ''' pgbProgress by one step per table.
     ''' </summary>
     Public Function DoCreateMySQLDatabase(ByVal strDatabaseName As String, ByVal pgbProgress As ProgressBar, ByVal cn As MySqlConnection) As Boolean
         Dim blOpened As Boolean = False
