@@ -123,21 +123,6 @@ Partial Public Class Frm_101
     End Sub
 
     ''' <summary>
-    ''' One condition on a text field: exact, begins with, or contains, as the check boxes say.
-    ''' </summary>
-    Private Function funcLocalCondition(ByVal _Field As String, ByVal _Value As String, ByVal _Parameter As String, ByVal lstValues As List(Of Object)) As String
-        If chkExacteWaarden.Checked And chkExacteWaarden.Enabled Then
-            lstValues.Add(_Value)
-            Return _Field & " = " & _Parameter
-        ElseIf chkBegintMet.Checked And chkBegintMet.Enabled Then
-            lstValues.Add(_Value & "%")
-        Else
-            lstValues.Add("%" & _Value & "%")
-        End If
-        Return _Field & " LIKE " & _Parameter
-    End Function
-
-    ''' <summary>
     ''' Searches the tracks by the arguments (or by interface_intArtiestID) and fills the result
     ''' tree, one node per track or one album node holding all its found tracks. Returns the number
     ''' of tracks found.
@@ -146,7 +131,6 @@ Partial Public Class Frm_101
 
         Dim lstWhere As New List(Of String)
         Dim lstValues As New List(Of Object)
-        Dim intParameter As Integer = 0
 
         If intAlbumFilterID <> 0 Then
             lstWhere.Add("TBL_503.ALBUM_ID = @P0")
@@ -157,18 +141,10 @@ Partial Public Class Frm_101
         Else
             Dim strOmni As String = Trim(txtOmni.Text)
             If strOmni.Length > 0 Then
-                ' Google-like: every word must be found in artist, title or version.
-                Dim strWords() As String = If(blGlobalUseGoogleLikeSearch, strOmni.Split(New Char() {" "c}, StringSplitOptions.RemoveEmptyEntries), New String() {strOmni})
-                For Each strWord As String In strWords
-                    Dim lstOr As New List(Of String)
-                    For Each strField As String In New String() {"TBL_101.ARTIEST", "TBL_102.TITEL", "TBL_113.UITVOERING", "TBL_103.COMPONIST", "TBL_503.TREFWOORD"}
-                        lstOr.Add(funcLocalCondition(strField, strWord, "@P" & intParameter, lstValues))
-                        intParameter += 1
-                    Next
-                    lstWhere.Add("(" & String.Join(" OR ", lstOr) & ")")
-                Next
+                ' Google-like: every word must be found in artist, title, version, composer or keyword.
+                lstWhere.Add(Frm_105.funcSearchCondition(New String() {"TBL_101.ARTIEST", "TBL_102.TITEL", "TBL_113.UITVOERING", "TBL_103.COMPONIST", "TBL_503.TREFWOORD"}, strOmni, chkBegintMet, chkExacteWaarden, lstValues))
             End If
-            ' Google-like splits the artist and the title into words, as in the other search windows.
+            ' Google-like splits the artist and the title into words too, as in the other search windows.
             If Trim(txtArgumentArtiest.Text).Length > 0 Then
                 lstWhere.Add(Frm_105.funcSearchCondition(New String() {"TBL_101.ARTIEST"}, Trim(txtArgumentArtiest.Text), chkBegintMet, chkExacteWaarden, lstValues))
             End If
