@@ -1,4 +1,4 @@
-Imports System.IO
+﻿Imports System.IO
 Imports System.Reflection
 Imports MySql.Data.MySqlClient
 Imports MuziekDatabase
@@ -99,8 +99,8 @@ Public Class AlbumTests
         Return f
     End Function
 
-    Private Shared Sub CallPrivateHandler(f As Frm_204, strMethod As String)
-        GetType(Frm_204).GetMethod(strMethod, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, {f, EventArgs.Empty})
+    Private Shared Sub CallPrivateHandler(f As Frm_204, strMethod As String, Optional e As EventArgs = Nothing)
+        GetType(Frm_204).GetMethod(strMethod, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, {f, If(e, EventArgs.Empty)})
     End Sub
 
     ''' <summary>
@@ -110,12 +110,46 @@ Public Class AlbumTests
         GetType(Frm_204).GetField("blSkipCheckIfTrackIsModified", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(f, True)
     End Sub
 
+    ' "Voeg meerdere tracks toe": the number is typed into the dialog (Frm_242), then OK.
+    Private Shared Sub AddTracksThroughTheDialog(f As Frm_204, strTyped As String)
+        Using tmrDialog As New Timer With {.Interval = 50}
+            AddHandler tmrDialog.Tick, Sub()
+                                           For Each dlg As Frm_242 In Application.OpenForms.OfType(Of Frm_242).ToList
+                                               dlg.nudAantal.Text = strTyped
+                                               dlg.btnOK.PerformClick()
+                                           Next
+                                       End Sub
+            tmrDialog.Start()
+            CallPrivateHandler(f, "tsmiAddMoreTracks_Click")
+        End Using
+    End Sub
+
     Private Shared Sub ChooseMediumType(f As Frm_204, strName As String)
         f.rbInCollectionTrue.Checked = True
         f.cbMediumType.Text = strName
         CallPrivateHandler(f, "cbMediumType_DropDownClosed")
         Assert.True(f.btnNext.Enabled)
     End Sub
+
+    ' The wizard up to the choice of how the tracks are added, for a physical album whose data
+    ' comes from the names of the given files.
+    Private Shared Function ImportByFileNames(strMediumType As String, ParamArray strFiles() As String) As Frm_204
+        Dim f As Frm_204 = OpenWizard(False)
+        f.rbPhysicalAlbum.Checked = True
+        f.btnNext.PerformClick()
+        ChooseMediumType(f, strMediumType)
+        f.btnNext.PerformClick()
+        f.rbExterneGegevens.Checked = True
+        f.btnNext.PerformClick()
+        Assert.True(f.gbGetExternalData.Visible)
+        f.rbGetExternalDataBNI.Checked = True
+        f.subLocalExecuteFileNameImport(strFiles.ToList)
+        Assert.True(f.btnNext.Enabled)
+        f.btnNext.PerformClick()
+        f.rbAlbumWithTracks.Checked = True
+        f.btnNext.PerformClick()
+        Return f
+    End Function
 
     Private Shared Sub WriteWav(strPath As String, strArtist As String, strTitle As String)
         Dim intBytes As Integer = 8820
@@ -175,9 +209,10 @@ Public Class AlbumTests
             For Each strTitle As String In {"Song One", "Song Two"}
                 If strTitle = "Song Two" Then
                     f.trvwAlbum.SelectedNode = ndAlbum
-                    f.subLocalAddTracksToTreeview(1)
+                    AddTracksThroughTheDialog(f, "2")
+                    Assert.Equal(3, ndAlbum.Nodes.Count)
                 End If
-                f.trvwAlbum.SelectedNode = ndAlbum.LastNode
+                f.trvwAlbum.SelectedNode = ndAlbum.Nodes(If(strTitle = "Song One", 0, 1))
                 Assert.True(f.gbTrackData.Visible)
                 f.cbTrackFilmType.SelectedItem = "TV-serie"
                 Assert.Equal("TV-serie", f.cbTrackFilmType.Text)
@@ -283,21 +318,8 @@ Public Class AlbumTests
         WriteWav(strLate, Nothing, Nothing)
         WriteWav(strEarly, Nothing, Nothing)
 
-        Dim f As Frm_204 = OpenWizard(False)
+        Dim f As Frm_204 = ImportByFileNames("2CD", strEarly, strLate)
         Try
-            f.rbPhysicalAlbum.Checked = True
-            f.btnNext.PerformClick()
-            ChooseMediumType(f, "2CD")
-            f.btnNext.PerformClick()
-            f.rbExterneGegevens.Checked = True
-            f.btnNext.PerformClick()
-            Assert.True(f.gbGetExternalData.Visible)
-            f.rbGetExternalDataBNI.Checked = True
-            f.subLocalExecuteFileNameImport(New List(Of String) From {strEarly, strLate})
-            Assert.True(f.btnNext.Enabled)
-            f.btnNext.PerformClick()
-            f.rbAlbumWithTracks.Checked = True
-            f.btnNext.PerformClick()
             f.rbAddAllTracksAtOnce.Checked = True
             f.btnNext.PerformClick()
 
@@ -309,6 +331,43 @@ Public Class AlbumTests
             Assert.Equal("Early Song", dtTracks.Rows(1).Item("TITEL"))
             Assert.Equal(2, CInt(dtTracks.Rows(1).Item("DISC_OR_SIDE")))
             Assert.Equal(5, CInt(dtTracks.Rows(1).Item("TRACKNUMMER")))
+        Finally
+            f.Dispose()
+        End Try
+    End Sub
+
+    ' Names filled in by an import are not yet in the database: the boxes show red, leaving one
+    ' asks to add the name, and the album and track are stored under exactly that name.
+    <Fact>
+    Public Sub ImportedNewTitlesAreAddedWhenTheirBoxIsLeft()
+        Dim strFolder As String = NewFolder("Frm204 Artiest - Imported Album")
+        Dim strFile As String = Path.Combine(strFolder, "1 - 03 - Frm204 Artiest - Imported Song.wav")
+        WriteWav(strFile, Nothing, Nothing)
+
+        Dim f As Frm_204 = ImportByFileNames("CD", strFile)
+        Try
+            f.rbAddTrackByTrack.Checked = True
+            f.btnNext.PerformClick()
+            SkipSavePrompts(f)
+
+            Dim ndAlbum As cstmTreeNode = f.trvwAlbum.Nodes(0)
+            Assert.Equal(Color.Red, f.txtAlbumTitle.ForeColor)
+            Using answers As New MessageBoxAnswerer
+                CallPrivateHandler(f, "txtAlbumTitle_Validating", New ComponentModel.CancelEventArgs)
+                f.txtAlbumGenre.Text = "Rock"
+                f.ProcessAlbumData(False)
+                f.trvwAlbum.SelectedNode = ndAlbum.LastNode
+                Assert.Equal("Imported Song", f.txtTrackTitle.Text)
+                Assert.Equal(Color.Red, f.txtTrackTitle.ForeColor)
+                CallPrivateHandler(f, "txtTrackTitle_Validating", New ComponentModel.CancelEventArgs)
+                f.txtTrackGenre.Text = "Rock"
+                Assert.True(f.ProcessTrackData(False))
+                Assert.Equal(2, answers.Texts.Count)
+            End Using
+
+            Dim dtTracks As DataTable = TracksOf("Imported Album")
+            Assert.Equal(1, dtTracks.Rows.Count)
+            Assert.Equal("Imported Song", dtTracks.Rows(0).Item("TITEL"))
         Finally
             f.Dispose()
         End Try

@@ -104,13 +104,13 @@ Public Class DatabaseTests
         Assert.Equal(2, ModDatabaseActions.funcCheckArtistExistence("Foto\Map", pub_DB_Server_Type))
     End Sub
 
-    ' Choosing an Access database where the Access engine is missing (Mono) tells the user so,
-    ' without a half-built OleDb connection whose finalizer would end the program.
+    ' Choosing an Access database where the Access engine is missing (Mono) tells the user so, in
+    ' one message, without a half-built OleDb connection whose finalizer would end the program.
     <Fact>
     Public Sub AccessDatabaseIsRefusedWhereTheAccessEngineIsMissing()
-        Using answers As New MessageBoxAnswerer
-            Assert.False(mod_Database.funcOpenConnectionWithDatabase("MDB", "/tmp/geen.accdb", "", "", "", "", "", "", Nothing))
-            Assert.Contains(answers.Texts, Function(t) t.Contains("Access database engine"))
+        Using answers As New MessageBoxAnswerer, frm As New Frm_997
+            Assert.False(CBool(GetType(Frm_997).GetMethod("funcLocalOpenMDB", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(frm, {"/tmp/geen.accdb"})))
+            Assert.Contains("Access database engine", Assert.Single(answers.Texts))
         End Using
         Assert.Null(pub_MDB_DatabaseVerbinding)
     End Sub

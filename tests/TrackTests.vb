@@ -86,7 +86,6 @@ Public Class TrackTests
 
                 frm.txtTitle.Text = "Waterloo"
                 frm.txtGenre.Text = "Pop"
-                frm.ValidateChildren()
                 frm.subLocalSaveTrackDetails(False)
 
                 Assert.True(frm.IsDisposed)

@@ -124,13 +124,18 @@ Public Class WishlistTests
         Assert.Equal(2, DoCount("TRACK_ID", "TBL_503", "ALBUM_ID = 96 AND MEDIUMTYPE_ID = 62", pub_DB_Server_Type))
     End Sub
 
+    ' A medium type is added with the count typed into its box; a used one is not deleted, an unused one is.
     <Fact>
     Public Sub UsedMediumTypeIsNotDeletedAnUnusedOneIs()
-        Run("INSERT INTO TBL_014 ( MEDIUMTYPE_ID, NAME, MEDIUM_TYPE ) VALUES ( 81, 'Cassette', 'Analoog' ), ( 82, 'MiniDisc', 'Digitaal' )")
+        Run("INSERT INTO TBL_014 ( MEDIUMTYPE_ID, NAME, MEDIUM_TYPE ) VALUES ( 81, 'Cassette', 'Analoog' )")
         Run("INSERT INTO TBL_503 ( TRACK_ID, ALBUM_ID, MEDIUMTYPE_ID ) VALUES ( 981, 98, 81 )")
 
         Using frm As New Frm_700
             frm.Show()
+            frm.txtNaam.Text = "MiniDisc"
+            frm.nudAantal.Text = "2"
+            frm.btnToevoegen.PerformClick()
+            Assert.Equal(2, DoLookUp("COUNT_OF_DISCS_OR_SIDES", "TBL_014", "NAME = 'MiniDisc'"))
             For Each strName As String In {"Cassette", "MiniDisc"}
                 frm.lstvMediumtypes.SelectedItems.Clear()
                 frm.lstvMediumtypes.Items.Cast(Of ListViewItem).Single(Function(i) i.Text = strName).Selected = True
@@ -138,7 +143,7 @@ Public Class WishlistTests
             Next
         End Using
         Assert.Equal(1, DoCount("MEDIUMTYPE_ID", "TBL_014", "MEDIUMTYPE_ID = 81", pub_DB_Server_Type))
-        Assert.Equal(0, DoCount("MEDIUMTYPE_ID", "TBL_014", "MEDIUMTYPE_ID = 82", pub_DB_Server_Type))
+        Assert.Equal(0, DoCount("MEDIUMTYPE_ID", "TBL_014", "NAME = 'MiniDisc'", pub_DB_Server_Type))
     End Sub
 
     <Fact>

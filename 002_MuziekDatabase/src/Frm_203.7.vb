@@ -236,8 +236,8 @@ Partial Public Class Frm_203
     ''' </summary>
     Public Sub subLocalSaveTrackDetails(ByVal blModifyMultipleTracks As Boolean)
 
-        ' Validate the box that still has the focus (Escape does not leave it).
-        If Me.Validate() = False Then Exit Sub
+        ' Validate the box that still has the focus (Escape does not leave it); Mono has no ContainerControl.Validate.
+        If Me.ValidateChildren() = False Then Exit Sub
 
         If intArtiestID = 0 Or intTitelID = 0 Or intGenreID = 0 Or txtArtist.Text.Length = 0 Or txtTitle.Text.Length = 0 Or txtGenre.Text.Length = 0 Then
             CustomMessagebox(Me.Text, Me, "Een track moet een artiest, een titel en een genre hebben." & vbNewLine & "De track is niet opgeslagen.", enumButtonType.TypeOK, enumIconType.TypeWarning)

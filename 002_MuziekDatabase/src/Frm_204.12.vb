@@ -506,6 +506,9 @@ Partial Public Class Frm_204
             If txtTrackGenre.Text.Length = 0 And txtTrackArtist.Text.Length > 0 Then
                 subLocalGetArtistGenreAndLanguage(txtTrackArtist.Text, "Track")
             End If
+            ' An unknown title or genre turns red, as in the album box; leaving the box then asks to add it.
+            If txtTrackTitle.Text.Length > 0 AndAlso GetTitleID(txtTrackTitle.Text, pub_DB_Server_Type).TITEL_ID = 0 Then txtTrackTitle.ForeColor = Color.Red
+            If txtTrackGenre.Text.Length > 0 AndAlso GetGenreID(txtTrackGenre.Text, 0, pub_DB_Server_Type).GENRE_ID = 0 Then txtTrackGenre.ForeColor = Color.Red
         End If
 
         For Each txtX As TextBox In {txtTrackArtist, txtTrackTitle, txtTrackGenre, txtTrackComposer, txtTrackUitvoering, txtTrackCoverArtist, txtTrackCoverTitle}

@@ -318,7 +318,9 @@ Partial Public Class Frm_204
     ''' </summary>
     Private Sub subLocalValidateAttribute(txtX As TextBox, _Attribute As enumModifyAttribute, _EntityType As enumEntityType,
                                           ByRef _ID As Integer, _TxtConvert As Int16, e As CancelEventArgs)
-        If CStr(txtX.Tag) = txtX.Text Then Exit Sub
+        ' An unchanged text is looked up again while its ID is 0 (filled from Discogs or an import).
+        Dim blUnchanged As Boolean = (CStr(txtX.Tag) = txtX.Text)
+        If blUnchanged And _ID <> 0 Then Exit Sub
         If txtX.Text.Length = 0 Then
             _ID = 0
             Exit Sub
@@ -397,7 +399,7 @@ Partial Public Class Frm_204
                 txtX.ForeColor = Color.FromKnownColor(KnownColor.WindowText)
             Else
                 txtX.Text = strOldValue
-                e.Cancel = True
+                e.Cancel = Not blUnchanged
             End If
         End If
     End Sub

@@ -12,7 +12,8 @@ Public Class Frm_242
     End Sub
 
     Private Sub btnOK_Click(sender As Object, e As System.EventArgs) Handles btnOK.Click
-        interface_intAantalToeTeVoegenTracks = CShort(nudAantal.Value)
+        ' The typed text counts: Mono leaves Value behind when the first edit of the box is typed.
+        interface_intAantalToeTeVoegenTracks = CShort(Math.Max(nudAantal.Minimum, Math.Min(nudAantal.Maximum, Val(nudAantal.Text))))
         Me.DialogResult = DialogResult.OK
     End Sub
 

@@ -262,7 +262,7 @@ Partial Public Class Frm_243
     ''' </summary>
     Public Function subLocalSaveAlbumDetails() As Boolean
 
-        If Me.Validate() = False Then Return False
+        If Me.ValidateChildren() = False Then Return False
 
         If intAlbumArtiestID = 0 Or intAlbumTitelID = 0 Or intAlbumGenreID = 0 Or txtArtist.Text.Length = 0 Or txtTitle.Text.Length = 0 Or txtGenre.Text.Length = 0 Then
             CustomMessagebox(Me.Text, Me, "Een album moet een artiest, een titel en een genre hebben." & vbNewLine & "Het album is niet opgeslagen.", enumButtonType.TypeOK, enumIconType.TypeWarning)

@@ -71,7 +71,8 @@ Public Class Frm_997
 
     Private Function funcLocalOpenMDB(ByVal _Path As String) As Boolean
         If funcOpenConnectionWithDatabase("MDB", _Path, "", "", "", "", "", "", Me) = False Then
-            ErrorHandling(30163, Me.Text, Me, "")
+            ' Without an Access engine (no connection object) funcOpenConnectionWithDatabase has said so already.
+            If pub_MDB_DatabaseVerbinding IsNot Nothing Then ErrorHandling(30163, Me.Text, Me, "")
             Return False
         End If
         If Check_DB_Format("MDB") = False Then
