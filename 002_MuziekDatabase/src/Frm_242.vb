@@ -1,3 +1,5 @@
+Imports MuziekDatabase.MuziekDatabase.Functions
+
 ''' <summary>
 ''' Asks how many empty tracks are added to the selected disc or side. On OK the number (1 - 99)
 ''' is in interface_intAantalToeTeVoegenTracks.
@@ -12,8 +14,7 @@ Public Class Frm_242
     End Sub
 
     Private Sub btnOK_Click(sender As Object, e As System.EventArgs) Handles btnOK.Click
-        ' The typed text counts: Mono leaves Value behind when the first edit of the box is typed.
-        interface_intAantalToeTeVoegenTracks = CShort(Math.Max(nudAantal.Minimum, Math.Min(nudAantal.Maximum, Val(nudAantal.Text))))
+        interface_intAantalToeTeVoegenTracks = CShort(funcNumericUpDownTypedValue(nudAantal))
         Me.DialogResult = DialogResult.OK
     End Sub
 

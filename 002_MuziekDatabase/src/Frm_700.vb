@@ -77,9 +77,8 @@ Public Class Frm_700
         Dim strName As String = txtNaam.Text.Trim
         If Not funcLocalCheckName(strName, 0) Then Exit Sub
         Dim intNewID As Integer = GetMax("MEDIUMTYPE_ID", "TBL_014") + 1
-        ' The count is read from the typed text: Mono leaves Value behind when the first edit of the box is typed.
         If funcParameterExecute("INSERT INTO TBL_014 ( MEDIUMTYPE_ID, NAME, MEDIUM_TYPE, COUNT_OF_DISCS_OR_SIDES, SYS_MEDIUMTYPE ) VALUES ( ?, ?, ?, ?, ? )", "Frm_700.Add",
-                             intNewID, strName, cbSoort.Text, CInt(Math.Max(nudAantal.Minimum, Math.Min(nudAantal.Maximum, Val(nudAantal.Text)))), False) = 1 Then
+                             intNewID, strName, cbSoort.Text, CInt(funcNumericUpDownTypedValue(nudAantal)), False) = 1 Then
             lblMelding.Text = ""
             subRefreshList()
         Else
@@ -100,7 +99,7 @@ Public Class Frm_700
         Dim strName As String = txtNaam.Text.Trim
         If Not funcLocalCheckName(strName, intMediumTypeID) Then Exit Sub
         If funcParameterExecute("UPDATE TBL_014 SET TBL_014.NAME = ?, TBL_014.MEDIUM_TYPE = ?, TBL_014.COUNT_OF_DISCS_OR_SIDES = ? WHERE TBL_014.MEDIUMTYPE_ID = ?", "Frm_700.Edit",
-                             strName, cbSoort.Text, CInt(Math.Max(nudAantal.Minimum, Math.Min(nudAantal.Maximum, Val(nudAantal.Text)))), intMediumTypeID) >= 0 Then
+                             strName, cbSoort.Text, CInt(funcNumericUpDownTypedValue(nudAantal)), intMediumTypeID) >= 0 Then
             lblMelding.Text = ""
             subRefreshList()
         Else

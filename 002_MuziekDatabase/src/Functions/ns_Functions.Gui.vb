@@ -283,6 +283,14 @@ Namespace MuziekDatabase.Functions
         End Sub
 
         ''' <summary>
+        ''' The number typed into a number box, kept within its minimum and maximum. Mono leaves
+        ''' Value behind when the first edit of the box is typed; the text holds what was typed.
+        ''' </summary>
+        Public Function funcNumericUpDownTypedValue(ByVal nudBox As NumericUpDown) As Decimal
+            Return Math.Max(nudBox.Minimum, Math.Min(nudBox.Maximum, CDec(Val(nudBox.Text))))
+        End Function
+
+        ''' <summary>
         ''' Fills the items of a combo box with the first column of the query. With blWhileTyping
         ''' (called while the user types, with a LIKE query) the typed text and caret stay and the
         ''' list drops down.
