@@ -83,7 +83,7 @@ Public Class csAudioCDLibrary05
         Get
             Dim msg As String = Space(128)
             retVal = mciSendString("status cd media present", msg, 128, 0)
-            If Convert.ToBoolean(msg) = True Then
+            If msg.ToLower.StartsWith("true") = True Then
                 Return True
             Else
                 Return False
@@ -97,12 +97,12 @@ Public Class csAudioCDLibrary05
     ''' <remarks></remarks>
     Public Property devices_AllowInternalMessages() As Boolean
         Get
-            ' Returns the suppress flag itself: True hides the MessageBox warnings raised by the
-            ' catch blocks.
-            Return _suppressInternalMessages
+            ' Returns the inverse of the suppress flag: False hides the MessageBox warnings raised
+            ' by the catch blocks.
+            Return Not _suppressInternalMessages
         End Get
         Set(ByVal Value As Boolean)
-            _suppressInternalMessages = Value
+            _suppressInternalMessages = Not Value
         End Set
     End Property
 
@@ -469,8 +469,8 @@ Public Class csAudioCDLibrary05
     Public WriteOnly Property disk_FastRewindCDInSeconds() As Integer
         Set(ByVal value As Integer)
             ' As in fast-forward, reading the position switches the device to ms format, so newVal
-            ' is taken as milliseconds. Nothing here keeps newVal at or above zero; a value larger
-            ' than the current position gives a negative target, and the MCI result lands in
+            ' is taken as milliseconds. A value larger than the current position is held at zero,
+            ' so the target is the start of the disc, and the MCI result lands in
             ' retVal.
             Dim val1 As Integer
             Dim newVal As Integer = 0
@@ -480,6 +480,7 @@ Public Class csAudioCDLibrary05
             val2 = value * 1000
 
             newVal = val1 - val2
+            If newVal < 0 Then newVal = 0
 
             If chk_IsCDDiskPlaying = True Then
                 ' the CD Player is playing
