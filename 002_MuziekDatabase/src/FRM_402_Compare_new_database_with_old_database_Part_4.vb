@@ -41,7 +41,7 @@ Partial Public Class Frm_402
         'Determine the primary key of ARTIEST_ID, TITEL_ID, GENRE_ID, TAAL_ID, KWALITEIT_ID en UITVOERING_ID for the list of tracks imported from file - #5A2018-01-27#
         _Progressbar.Minimum = 0
         _Progressbar.Value = 0
-        _Progressbar.Maximum = ListOfTracksArtistIDNULL.Count + ListOfTracksTitelIDNULL.Count + ListOfTracksGenreIDNULL.Count + ListOfTracksTaalIDNULL.Count + ListOfTracksKwaliteitIDNULL.Count
+        _Progressbar.Maximum = ListOfTracksArtistIDNULL.Count + ListOfTracksTitelIDNULL.Count + ListOfTracksGenreIDNULL.Count + ListOfTracksTaalIDNULL.Count + ListOfTracksKwaliteitIDNULL.Count + ListOfTracksVersionIDNULL.Count
         _Progressbar.Step = 1
         For Each myTrack In ListOfTracksArtistIDNULL
             Dim ArtistName As String = myTrack.ARTIEST
@@ -174,7 +174,7 @@ Partial Public Class Frm_402
         Dim strActionQueryValues As String
         Dim strDatumInWijzig As String
         Dim intTrackID As Integer
-        Dim intDurationInMilliSeconds As Short
+        Dim intDurationInMilliSeconds As Integer
         Dim intReturnValue As Short = 0
         Dim intLastAddedTrackID As Integer = 0
 
@@ -220,7 +220,7 @@ Partial Public Class Frm_402
                 End If
                 rowsAffected = intLoopInSamengesteldeArray - inti
 
-                For teller As Short = inti To intLoopInSamengesteldeArray - 1
+                For teller As Integer = inti To intLoopInSamengesteldeArray - 1
                     Dim strTrackData As String
                     Dim myTrack As strucTrack
                     myTrack = _ListOfTracks.Item(teller)
@@ -294,7 +294,7 @@ Partial Public Class Frm_402
                 End If
                 rowsAffected = intLoopInSamengesteldeArray - i
 
-                For teller As Short = i To intLoopInSamengesteldeArray - 1
+                For teller As Integer = i To intLoopInSamengesteldeArray - 1
                     If strActionQueryValues.Length = 0 Then
                         strActionQueryValues = "( " & _ListOfNewTitles(teller).TITEL_ID & ", """ & EscapeMySqlText(_ListOfNewTitles(teller).TITEL) & """ )"
                     Else
