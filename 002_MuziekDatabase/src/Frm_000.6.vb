@@ -17,11 +17,12 @@ Partial Public Class Frm_000
     End Class
 
     Public Async Function GetIPAddress() As Task(Of String)
-        Dim client As New HttpClient
+        Using client As New HttpClient
 
-        ' The service answers in plain text, so the body is the address itself.
-        Dim publicIPAddress As String = client.GetStringAsync("https://api.ipify.org").Result
-        Return publicIPAddress
+            ' The service answers in plain text, so the body is the address itself.
+            Dim publicIPAddress As String = Await client.GetStringAsync("https://api.ipify.org")
+            Return publicIPAddress
+        End Using
 
     End Function
 End Class
