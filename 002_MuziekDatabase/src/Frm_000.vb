@@ -238,7 +238,7 @@ Partial Public Class Frm_000
                     frmsetting.Show()
                     Me.Cursor = Cursors.Arrow
                 Else
-                    Frm_804.BringToFront()
+                    Application.OpenForms("Frm_804").BringToFront()
                 End If
             Else
 
@@ -712,7 +712,7 @@ Partial Public Class Frm_000
                         frmsetting.Show()
                         Me.Cursor = Cursors.Arrow
                     Else
-                        Frm_804.BringToFront()
+                        Application.OpenForms("Frm_804").BringToFront()
                     End If
                 End If
 
