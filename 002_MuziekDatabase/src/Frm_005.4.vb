@@ -21,9 +21,11 @@ Partial Public Class Frm_005
             Dim dblZoomFactor As Double
             If ns_Functions.CheckFileExistence(cpaiX.PICTURE_PATH) Then
                 Try
-                    Dim m_stream As New FileStream(cpaiX.PICTURE_PATH, FileMode.Open, FileAccess.Read)
-                    iImg = Drawing.Image.FromStream(m_stream)
-                    m_stream.Close()
+                    Using m_stream As New FileStream(cpaiX.PICTURE_PATH, FileMode.Open, FileAccess.Read)
+                        Using imgTemp As Image = Drawing.Image.FromStream(m_stream)
+                            iImg = New Bitmap(imgTemp)
+                        End Using
+                    End Using
                 Catch myException As Exception
                     iImg = My.Resources.avatar_person
                 End Try
@@ -72,9 +74,11 @@ Partial Public Class Frm_005
                     If cpaiX.DUMMY Then
                         iImg = My.Resources.placeholder_record
                     Else
-                        Dim m_stream As New FileStream(cpaiX.PICTURE_PATH, FileMode.Open, FileAccess.Read)
-                        iImg = Drawing.Image.FromStream(m_stream)
-                        m_stream.Close()
+                        Using m_stream As New FileStream(cpaiX.PICTURE_PATH, FileMode.Open, FileAccess.Read)
+                            Using imgTemp As Image = Drawing.Image.FromStream(m_stream)
+                                iImg = New Bitmap(imgTemp)
+                            End Using
+                        End Using
                     End If
                     cpaiX.PICTURE = iImg
                     If pb.Width / iImg.Width > pb.Height / iImg.Height Then
@@ -136,7 +140,12 @@ Partial Public Class Frm_005
             Dim qryOutputLookUp As New qryOutputDataSet
             Me.Cursor = Cursors.WaitCursor
             Frm_000.Cursor = Cursors.WaitCursor
+            Dim ctlOud(pnlQuickSearchContent.Controls.Count - 1) As Control
+            pnlQuickSearchContent.Controls.CopyTo(ctlOud, 0)
             pnlQuickSearchContent.Controls.Clear()
+            For Each ctl As Control In ctlOud
+                If ctl IsNot llReference Then ctl.Dispose()
+            Next
             Dim strZoekterm As String
             strZoekterm = "%" & DoDeleteHaakje(txtQuickSearch.Text) & "%"
             If pub_DB_Server_Type = "MySQL" Then

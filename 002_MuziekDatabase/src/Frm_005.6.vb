@@ -274,6 +274,9 @@ Partial Public Class Frm_005
     End Sub
 
     Private Sub btnRefreshBirthday_Click(sender As Object, e As EventArgs) Handles btnRefreshBirthday.Click
+        For i As Integer = pnlBirthdayContent.Controls.Count - 1 To 0 Step -1
+            pnlBirthdayContent.Controls(i).Dispose()
+        Next
         pnlBirthdayContent.Controls.Clear()
         lstBirthday.Clear()
         subLocalGetBirthdays()
@@ -282,6 +285,9 @@ Partial Public Class Frm_005
     End Sub
 
     Private Sub btnRefreshDeceased_Click(sender As Object, e As EventArgs) Handles btnRefreshDeceased.Click
+        For i As Integer = pnlDeceasedContent.Controls.Count - 1 To 0 Step -1
+            pnlDeceasedContent.Controls(i).Dispose()
+        Next
         pnlDeceasedContent.Controls.Clear()
         lstDeceased.Clear()
         subLocalGetDeceased()
@@ -291,6 +297,9 @@ Partial Public Class Frm_005
 
     Private Sub btnClearQuickSearch_Click(sender As Object, e As EventArgs) Handles btnClearQuickSearch.Click
         txtQuickSearch.Clear()
+        For i As Integer = pnlQuickSearchContent.Controls.Count - 1 To 0 Step -1
+            pnlQuickSearchContent.Controls(i).Dispose()
+        Next
         pnlQuickSearchContent.Controls.Clear()
         txtQuickSearch.Focus()
     End Sub

@@ -234,9 +234,9 @@ Partial Public Class Frm_411
     ''' </summary>
     Public Function funcIsValidImage(ByVal _Image As String) As Boolean
         Try
-            Dim img As Image
-            img = Image.FromFile(_Image)
-            Return True
+            Using img As Image = Image.FromFile(_Image)
+                Return True
+            End Using
         Catch ex1 As OutOfMemoryException
             ' Image.FromFile throws an OutOfMemoryException
             ' if the file does not have a valid image format or
