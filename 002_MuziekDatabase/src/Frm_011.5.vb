@@ -115,7 +115,7 @@ Partial Public Class Frm_011
 
         '---------------------------
         'Foutieve maanden op NULL instellen:
-        strSQL = "UPDATE TBL_501 SET TBL_501.DATUMA = NULL WHERE MID(TBL_501.DATUMA,4,2) = '00' AND LEN(TBL_501.DATUMA)>4;"
+        strSQL = "UPDATE TBL_501 SET TBL_501.DATUMA = NULL WHERE (MID(TBL_501.DATUMA,4,2) = '00' OR MID(TBL_501.DATUMA,1,2) = '00') AND LEN(TBL_501.DATUMA)>4;"
         ' Months are compared as two-character text. The LEN > 4 guard keeps year-only values out:
         ' for "1995", MID(…,4,2) is "5", which sorts after "12" and would otherwise be cleared.
         DoRunSQL(strSQL, pub_DB_Server_Type)
@@ -126,10 +126,10 @@ Partial Public Class Frm_011
         'Foutieve dagen op NULL instellen:
         strSQL = "UPDATE TBL_501 SET TBL_501.DATUMA = NULL WHERE MID(TBL_501.DATUMA,1,2) > '31' AND LEN(TBL_501.DATUMA)>4 AND MID(TBL_501.DATUMA,4,2) IN ('01', '03','05','07','08','10','12');"
         ' Day limits depend on the month: a day above "31" is cleared for 31-day months and above
-        ' "30" for 30-day months. Text comparison works here because day and month are both two
-        ' digits after padding.
+        ' "30" for 30-day months and above "29" for February. Text comparison works here because
+        ' day and month are both two digits after padding.
         DoRunSQL(strSQL, pub_DB_Server_Type)
-        strSQL = "UPDATE TBL_501 SET TBL_501.DATUMA = NULL WHERE MID(TBL_501.DATUMA,1,2) > '30' AND LEN(TBL_501.DATUMA)>4 AND MID(TBL_501.DATUMA,4,2) IN ('04', '06','09','11');"
+        strSQL = "UPDATE TBL_501 SET TBL_501.DATUMA = NULL WHERE LEN(TBL_501.DATUMA)>4 AND ((MID(TBL_501.DATUMA,1,2) > '30' AND MID(TBL_501.DATUMA,4,2) IN ('04', '06','09','11')) OR (MID(TBL_501.DATUMA,1,2) > '29' AND MID(TBL_501.DATUMA,4,2) = '02'));"
         DoRunSQL(strSQL, pub_DB_Server_Type)
 
         objSW.Reset()
@@ -161,7 +161,7 @@ Partial Public Class Frm_011
 
         '---------------------------
         'Foutieve maanden op NULL instellen:
-        strSQL = "UPDATE TBL_501 SET TBL_501.DATUMB = NULL WHERE MID(TBL_501.DATUMB,4,2) = '00' AND LEN(TBL_501.DATUMB)>4;"
+        strSQL = "UPDATE TBL_501 SET TBL_501.DATUMB = NULL WHERE (MID(TBL_501.DATUMB,4,2) = '00' OR MID(TBL_501.DATUMB,1,2) = '00') AND LEN(TBL_501.DATUMB)>4;"
         DoRunSQL(strSQL, pub_DB_Server_Type)
         strSQL = "UPDATE TBL_501 SET TBL_501.DATUMB = NULL WHERE MID(TBL_501.DATUMB,4,2) > '12' AND LEN(TBL_501.DATUMB)>4;"
         DoRunSQL(strSQL, pub_DB_Server_Type)
@@ -170,7 +170,7 @@ Partial Public Class Frm_011
         'Foutieve dagen op NULL instellen:
         strSQL = "UPDATE TBL_501 SET TBL_501.DATUMB = NULL WHERE MID(TBL_501.DATUMB,1,2) > '31' AND LEN(TBL_501.DATUMB)>4 AND MID(TBL_501.DATUMB,4,2) IN ('01', '03','05','07','08','10','12');"
         DoRunSQL(strSQL, pub_DB_Server_Type)
-        strSQL = "UPDATE TBL_501 SET TBL_501.DATUMB = NULL WHERE MID(TBL_501.DATUMB,1,2) > '30' AND LEN(TBL_501.DATUMB)>4 AND MID(TBL_501.DATUMB,4,2) IN ('04', '06','09','11');"
+        strSQL = "UPDATE TBL_501 SET TBL_501.DATUMB = NULL WHERE LEN(TBL_501.DATUMB)>4 AND ((MID(TBL_501.DATUMB,1,2) > '30' AND MID(TBL_501.DATUMB,4,2) IN ('04', '06','09','11')) OR (MID(TBL_501.DATUMB,1,2) > '29' AND MID(TBL_501.DATUMB,4,2) = '02'));"
         DoRunSQL(strSQL, pub_DB_Server_Type)
 
         objSW.Reset()
@@ -253,7 +253,7 @@ Partial Public Class Frm_011
 
         '---------------------------
         'Foutieve maanden op NULL instellen:
-        strSQL = "UPDATE TBL_502 SET TBL_502.AANSCHAFDATUM = NULL WHERE MID(TBL_502.AANSCHAFDATUM,4,2) = '00' AND LEN(TBL_502.AANSCHAFDATUM)>4;"
+        strSQL = "UPDATE TBL_502 SET TBL_502.AANSCHAFDATUM = NULL WHERE (MID(TBL_502.AANSCHAFDATUM,4,2) = '00' OR MID(TBL_502.AANSCHAFDATUM,1,2) = '00') AND LEN(TBL_502.AANSCHAFDATUM)>4;"
         DoRunSQL(strSQL, pub_DB_Server_Type)
         strSQL = "UPDATE TBL_502 SET TBL_502.AANSCHAFDATUM = NULL WHERE MID(TBL_502.AANSCHAFDATUM,4,2) > '12' AND LEN(TBL_502.AANSCHAFDATUM)>4;"
         DoRunSQL(strSQL, pub_DB_Server_Type)
@@ -262,7 +262,7 @@ Partial Public Class Frm_011
         'Foutieve dagen op NULL instellen:
         strSQL = "UPDATE TBL_502 SET TBL_502.AANSCHAFDATUM = NULL WHERE MID(TBL_502.AANSCHAFDATUM,1,2) > '31' AND LEN(TBL_502.AANSCHAFDATUM)>4 AND MID(TBL_502.AANSCHAFDATUM,4,2) IN ('01', '03','05','07','08','10','12');"
         DoRunSQL(strSQL, pub_DB_Server_Type)
-        strSQL = "UPDATE TBL_502 SET TBL_502.AANSCHAFDATUM = NULL WHERE MID(TBL_502.AANSCHAFDATUM,1,2) > '30' AND LEN(TBL_502.AANSCHAFDATUM)>4 AND MID(TBL_502.AANSCHAFDATUM,4,2) IN ('04', '06','09','11');"
+        strSQL = "UPDATE TBL_502 SET TBL_502.AANSCHAFDATUM = NULL WHERE LEN(TBL_502.AANSCHAFDATUM)>4 AND ((MID(TBL_502.AANSCHAFDATUM,1,2) > '30' AND MID(TBL_502.AANSCHAFDATUM,4,2) IN ('04', '06','09','11')) OR (MID(TBL_502.AANSCHAFDATUM,1,2) > '29' AND MID(TBL_502.AANSCHAFDATUM,4,2) = '02'));"
         DoRunSQL(strSQL, pub_DB_Server_Type)
 
         objSW.Reset()
@@ -293,7 +293,7 @@ Partial Public Class Frm_011
 
         '---------------------------
         'Foutieve maanden op NULL instellen:
-        strSQL = "UPDATE TBL_502 SET TBL_502.ONTVANGSTDATUM = NULL WHERE MID(TBL_502.ONTVANGSTDATUM,4,2) = '00' AND LEN(TBL_502.ONTVANGSTDATUM)>4;"
+        strSQL = "UPDATE TBL_502 SET TBL_502.ONTVANGSTDATUM = NULL WHERE (MID(TBL_502.ONTVANGSTDATUM,4,2) = '00' OR MID(TBL_502.ONTVANGSTDATUM,1,2) = '00') AND LEN(TBL_502.ONTVANGSTDATUM)>4;"
         DoRunSQL(strSQL, pub_DB_Server_Type)
         strSQL = "UPDATE TBL_502 SET TBL_502.ONTVANGSTDATUM = NULL WHERE MID(TBL_502.ONTVANGSTDATUM,4,2) > '12' AND LEN(TBL_502.ONTVANGSTDATUM)>4;"
         DoRunSQL(strSQL, pub_DB_Server_Type)
@@ -302,7 +302,7 @@ Partial Public Class Frm_011
         'Foutieve dagen op NULL instellen:
         strSQL = "UPDATE TBL_502 SET TBL_502.ONTVANGSTDATUM = NULL WHERE MID(TBL_502.ONTVANGSTDATUM,1,2) > '31' AND LEN(TBL_502.ONTVANGSTDATUM)>4 AND MID(TBL_502.ONTVANGSTDATUM,4,2) IN ('01', '03','05','07','08','10','12');"
         DoRunSQL(strSQL, pub_DB_Server_Type)
-        strSQL = "UPDATE TBL_502 SET TBL_502.ONTVANGSTDATUM = NULL WHERE MID(TBL_502.ONTVANGSTDATUM,1,2) > '30' AND LEN(TBL_502.ONTVANGSTDATUM)>4 AND MID(TBL_502.ONTVANGSTDATUM,4,2) IN ('04', '06','09','11');"
+        strSQL = "UPDATE TBL_502 SET TBL_502.ONTVANGSTDATUM = NULL WHERE LEN(TBL_502.ONTVANGSTDATUM)>4 AND ((MID(TBL_502.ONTVANGSTDATUM,1,2) > '30' AND MID(TBL_502.ONTVANGSTDATUM,4,2) IN ('04', '06','09','11')) OR (MID(TBL_502.ONTVANGSTDATUM,1,2) > '29' AND MID(TBL_502.ONTVANGSTDATUM,4,2) = '02'));"
         DoRunSQL(strSQL, pub_DB_Server_Type)
 
         objSW.Reset()
@@ -393,7 +393,7 @@ Partial Public Class Frm_011
 
         '---------------------------
         'Foutieve maanden op NULL instellen:
-        strSQL = "UPDATE TBL_503 SET TBL_503.REMSCHIJFDATUM = NULL WHERE MID(TBL_503.REMSCHIJFDATUM,4,2) = '00' AND LEN(TBL_503.REMSCHIJFDATUM)>4;"
+        strSQL = "UPDATE TBL_503 SET TBL_503.REMSCHIJFDATUM = NULL WHERE (MID(TBL_503.REMSCHIJFDATUM,4,2) = '00' OR MID(TBL_503.REMSCHIJFDATUM,1,2) = '00') AND LEN(TBL_503.REMSCHIJFDATUM)>4;"
         DoRunSQL(strSQL, pub_DB_Server_Type)
         strSQL = "UPDATE TBL_503 SET TBL_503.REMSCHIJFDATUM = NULL WHERE MID(TBL_503.REMSCHIJFDATUM,4,2) > '12' AND LEN(TBL_503.REMSCHIJFDATUM)>4;"
         DoRunSQL(strSQL, pub_DB_Server_Type)
@@ -402,7 +402,7 @@ Partial Public Class Frm_011
         'Foutieve dagen op NULL instellen:
         strSQL = "UPDATE TBL_503 SET TBL_503.REMSCHIJFDATUM = NULL WHERE MID(TBL_503.REMSCHIJFDATUM,1,2) > '31' AND LEN(TBL_503.REMSCHIJFDATUM)>4 AND MID(TBL_503.REMSCHIJFDATUM,4,2) IN ('01', '03','05','07','08','10','12');"
         DoRunSQL(strSQL, pub_DB_Server_Type)
-        strSQL = "UPDATE TBL_503 SET TBL_503.REMSCHIJFDATUM = NULL WHERE MID(TBL_503.REMSCHIJFDATUM,1,2) > '30' AND LEN(TBL_503.REMSCHIJFDATUM)>4 AND MID(TBL_503.REMSCHIJFDATUM,4,2) IN ('04', '06','09','11');"
+        strSQL = "UPDATE TBL_503 SET TBL_503.REMSCHIJFDATUM = NULL WHERE LEN(TBL_503.REMSCHIJFDATUM)>4 AND ((MID(TBL_503.REMSCHIJFDATUM,1,2) > '30' AND MID(TBL_503.REMSCHIJFDATUM,4,2) IN ('04', '06','09','11')) OR (MID(TBL_503.REMSCHIJFDATUM,1,2) > '29' AND MID(TBL_503.REMSCHIJFDATUM,4,2) = '02'));"
         DoRunSQL(strSQL, pub_DB_Server_Type)
 
         objSW.Reset()
