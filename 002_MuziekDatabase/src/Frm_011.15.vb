@@ -26,6 +26,7 @@ Partial Public Class Frm_011
 
         'Setting the connection
         cn.Open("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" & pub_MDB_DatabaseVerbinding.DataSource & ";" & "Jet OLEDB:Database Password=" & strGlobalAccess2k16Password, "", "")
+        Try
         cat.ActiveConnection = cn
         For Each idx As ADOX.Index In cat.Tables(_TableName).Indexes
             ' Only the leading column is compared, so a multi-column index starting with
@@ -36,8 +37,9 @@ Partial Public Class Frm_011
                 Exit For
             End If
         Next
-
-        cn.Close()
+        Finally
+            cn.Close()
+        End Try
         Return strReturnValue
     End Function
 
