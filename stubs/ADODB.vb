@@ -9,6 +9,9 @@ Namespace ADODB
     Public Class Connection
         Public Property ConnectionString As String = ""
 
+        ''' <summary>Never opened here, so always closed.</summary>
+        Public ReadOnly Property State As Integer = ObjectStateEnum.adStateClosed
+
         ''' <summary>Needs the Access engine: always throws here.</summary>
         Public Sub Open(Optional ConnectionString As String = "", Optional UserID As String = "", Optional Password As String = "", Optional Options As Integer = -1)
             If ConnectionString <> "" Then Me.ConnectionString = ConnectionString
@@ -24,6 +27,10 @@ Namespace ADODB
         Public Sub Close()
         End Sub
     End Class
+
+    Public Enum ObjectStateEnum
+        adStateClosed = 0
+    End Enum
 
     Friend Module AccessEngine
         Friend Function NotAvailable(strCall As String) As NotSupportedException

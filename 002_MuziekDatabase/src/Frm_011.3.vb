@@ -29,6 +29,7 @@ Partial Public Class Frm_011
         ' The catalog uses its own ACE connection, built from the DataSource of the shared MDB
         ' connection. Later statements go through DoRunSQL instead, not through cnn1.
         cnn1.Open("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" & Mod_variabelen.pub_MDB_DatabaseVerbinding.DataSource & ";Jet OLEDB:Engine Type=4;")
+        Try
         cat.ActiveConnection = cnn1
         lstStatus.Items.Add("Aanpassen tabel TBL_013: toevoegen velden ...")
         lstStatus.SelectedIndex = lstStatus.Items.Count - 1
@@ -350,6 +351,9 @@ Partial Public Class Frm_011
         cn = cat.ActiveConnection
         cn.Close()
         cat = Nothing
+        Finally
+            If cnn1.State <> ADODB.ObjectStateEnum.adStateClosed Then cnn1.Close()
+        End Try
         Timer.Reset()
         Timer.Start()
         Do While Timer.ElapsedMilliseconds < wait
