@@ -315,11 +315,11 @@ Partial Public Class Frm_011
         Loop
         stpUpdate.Stop()
 
-        ' The match uses all five columns with "=". A row whose title, year or flags hold NULL
-        ' never matches, because NULL = NULL is not true in SQL. Such rows, and rows with no flag
-        ' set, keep FILM_ID NULL.
+        ' The match uses all five columns; the year with "<=>", so two NULL years match. A row
+        ' whose title or flags hold NULL never matches, because NULL = NULL is not true in SQL.
+        ' Such rows, and rows with no flag set, keep FILM_ID NULL.
         Strsql = "UPDATE TBL_502 INNER JOIN TBL_111 ON (TBL_502.MUSICAL = TBL_111.MUSICAL) AND (TBL_502.TVSERIE = TBL_111.TVSERIE) AND " &
-                 "(TBL_502.FILM_JAAR = TBL_111.FILM_JAAR) AND (TBL_502.FILM = TBL_111.FILM) AND (TBL_502.FILM_TITEL = TBL_111.FILM_NAAM) SET TBL_502.FILM_ID = TBL_111.FILM_ID;"
+                 "(TBL_502.FILM_JAAR <=> TBL_111.FILM_JAAR) AND (TBL_502.FILM = TBL_111.FILM) AND (TBL_502.FILM_TITEL = TBL_111.FILM_NAAM) SET TBL_502.FILM_ID = TBL_111.FILM_ID;"
 
         MuziekDatabase.Functions.DoRunSQL(Strsql, pub_DB_Server_Type)
 
@@ -338,7 +338,7 @@ Partial Public Class Frm_011
         ' NULL. The column names differ here: FILMTITEL and FILMJAAR instead of FILM_TITEL and
         ' FILM_JAAR.
         Strsql = "UPDATE TBL_503 INNER JOIN TBL_111 ON (TBL_503.MUSICAL = TBL_111.MUSICAL) AND (TBL_503.TVSERIE = TBL_111.TVSERIE) AND " &
-                 "(TBL_503.FILMJAAR = TBL_111.FILM_JAAR) AND (TBL_503.FILM = TBL_111.FILM) AND (TBL_503.FILMTITEL = TBL_111.FILM_NAAM) SET TBL_503.FILM_ID = TBL_111.FILM_ID;"
+                 "(TBL_503.FILMJAAR <=> TBL_111.FILM_JAAR) AND (TBL_503.FILM = TBL_111.FILM) AND (TBL_503.FILMTITEL = TBL_111.FILM_NAAM) SET TBL_503.FILM_ID = TBL_111.FILM_ID;"
         MuziekDatabase.Functions.DoRunSQL(Strsql, pub_DB_Server_Type)
 
         '------------------------------------------------------------------------------------------------------------

@@ -409,10 +409,12 @@ Partial Public Class Frm_011
         Loop
         DateTimeStart.Stop()
         ' The join uses the same five columns as the insert above. Equality never matches a null,
-        ' so a row with a null in any of these columns keeps a null FILM_ID.
+        ' so the year is compared in the WHERE clause, where two null years also match; a null in
+        ' any of the other columns still leaves FILM_ID null.
         SQLquery = "UPDATE TBL_502 INNER JOIN TBL_111 " & _
-                   "ON (TBL_502.MUSICAL = TBL_111.MUSICAL) AND (TBL_502.TVSERIE = TBL_111.TVSERIE) AND (TBL_502.FILM_JAAR = TBL_111.FILM_JAAR) AND (TBL_502.FILM = TBL_111.FILM) AND (TBL_502.FILM_TITEL = TBL_111.FILM_NAAM) " & _
-                   "SET TBL_502.FILM_ID = TBL_111.FILM_ID;"
+                   "ON (TBL_502.MUSICAL = TBL_111.MUSICAL) AND (TBL_502.TVSERIE = TBL_111.TVSERIE) AND (TBL_502.FILM = TBL_111.FILM) AND (TBL_502.FILM_TITEL = TBL_111.FILM_NAAM) " & _
+                   "SET TBL_502.FILM_ID = TBL_111.FILM_ID " & _
+                   "WHERE (TBL_502.FILM_JAAR = TBL_111.FILM_JAAR) OR (TBL_502.FILM_JAAR Is Null AND TBL_111.FILM_JAAR Is Null);"
         Functions.ns_Functions.DoRunSQL(SQLquery, pub_DB_Server_Type)
 
         lstStatus.Items.Add("Instellen TBL_503: film ...")
@@ -424,8 +426,9 @@ Partial Public Class Frm_011
         Loop
         DateTimeStart.Stop()
         SQLquery = "UPDATE TBL_503 INNER JOIN TBL_111 " & _
-                   "ON (TBL_503.MUSICAL = TBL_111.MUSICAL) AND (TBL_503.TVSERIE = TBL_111.TVSERIE) AND (TBL_503.FILMJAAR = TBL_111.FILM_JAAR) AND (TBL_503.FILM = TBL_111.FILM) AND (TBL_503.FILMTITEL = TBL_111.FILM_NAAM) " & _
-                   "SET TBL_503.FILM_ID = TBL_111.FILM_ID;"
+                   "ON (TBL_503.MUSICAL = TBL_111.MUSICAL) AND (TBL_503.TVSERIE = TBL_111.TVSERIE) AND (TBL_503.FILM = TBL_111.FILM) AND (TBL_503.FILMTITEL = TBL_111.FILM_NAAM) " & _
+                   "SET TBL_503.FILM_ID = TBL_111.FILM_ID " & _
+                   "WHERE (TBL_503.FILMJAAR = TBL_111.FILM_JAAR) OR (TBL_503.FILMJAAR Is Null AND TBL_111.FILM_JAAR Is Null);"
         Functions.ns_Functions.DoRunSQL(SQLquery, pub_DB_Server_Type)
 
         lstStatus.Items.Add("Aanpassen TBL_502: verwijderen veld 'winkel' ...")
