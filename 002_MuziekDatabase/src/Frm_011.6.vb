@@ -65,7 +65,7 @@ Partial Public Class Frm_011
             ' can be set.
             .Columns.Item("MUZIEKUITGEVER_ID").ParentCatalog = cat
             .Columns.Item("MUZIEKUITGEVER_ID").Properties("Autoincrement").Value = True
-            .Columns.Append("MUZIEKUITGEVER", ADOX.DataTypeEnum.adWChar, 100)
+            .Columns.Append("MUZIEKUITGEVER", ADOX.DataTypeEnum.adVarWChar, 100)
             .Columns.Item("MUZIEKUITGEVER").Attributes = ADOX.ColumnAttributesEnum.adColNullable
         End With
         ' Appending to the catalog creates the table in the database. The primary key index is
@@ -202,6 +202,8 @@ Partial Public Class Frm_011
         lstStatus.Items.Add("Upgrade-routine voor DB-versie 24 is klaar!")
         lstStatus.SelectedIndex = lstStatus.Items.Count - 1
         lstStatus.Refresh()
+
+        cat.ActiveConnection = Nothing
 
     End Sub
 
@@ -404,6 +406,8 @@ Partial Public Class Frm_011
         ProgressBar1.Visible = False
         lstStatus.Refresh()
 
+        cat.ActiveConnection = Nothing
+
     End Sub
 
     ''' <summary>
@@ -502,6 +506,8 @@ Partial Public Class Frm_011
         btnOK.Enabled = True
         ProgressBar1.Visible = False
         lstStatus.Refresh()
+
+        cat.ActiveConnection = Nothing
 
     End Sub
 
