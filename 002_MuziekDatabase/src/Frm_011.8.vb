@@ -160,7 +160,7 @@ Partial Public Class Frm_011
             .lstStatus.SelectedIndex = .lstStatus.Items.Count - 1
             DoPause(500)
 
-            strSQlCmd = "ALTER TABLE TBL_105 ADD COLUMN INFO TEXT(65535);"
+            strSQlCmd = "ALTER TABLE TBL_105 ADD COLUMN INFO MEMO;"
             qryRunSQL(strSQlCmd, pub_DB_Server_Type, "Not specified")
 
             .ProgressBar1.Value = .ProgressBar1.Value + 1
@@ -239,7 +239,7 @@ Partial Public Class Frm_011
             DoPause(500)
 
             ' Every track gets a value from one of the updates below, which cover 'Digitaal',
-            ' 'Harddisk', 'Analoog' and 'Unknown'.
+            ' 'Harddisk', 'Analoog' and 'Unknown', and then any track still without one.
             strSQlCmd = "ALTER TABLE TBL_503 ADD COLUMN DISC_OR_SIDE BYTE NOT NULL"
             qryRunSQL(strSQlCmd, pub_DB_Server_Type, "Not specified")
 
@@ -284,6 +284,10 @@ Partial Public Class Frm_011
             .ProgressBar1.Value = .ProgressBar1.Value + 1
             ' Tracks on an 'Unknown' carrier have no disc or side source and get 1.
             strSQlCmd = "UPDATE TBL_503 INNER JOIN TBL_014 ON TBL_503.MEDIUMTYPE_ID = TBL_014.MEDIUMTYPE_ID SET TBL_503.DISC_OR_SIDE = 1 WHERE TBL_014.MEDIUM_TYPE = 'Unknown'"
+            qryRunSQL(strSQlCmd, pub_DB_Server_Type, "Not specified")
+
+            ' Tracks with a missing or unmatched MEDIUMTYPE_ID also get 1.
+            strSQlCmd = "UPDATE TBL_503 SET TBL_503.DISC_OR_SIDE = 1 WHERE TBL_503.DISC_OR_SIDE IS NULL"
             qryRunSQL(strSQlCmd, pub_DB_Server_Type, "Not specified")
 
             .ProgressBar1.Value = .ProgressBar1.Value + 1
