@@ -522,9 +522,10 @@ Partial Public Class Frm_011
         ' has the version-45 layout.
         If blMigrateToAccess2k16 And Not blMigrationToAccess2k16Done Then
             subMigrateToAccess2k16()
-            ' Done is set after the attempt, whatever its outcome. subMigrateToAccess2k16 records
-            ' success or failure in blMigrateToAccess2k16, and FormClosing reads both flags.
-            blMigrationToAccess2k16Done = True
+            ' Done takes the outcome that subMigrateToAccess2k16 records in blMigrateToAccess2k16;
+            ' the request flag is then restored, and FormClosing reads both flags.
+            blMigrationToAccess2k16Done = blMigrateToAccess2k16
+            blMigrateToAccess2k16 = True
         End If
 
         blIsUpdatingNow = False
@@ -539,7 +540,7 @@ Partial Public Class Frm_011
         If str_db_server_type = "MDB" Then
             Dim catTables As ADOX.Catalog
             Dim ndxIndex As ADOX.Index
-            Dim objACE07Cn As ADODB.Connection
+            Dim objACE07Cn As ADODB.Connection = Nothing
 
             catTables = New ADOX.Catalog
 
@@ -559,7 +560,11 @@ Partial Public Class Frm_011
                     Exit For
                 End If
             Next ndxIndex
+            catTables.ActiveConnection = Nothing
             catTables = Nothing
+            If objACE07Cn IsNot Nothing Then
+                objACE07Cn.Close()
+            End If
         ElseIf str_db_server_type = "MySQL" Then
             Dim dsrResults As New qryOutputDataSet
             Dim strSQL As String
@@ -660,9 +665,13 @@ Partial Public Class Frm_011
             lstStatus.Items.Add("     Kopiëren gegevens naar nieuwe database ...")
             lstStatus.SelectedIndex = (lstStatus.Items.Count - 1)
 
-            If Not funcMigrateAccessDatabase(strDatabaseName) Then
-                lstError.Add("ERROR with function: funcMigrateAccessDatabase")
-            End If
+            Try
+                If Not funcMigrateAccessDatabase(strDatabaseName) Then
+                    lstError.Add("ERROR with function: funcMigrateAccessDatabase")
+                End If
+            Catch ex As Exception
+                lstError.Add("ERROR with function: funcMigrateAccessDatabase: " & ex.Message)
+            End Try
 
             ProgressBar1.Value = ProgressBar1.Value + 1
         End If
@@ -672,9 +681,12 @@ Partial Public Class Frm_011
             lstStatus.SelectedIndex = (lstStatus.Items.Count - 1)
 
             ' Keys are created before the relations in the next step, because foreign keys need
-            ' the referenced keys to exist. The index and relation steps return nothing, so they
-            ' cannot add errors.
-            subCreateKeysAndIndexesMigrateToAccess2k16(strDatabaseName)
+            ' the referenced keys to exist. A failure of either step is added to lstError.
+            Try
+                subCreateKeysAndIndexesMigrateToAccess2k16(strDatabaseName)
+            Catch ex As Exception
+                lstError.Add("ERROR with function: subCreateKeysAndIndexesMigrateToAccess2k16: " & ex.Message)
+            End Try
 
             ProgressBar1.Value = ProgressBar1.Value + 1
         End If
@@ -683,7 +695,11 @@ Partial Public Class Frm_011
             lstStatus.Items.Add("     Aanmaken van relaties ...")
             lstStatus.SelectedIndex = (lstStatus.Items.Count - 1)
 
-            subCreateForeignKeysMigrateToAccess2k16(strDatabaseName)
+            Try
+                subCreateForeignKeysMigrateToAccess2k16(strDatabaseName)
+            Catch ex As Exception
+                lstError.Add("ERROR with function: subCreateForeignKeysMigrateToAccess2k16: " & ex.Message)
+            End Try
 
             ProgressBar1.Value = ProgressBar1.Value + 1
         End If
@@ -702,7 +718,9 @@ Partial Public Class Frm_011
             blMigrateToAccess2k16 = False
             ' The partly built file is removed so that no incomplete .accdb is left next to the
             ' source.
-            My.Computer.FileSystem.DeleteFile(strDatabaseName)
+            If My.Computer.FileSystem.FileExists(strDatabaseName) Then
+                My.Computer.FileSystem.DeleteFile(strDatabaseName)
+            End If
         End If
 
         btnOK.Enabled = True
