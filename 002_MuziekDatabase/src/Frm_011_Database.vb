@@ -340,8 +340,8 @@ Partial Public Class Frm_011
               "SET TBL_503.TAAL_ID = TBL_108.TAAL_ID;"                                                                                         ' bijwerken van taal_id in TBL_503 bij alle taalstrings uit TBL_503.TAAL
     ns_Functions.DoRunSQL(str_SQL, pub_DB_Server_Type)
 
-    '   Null-en taalstringen in tabel 502
-    str_SQL = "UPDATE TBL_502 SET TBL_502.TAAL = Null;"
+    '   Null-en taalstringen in tabel 503
+    str_SQL = "UPDATE TBL_503 SET TBL_503.TAAL = Null;"
     ns_Functions.DoRunSQL(str_SQL, pub_DB_Server_Type)
 
     lstStatus.Items.Add("Verwijderen tabel TBL_TEMP_107 ...")
