@@ -306,7 +306,7 @@ Partial Public Class Frm_011
         ' Script naar versie 38.
         ProgressBar1.Visible = True
         ProgressBar1.Minimum = 0
-        ProgressBar1.Maximum = 10 ' Aantal stappen.
+        ProgressBar1.Maximum = 9 ' Aantal stappen.
         ProgressBar1.Value = 0
         btnOK.Enabled = False
         Dim sql_stat As String

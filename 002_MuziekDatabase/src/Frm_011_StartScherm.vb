@@ -213,6 +213,7 @@ Partial Public Class Frm_011
         pub_SQLtring = "ALTER TABLE TBL_035 DROP CONSTRAINT R061;"
         DoPause(1000)
         qryRunSQL(pub_SQLtring, pub_DB_Server_Type, "Not specified")
+        ProgressBar1.Value = ProgressBar1.Value + 1
 
         pub_SQLtring = "DROP INDEX index_DISCOGS on TBL_035"
         DoPause(1000)
@@ -225,6 +226,7 @@ Partial Public Class Frm_011
         pub_SQLtring = "CREATE UNIQUE INDEX index_DISCOGS_ID ON TBL_035 (DISCOGS_ID)"
         DoPause(1000)
         MuziekDatabase.Functions.DoRunSQL(pub_SQLtring, pub_DB_Server_Type)
+        ProgressBar1.Value = ProgressBar1.Value + 1
 
         '----- Veranderen index op TBL_502.DISCOGS_ID -----
 
@@ -235,6 +237,7 @@ Partial Public Class Frm_011
         pub_SQLtring = "CREATE UNIQUE INDEX index_DISCOGS_ID ON TBL_502 (DISCOGS_ID)"
         DoPause(1000)
         MuziekDatabase.Functions.DoRunSQL(pub_SQLtring, pub_DB_Server_Type)
+        ProgressBar1.Value = ProgressBar1.Value + 1
 
         '---- Updaten tabel TBL_013 ----
         pub_SQLtring = "UPDATE TBL_013 SET TBL_013.VERSIE = ""32"", TBL_013.RELEASEDATUM = ""06-01-2018"""
@@ -339,7 +342,7 @@ Partial Public Class Frm_011
 
         ProgressBar1.Visible = True
         ProgressBar1.Minimum = 0
-        ProgressBar1.Maximum = 5
+        ProgressBar1.Maximum = 4
         ProgressBar1.Value = 0
         btnOK.Enabled = False
 
