@@ -50,7 +50,7 @@ Partial Public Class Frm_011
         ' In MySQL, ALTER TABLE ... CHARACTER SET changes only the table's default for columns
         ' added later. Existing columns keep their own character set; converting them needs
         ' CONVERT TO CHARACTER SET.
-        sSQL = "ALTER TABLE TBL_008 CHARACTER SET utf8 COLLATE utf8_general_ci;"
+        sSQL = "ALTER TABLE TBL_008 CONVERT TO CHARACTER SET utf8 COLLATE utf8_general_ci;"
         ns_Functions.DoRunSQL(sSQL, pub_DB_Server_Type)
 
         ' One increment per step. See the count at Maximum.
@@ -64,7 +64,7 @@ Partial Public Class Frm_011
             Application.DoEvents()
         End While
         SW.Stop()
-        sSQL = "ALTER TABLE TBL_009 CHARACTER SET utf8 COLLATE utf8_general_ci;"
+        sSQL = "ALTER TABLE TBL_009 CONVERT TO CHARACTER SET utf8 COLLATE utf8_general_ci;"
         ns_Functions.DoRunSQL(sSQL, pub_DB_Server_Type)
 
         Me.ProgressBar1.Value += 1
@@ -77,7 +77,7 @@ Partial Public Class Frm_011
             Application.DoEvents()
         End While
         SW.Stop()
-        sSQL = "ALTER TABLE TBL_010 CHARACTER SET utf8 COLLATE utf8_general_ci;"
+        sSQL = "ALTER TABLE TBL_010 CONVERT TO CHARACTER SET utf8 COLLATE utf8_general_ci;"
         ns_Functions.DoRunSQL(sSQL, pub_DB_Server_Type)
 
         Me.ProgressBar1.Value += 1
@@ -90,7 +90,7 @@ Partial Public Class Frm_011
             Application.DoEvents()
         End While
         SW.Stop()
-        sSQL = "ALTER TABLE TBL_011 CHARACTER SET utf8 COLLATE utf8_general_ci;"
+        sSQL = "ALTER TABLE TBL_011 CONVERT TO CHARACTER SET utf8 COLLATE utf8_general_ci;"
         ns_Functions.DoRunSQL(sSQL, pub_DB_Server_Type)
 
         Me.ProgressBar1.Value += 1
@@ -103,7 +103,7 @@ Partial Public Class Frm_011
             Application.DoEvents()
         End While
         SW.Stop()
-        sSQL = "ALTER TABLE TBL_012 CHARACTER SET utf8 COLLATE utf8_general_ci;"
+        sSQL = "ALTER TABLE TBL_012 CONVERT TO CHARACTER SET utf8 COLLATE utf8_general_ci;"
         ns_Functions.DoRunSQL(sSQL, pub_DB_Server_Type)
 
         Me.ProgressBar1.Value += 1
@@ -116,7 +116,7 @@ Partial Public Class Frm_011
             Application.DoEvents()
         End While
         SW.Stop()
-        sSQL = "ALTER TABLE TBL_013 CHARACTER SET utf8 COLLATE utf8_general_ci;"
+        sSQL = "ALTER TABLE TBL_013 CONVERT TO CHARACTER SET utf8 COLLATE utf8_general_ci;"
         ns_Functions.DoRunSQL(sSQL, pub_DB_Server_Type)
 
         Me.ProgressBar1.Value += 1
@@ -129,7 +129,7 @@ Partial Public Class Frm_011
             Application.DoEvents()
         End While
         SW.Stop()
-        sSQL = "ALTER TABLE TBL_014 CHARACTER SET utf8 COLLATE utf8_general_ci;"
+        sSQL = "ALTER TABLE TBL_014 CONVERT TO CHARACTER SET utf8 COLLATE utf8_general_ci;"
         ns_Functions.DoRunSQL(sSQL, pub_DB_Server_Type)
 
         Me.ProgressBar1.Value += 1
@@ -142,7 +142,7 @@ Partial Public Class Frm_011
             Application.DoEvents()
         End While
         SW.Stop()
-        sSQL = "ALTER TABLE TBL_015 CHARACTER SET utf8 COLLATE utf8_general_ci;"
+        sSQL = "ALTER TABLE TBL_015 CONVERT TO CHARACTER SET utf8 COLLATE utf8_general_ci;"
         ns_Functions.DoRunSQL(sSQL, pub_DB_Server_Type)
 
         Me.ProgressBar1.Value += 1
@@ -155,7 +155,7 @@ Partial Public Class Frm_011
             Application.DoEvents()
         End While
         SW.Stop()
-        sSQL = "ALTER TABLE TBL_016 CHARACTER SET utf8 COLLATE utf8_general_ci;"
+        sSQL = "ALTER TABLE TBL_016 CONVERT TO CHARACTER SET utf8 COLLATE utf8_general_ci;"
         ns_Functions.DoRunSQL(sSQL, pub_DB_Server_Type)
 
         Me.ProgressBar1.Value += 1
@@ -168,7 +168,7 @@ Partial Public Class Frm_011
             Application.DoEvents()
         End While
         SW.Stop()
-        sSQL = "ALTER TABLE TBL_017 CHARACTER SET utf8 COLLATE utf8_general_ci;"
+        sSQL = "ALTER TABLE TBL_017 CONVERT TO CHARACTER SET utf8 COLLATE utf8_general_ci;"
         ns_Functions.DoRunSQL(sSQL, pub_DB_Server_Type)
 
         Me.ProgressBar1.Value += 1
@@ -183,7 +183,7 @@ Partial Public Class Frm_011
             Application.DoEvents()
         End While
         SW.Stop()
-        sSQL = "ALTER TABLE TBL_024 CHARACTER SET utf8 COLLATE utf8_general_ci;"
+        sSQL = "ALTER TABLE TBL_024 CONVERT TO CHARACTER SET utf8 COLLATE utf8_general_ci;"
         ns_Functions.DoRunSQL(sSQL, pub_DB_Server_Type)
 
         Me.ProgressBar1.Value += 1
@@ -196,7 +196,7 @@ Partial Public Class Frm_011
             Application.DoEvents()
         End While
         SW.Stop()
-        sSQL = "ALTER TABLE TBL_025 CHARACTER SET utf8 COLLATE utf8_general_ci;"
+        sSQL = "ALTER TABLE TBL_025 CONVERT TO CHARACTER SET utf8 COLLATE utf8_general_ci;"
         ns_Functions.DoRunSQL(sSQL, pub_DB_Server_Type)
 
         Me.ProgressBar1.Value += 1
@@ -209,7 +209,7 @@ Partial Public Class Frm_011
             Application.DoEvents()
         End While
         SW.Stop()
-        sSQL = "ALTER TABLE TBL_026 CHARACTER SET utf8 COLLATE utf8_general_ci;"
+        sSQL = "ALTER TABLE TBL_026 CONVERT TO CHARACTER SET utf8 COLLATE utf8_general_ci;"
         ns_Functions.DoRunSQL(sSQL, pub_DB_Server_Type)
 
         Me.ProgressBar1.Value += 1
@@ -222,7 +222,7 @@ Partial Public Class Frm_011
             Application.DoEvents()
         End While
         SW.Stop()
-        sSQL = "ALTER TABLE TBL_027 CHARACTER SET utf8 COLLATE utf8_general_ci;"
+        sSQL = "ALTER TABLE TBL_027 CONVERT TO CHARACTER SET utf8 COLLATE utf8_general_ci;"
         ns_Functions.DoRunSQL(sSQL, pub_DB_Server_Type)
 
         Me.ProgressBar1.Value += 1
@@ -235,7 +235,7 @@ Partial Public Class Frm_011
             Application.DoEvents()
         End While
         SW.Stop()
-        sSQL = "ALTER TABLE TBL_028 CHARACTER SET utf8 COLLATE utf8_general_ci;"
+        sSQL = "ALTER TABLE TBL_028 CONVERT TO CHARACTER SET utf8 COLLATE utf8_general_ci;"
         ns_Functions.DoRunSQL(sSQL, pub_DB_Server_Type)
 
         Me.ProgressBar1.Value += 1
@@ -248,7 +248,7 @@ Partial Public Class Frm_011
             Application.DoEvents()
         End While
         SW.Stop()
-        sSQL = "ALTER TABLE TBL_029 CHARACTER SET utf8 COLLATE utf8_general_ci;"
+        sSQL = "ALTER TABLE TBL_029 CONVERT TO CHARACTER SET utf8 COLLATE utf8_general_ci;"
         ns_Functions.DoRunSQL(sSQL, pub_DB_Server_Type)
 
         Me.ProgressBar1.Value += 1
@@ -261,7 +261,7 @@ Partial Public Class Frm_011
             Application.DoEvents()
         End While
         SW.Stop()
-        sSQL = "ALTER TABLE TBL_031 CHARACTER SET utf8 COLLATE utf8_general_ci;"
+        sSQL = "ALTER TABLE TBL_031 CONVERT TO CHARACTER SET utf8 COLLATE utf8_general_ci;"
         ns_Functions.DoRunSQL(sSQL, pub_DB_Server_Type)
 
         Me.ProgressBar1.Value += 1
@@ -274,7 +274,7 @@ Partial Public Class Frm_011
             Application.DoEvents()
         End While
         SW.Stop()
-        sSQL = "ALTER TABLE TBL_032 CHARACTER SET utf8 COLLATE utf8_general_ci;"
+        sSQL = "ALTER TABLE TBL_032 CONVERT TO CHARACTER SET utf8 COLLATE utf8_general_ci;"
         ns_Functions.DoRunSQL(sSQL, pub_DB_Server_Type)
 
         Me.ProgressBar1.Value += 1
@@ -287,7 +287,7 @@ Partial Public Class Frm_011
             Application.DoEvents()
         End While
         SW.Stop()
-        sSQL = "ALTER TABLE TBL_033 CHARACTER SET utf8 COLLATE utf8_general_ci;"
+        sSQL = "ALTER TABLE TBL_033 CONVERT TO CHARACTER SET utf8 COLLATE utf8_general_ci;"
         ns_Functions.DoRunSQL(sSQL, pub_DB_Server_Type)
 
         Me.ProgressBar1.Value += 1
@@ -300,7 +300,7 @@ Partial Public Class Frm_011
             Application.DoEvents()
         End While
         SW.Stop()
-        sSQL = "ALTER TABLE TBL_034 CHARACTER SET utf8 COLLATE utf8_general_ci;"
+        sSQL = "ALTER TABLE TBL_034 CONVERT TO CHARACTER SET utf8 COLLATE utf8_general_ci;"
         ns_Functions.DoRunSQL(sSQL, pub_DB_Server_Type)
 
         Me.ProgressBar1.Value += 1
@@ -313,7 +313,7 @@ Partial Public Class Frm_011
             Application.DoEvents()
         End While
         SW.Stop()
-        sSQL = "ALTER TABLE TBL_101 CHARACTER SET utf8 COLLATE utf8_general_ci;"
+        sSQL = "ALTER TABLE TBL_101 CONVERT TO CHARACTER SET utf8 COLLATE utf8_general_ci;"
         ns_Functions.DoRunSQL(sSQL, pub_DB_Server_Type)
 
         Me.ProgressBar1.Value += 1
@@ -326,7 +326,7 @@ Partial Public Class Frm_011
             Application.DoEvents()
         End While
         SW.Stop()
-        sSQL = "ALTER TABLE TBL_102 CHARACTER SET utf8 COLLATE utf8_general_ci;"
+        sSQL = "ALTER TABLE TBL_102 CONVERT TO CHARACTER SET utf8 COLLATE utf8_general_ci;"
         ns_Functions.DoRunSQL(sSQL, pub_DB_Server_Type)
 
         Me.ProgressBar1.Value += 1
@@ -339,7 +339,7 @@ Partial Public Class Frm_011
             Application.DoEvents()
         End While
         SW.Stop()
-        sSQL = "ALTER TABLE TBL_103 CHARACTER SET utf8 COLLATE utf8_general_ci;"
+        sSQL = "ALTER TABLE TBL_103 CONVERT TO CHARACTER SET utf8 COLLATE utf8_general_ci;"
         ns_Functions.DoRunSQL(sSQL, pub_DB_Server_Type)
 
         Me.ProgressBar1.Value += 1
@@ -352,7 +352,7 @@ Partial Public Class Frm_011
             Application.DoEvents()
         End While
         SW.Stop()
-        sSQL = "ALTER TABLE TBL_104 CHARACTER SET utf8 COLLATE utf8_general_ci;"
+        sSQL = "ALTER TABLE TBL_104 CONVERT TO CHARACTER SET utf8 COLLATE utf8_general_ci;"
         ns_Functions.DoRunSQL(sSQL, pub_DB_Server_Type)
 
         Me.ProgressBar1.Value += 1
@@ -365,7 +365,7 @@ Partial Public Class Frm_011
             Application.DoEvents()
         End While
         SW.Stop()
-        sSQL = "ALTER TABLE TBL_105 CHARACTER SET utf8 COLLATE utf8_general_ci;"
+        sSQL = "ALTER TABLE TBL_105 CONVERT TO CHARACTER SET utf8 COLLATE utf8_general_ci;"
         ns_Functions.DoRunSQL(sSQL, pub_DB_Server_Type)
 
         Me.ProgressBar1.Value += 1
@@ -378,7 +378,7 @@ Partial Public Class Frm_011
             Application.DoEvents()
         End While
         SW.Stop()
-        sSQL = "ALTER TABLE TBL_106 CHARACTER SET utf8 COLLATE utf8_general_ci;"
+        sSQL = "ALTER TABLE TBL_106 CONVERT TO CHARACTER SET utf8 COLLATE utf8_general_ci;"
         ns_Functions.DoRunSQL(sSQL, pub_DB_Server_Type)
 
         Me.ProgressBar1.Value += 1
@@ -391,7 +391,7 @@ Partial Public Class Frm_011
             Application.DoEvents()
         End While
         SW.Stop()
-        sSQL = "ALTER TABLE TBL_107 CHARACTER SET utf8 COLLATE utf8_general_ci;"
+        sSQL = "ALTER TABLE TBL_107 CONVERT TO CHARACTER SET utf8 COLLATE utf8_general_ci;"
         ns_Functions.DoRunSQL(sSQL, pub_DB_Server_Type)
 
         Me.ProgressBar1.Value += 1
@@ -404,7 +404,7 @@ Partial Public Class Frm_011
             Application.DoEvents()
         End While
         SW.Stop()
-        sSQL = "ALTER TABLE TBL_108 CHARACTER SET utf8 COLLATE utf8_general_ci;"
+        sSQL = "ALTER TABLE TBL_108 CONVERT TO CHARACTER SET utf8 COLLATE utf8_general_ci;"
         ns_Functions.DoRunSQL(sSQL, pub_DB_Server_Type)
 
         Me.ProgressBar1.Value += 1
@@ -417,7 +417,7 @@ Partial Public Class Frm_011
             Application.DoEvents()
         End While
         SW.Stop()
-        sSQL = "ALTER TABLE TBL_109 CHARACTER SET utf8 COLLATE utf8_general_ci;"
+        sSQL = "ALTER TABLE TBL_109 CONVERT TO CHARACTER SET utf8 COLLATE utf8_general_ci;"
         ns_Functions.DoRunSQL(sSQL, pub_DB_Server_Type)
 
         Me.ProgressBar1.Value += 1
@@ -430,7 +430,7 @@ Partial Public Class Frm_011
             Application.DoEvents()
         End While
         SW.Stop()
-        sSQL = "ALTER TABLE TBL_110 CHARACTER SET utf8 COLLATE utf8_general_ci;"
+        sSQL = "ALTER TABLE TBL_110 CONVERT TO CHARACTER SET utf8 COLLATE utf8_general_ci;"
         ns_Functions.DoRunSQL(sSQL, pub_DB_Server_Type)
 
         Me.ProgressBar1.Value += 1
@@ -443,7 +443,7 @@ Partial Public Class Frm_011
             Application.DoEvents()
         End While
         SW.Stop()
-        sSQL = "ALTER TABLE TBL_111 CHARACTER SET utf8 COLLATE utf8_general_ci;"
+        sSQL = "ALTER TABLE TBL_111 CONVERT TO CHARACTER SET utf8 COLLATE utf8_general_ci;"
         ns_Functions.DoRunSQL(sSQL, pub_DB_Server_Type)
 
         Me.ProgressBar1.Value += 1
@@ -456,7 +456,7 @@ Partial Public Class Frm_011
             Application.DoEvents()
         End While
         SW.Stop()
-        sSQL = "ALTER TABLE TBL_112 CHARACTER SET utf8 COLLATE utf8_general_ci;"
+        sSQL = "ALTER TABLE TBL_112 CONVERT TO CHARACTER SET utf8 COLLATE utf8_general_ci;"
         ns_Functions.DoRunSQL(sSQL, pub_DB_Server_Type)
 
         Me.ProgressBar1.Value += 1
@@ -469,7 +469,7 @@ Partial Public Class Frm_011
             Application.DoEvents()
         End While
         SW.Stop()
-        sSQL = "ALTER TABLE TBL_501 CHARACTER SET utf8 COLLATE utf8_general_ci;"
+        sSQL = "ALTER TABLE TBL_501 CONVERT TO CHARACTER SET utf8 COLLATE utf8_general_ci;"
         ns_Functions.DoRunSQL(sSQL, pub_DB_Server_Type)
 
         Me.ProgressBar1.Value += 1
@@ -482,7 +482,7 @@ Partial Public Class Frm_011
             Application.DoEvents()
         End While
         SW.Stop()
-        sSQL = "ALTER TABLE TBL_502 CHARACTER SET utf8 COLLATE utf8_general_ci;"
+        sSQL = "ALTER TABLE TBL_502 CONVERT TO CHARACTER SET utf8 COLLATE utf8_general_ci;"
         ns_Functions.DoRunSQL(sSQL, pub_DB_Server_Type)
 
         Me.ProgressBar1.Value += 1
@@ -495,7 +495,7 @@ Partial Public Class Frm_011
             Application.DoEvents()
         End While
         SW.Stop()
-        sSQL = "ALTER TABLE TBL_503 CHARACTER SET utf8 COLLATE utf8_general_ci;"
+        sSQL = "ALTER TABLE TBL_503 CONVERT TO CHARACTER SET utf8 COLLATE utf8_general_ci;"
         ns_Functions.DoRunSQL(sSQL, pub_DB_Server_Type)
 
         Me.ProgressBar1.Value += 1
