@@ -27,6 +27,7 @@ Partial Public Class Frm_011
 		' ADOX needs an open ADO connection to the database file for its catalog. The SQL steps
 		' further down go through DoRunSQL, not through this connection.
 		mConn.Open("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" & pub_MDB_DatabaseVerbinding.DataSource & ";Jet OLEDB:Engine Type=4;", , , -1)
+		Try
 		mCateg.ActiveConnection = mConn
 		lstStatus.Items.Add("Aanpassen tabel TBL_101 ...")
 		lstStatus.SelectedIndex = lstStatus.Items.Count - 1
@@ -345,6 +346,9 @@ Partial Public Class Frm_011
 		lstStatus.SelectedIndex = lstStatus.Items.Count - 1
 		lstStatus.Refresh()
 		lstStatus.Focus()
+		Finally
+			mConn.Close()
+		End Try
 	End Sub
 
 	''' <summary>
