@@ -207,38 +207,37 @@ Partial Public Class Frm_101
 
                 If _Trackinfo_Zoekresultaat.MULTIPLETRACKS = True Then
 
-                    ' An album matches when its title merely contains the old title, but it is
-                    ' then given the whole new title. Its node text is rebuilt with the track
+                    ' An album matches when its title equals the old title, and it is then
+                    ' given the whole new title. Its node text is rebuilt with the track
                     ' count, e.g. new title "Gold" and COUNT 12 give "Gold (12 tracks)".
-                    If InStr(_Trackinfo_Zoekresultaat.TITEL, _TitleOld) > 0 Then
+                    If _Trackinfo_Zoekresultaat.TITEL = _TitleOld Then
 
                         'titel van album is gewijzigd, moet ook geüpdated worden
                         _ZoekResultaatNode.nTitel = _TitleNew & " (" & _Trackinfo_Zoekresultaat.COUNT & " tracks)"
                         _Trackinfo_Zoekresultaat.TITEL = _TitleNew
                         _ZoekResultaatNode.nArtistTitleVersion = Replace(_ZoekResultaatNode.nArtistTitleVersion, _TitleOld, _TitleNew)
-
-                        For Each _AlbumNode In _ZoekResultaatNode.Nodes
-
-                            'zoek welke node deze is
-                            _Trackinfo_Album = DirectCast(_AlbumNode.Tag, classTrackInfo)
-
-                            ' Tracks inside a matched album are updated only on an exact title
-                            ' match.
-                            If _Trackinfo_Album.TITEL = _TitleOld Then
-
-                                'selectie datagridview ook updaten!
-                                'onderstaande weze dubbel zijn!
-                                _AlbumNode.nTitel = _TitleNew
-                                _Trackinfo_Album.TITEL = _TitleNew
-                                _AlbumNode.nArtistTitleVersion = Replace(_AlbumNode.nArtistTitleVersion, _TitleOld, _TitleNew)
-
-                                ' The detail field follows only when it shows exactly the old
-                                ' title, whether or not this track is the selected one.
-                                If txtTitel.Text = _TitleOld Then txtTitel.Text = _TitleNew
-                            End If
-
-                        Next
                     End If
+
+                    For Each _AlbumNode In _ZoekResultaatNode.Nodes
+
+                        'zoek welke node deze is
+                        _Trackinfo_Album = DirectCast(_AlbumNode.Tag, classTrackInfo)
+
+                        ' The tracks of every album are updated on an exact title match.
+                        If _Trackinfo_Album.TITEL = _TitleOld Then
+
+                            'selectie datagridview ook updaten!
+                            'onderstaande weze dubbel zijn!
+                            _AlbumNode.nTitel = _TitleNew
+                            _Trackinfo_Album.TITEL = _TitleNew
+                            _AlbumNode.nArtistTitleVersion = Replace(_AlbumNode.nArtistTitleVersion, _TitleOld, _TitleNew)
+
+                            ' The detail field follows only when it shows exactly the old
+                            ' title, whether or not this track is the selected one.
+                            If txtTitel.Text = _TitleOld Then txtTitel.Text = _TitleNew
+                        End If
+
+                    Next
 
                 ElseIf _Trackinfo_Zoekresultaat.MULTIPLETRACKS = False Then
 
@@ -339,33 +338,34 @@ Partial Public Class Frm_101
 
                 If _Trackinfo_Zoekresultaat.MULTIPLETRACKS = True Then
 
-                    ' Same containment rule as for titles, but the album node's version is
-                    ' replaced whole, without a track count.
-                    If InStr(_Trackinfo_Zoekresultaat.UITVOERING, _VersionOld) > 0 Then
+                    ' Same exact-match rule as for titles, but the album node's version is
+                    ' replaced whole, without a track count. An album row carries no version of
+                    ' its own, so an empty old version matches no album.
+                    If _VersionOld.Length > 0 AndAlso _Trackinfo_Zoekresultaat.UITVOERING = _VersionOld Then
 
                         'versie van album is gewijzigd, moet ook geüpdated worden
                         _ZoekResultaatNode.nUitvoering = _VersionNew
                         _Trackinfo_Zoekresultaat.UITVOERING = _VersionNew
                         _ZoekResultaatNode.nArtistTitleVersion = Replace(_ZoekResultaatNode.nArtistTitleVersion, _VersionOld, _VersionNew)
-
-                        For Each _AlbumNode In _ZoekResultaatNode.Nodes
-
-                            _Trackinfo_Album = DirectCast(_AlbumNode.Tag, classTrackInfo)
-                            'zoek welke node deze is
-                            If _Trackinfo_Album.UITVOERING = _VersionOld Then
-
-                                'selectie datagridview ook updaten!
-                                _AlbumNode.nUitvoering = _VersionNew
-                                _Trackinfo_Album.UITVOERING = _VersionNew
-                                _AlbumNode.nArtistTitleVersion = Replace(_AlbumNode.nArtistTitleVersion, _VersionOld, _VersionNew)
-                            End If
-
-                            ' Runs once per child track. After the first pass the check no longer
-                            ' matches, so the result is the same as doing it once.
-                            If txtUitvoering.Text = _VersionOld Then txtUitvoering.Text = _VersionNew
-
-                        Next
                     End If
+
+                    For Each _AlbumNode In _ZoekResultaatNode.Nodes
+
+                        _Trackinfo_Album = DirectCast(_AlbumNode.Tag, classTrackInfo)
+                        'zoek welke node deze is
+                        If _Trackinfo_Album.UITVOERING = _VersionOld Then
+
+                            'selectie datagridview ook updaten!
+                            _AlbumNode.nUitvoering = _VersionNew
+                            _Trackinfo_Album.UITVOERING = _VersionNew
+                            _AlbumNode.nArtistTitleVersion = Replace(_AlbumNode.nArtistTitleVersion, _VersionOld, _VersionNew)
+                        End If
+
+                        ' Runs once per child track. After the first pass the check no longer
+                        ' matches, so the result is the same as doing it once.
+                        If txtUitvoering.Text = _VersionOld Then txtUitvoering.Text = _VersionNew
+
+                    Next
 
                 ElseIf _Trackinfo_Zoekresultaat.MULTIPLETRACKS = False Then
 
