@@ -256,17 +256,21 @@ Partial Public Class Frm_203
     Public Sub DoSaveTrackGegevens()
 
         If strMediumType_Type = enumMediumType.Analoog.ToString Then
-            ' An analogue side letter is turned into a number through its character code: "A" (65)
-            ' gives 1, "B" (66) gives 2. An empty box raises an exception here, and a lower-case
-            ' "a" (97) gives 33.
-            intMediumType_DiscOrSide = Asc(txtDiscKant.Text) - 64
+            ' An analogue side letter is turned into a number through its upper-case character
+            ' code: "A" or "a" (65) gives 1, "B" or "b" (66) gives 2. An empty box gives 1.
+            If txtDiscKant.Text.Length = 0 Then
+                intMediumType_DiscOrSide = 1
+            Else
+                intMediumType_DiscOrSide = Asc(txtDiscKant.Text.ToUpper) - 64
+            End If
         Else
             If txtDiscKant.Text.Length = 0 Then
                 intMediumType_DiscOrSide = 1
             Else
-                ' Non-analogue media use a disc number. A non-numeric entry makes CType throw, so
-                ' the update is never sent.
-                intMediumType_DiscOrSide = CType(txtDiscKant.Text, Short)
+                ' Non-analogue media use a disc number. A non-numeric entry keeps the disc number
+                ' the track was loaded with, as the box's own Leave check does.
+                Dim shtDisc As Short
+                If Short.TryParse(txtDiscKant.Text, shtDisc) Then intMediumType_DiscOrSide = shtDisc
             End If
         End If
 
@@ -300,17 +304,18 @@ Partial Public Class Frm_203
         ElseIf pub_DB_Server_Type = "MySQL" Then
 
             Dim mdbdt As New MySqlDateTime
+            Dim dtNu As DateTime = Now
 
-            mdbdt.Second = CInt(Format(Now, "ss"))
-            mdbdt.Minute = CInt(Format(Now, "mm"))
-            mdbdt.Hour = CInt(Format(Now, "HH"))
-            mdbdt.Day = CInt(Format(Now, "dd"))
-            mdbdt.Month = CInt(Format(Now, "MM"))
-            mdbdt.Year = CInt(Format(Now, "yyyy"))
+            mdbdt.Second = CInt(Format(dtNu, "ss"))
+            mdbdt.Minute = CInt(Format(dtNu, "mm"))
+            mdbdt.Hour = CInt(Format(dtNu, "HH"))
+            mdbdt.Day = CInt(Format(dtNu, "dd"))
+            mdbdt.Month = CInt(Format(dtNu, "MM"))
+            mdbdt.Year = CInt(Format(dtNu, "yyyy"))
 
             ' MySQL gets a fixed "yyyy-MM-dd HH:mm:ss" text, for example "2015-03-07 14:05:09", so
             ' the value does not depend on the culture.
-            strTemp = Format(Now, "yyyy") & "-" & Format(Now, "MM") & "-" & Format(Now, "dd") & " " & Format(Now, "HH:mm:ss")
+            strTemp = Format(dtNu, "yyyy") & "-" & Format(dtNu, "MM") & "-" & Format(dtNu, "dd") & " " & Format(dtNu, "HH:mm:ss")
 
         End If
 

@@ -137,12 +137,14 @@ Partial Public Class Frm_204
                                     End If
 
                                     ' Analog media number their sides by letter: Asc("A") - 64 =
-                                    ' 1, "B" gives 2. The field must hold at least one character.
-                                    ' Other media take the text as a number, so "2" gives 2.
-                                    If comMediumtype.Type = enumMediumType.Analoog Then
-                                        intDiscOrSideNumber = Asc(txtTrackDiscKant.Text) - 64
-                                    Else
-                                        intDiscOrSideNumber = txtTrackDiscKant.Text
+                                    ' 1, "B" or "b" gives 2. Other media take the text as a number,
+                                    ' so "2" gives 2. An empty or non-numeric field gives 1.
+                                    If txtTrackDiscKant.Text.Length = 0 Then
+                                        intDiscOrSideNumber = 1
+                                    ElseIf comMediumtype.Type = enumMediumType.Analoog Then
+                                        intDiscOrSideNumber = Asc(txtTrackDiscKant.Text.ToUpper) - 64
+                                    ElseIf Not Short.TryParse(txtTrackDiscKant.Text, intDiscOrSideNumber) Then
+                                        intDiscOrSideNumber = 1
                                     End If
 
 

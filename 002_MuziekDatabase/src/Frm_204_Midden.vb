@@ -252,10 +252,12 @@ Partial Public Class Frm_204
         Dim strNow As String
         Dim shtDiscOrSide As Short
 
-        If comMediumtype.Type = enumMediumType.Analoog Then
-            shtDiscOrSide = Asc(txtTrackDiscKant.Text) - 64
-        Else
-            shtDiscOrSide = CType(txtTrackDiscKant.Text, Short)
+        If txtTrackDiscKant.Text.Length = 0 Then
+            shtDiscOrSide = 1
+        ElseIf comMediumtype.Type = enumMediumType.Analoog Then
+            shtDiscOrSide = Asc(txtTrackDiscKant.Text.ToUpper) - 64
+        ElseIf Not Short.TryParse(txtTrackDiscKant.Text, shtDiscOrSide) Then
+            shtDiscOrSide = 1
         End If
         If Len(txtTrackNummer.Text) = 0 Then
             intTrackNummer = 0
