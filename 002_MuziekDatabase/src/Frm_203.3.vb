@@ -365,7 +365,11 @@ Partial Public Class Frm_203
             If Len(txtTagJaar.Text) = 0 Then
                 file.Tag.Year = 0
             Else
-                file.Tag.Year = CInt(txtTagJaar.Text)
+                Try
+                    file.Tag.Year = CInt(txtTagJaar.Text)
+                Catch
+                    Return False
+                End Try
             End If
 
             Dim strAlbumArtists(0) As String
@@ -377,7 +381,11 @@ Partial Public Class Frm_203
             If Len(txtTagTrackNummer.Text) = 0 Then
                 file.Tag.Track = 0
             Else
-                file.Tag.Track = txtTagTrackNummer.Text
+                Try
+                    file.Tag.Track = txtTagTrackNummer.Text
+                Catch
+                    Return False
+                End Try
             End If
 
             file.Tag.Comment = txtTagComment.Text
@@ -408,6 +416,7 @@ Partial Public Class Frm_203
         Dim file As TagLib.File = TagLib.File.Create(strHDALocation & strHDAFileName)
         If file.Properties.MediaTypes = TagLib.MediaTypes.Audio Then
             file.RemoveTags(TagLib.TagTypes.AllTags)
+            file.Save()
         End If
 
     End Sub
@@ -469,6 +478,7 @@ Partial Public Class Frm_203
             funcBassNetFreeAudioFile(bnlafrX.intID)
         End If
         OpmaakTabControl(tpgTags.Name)
+        OpmaakTabControl(tpgBestandsGegevens.Name)
         lblAudioFileName.ForeColor = Color.Red
         btnOntkoppelen.Enabled = False
         btnRenameAudioFile.Enabled = False
@@ -477,19 +487,19 @@ Partial Public Class Frm_203
 
     Private Sub btnOpenFile_Click(sender As Object, e As EventArgs) Handles btnOpenFile.Click
 
-        ' The album's stored location is re-read on every open and replaces one taken from an
-        ' earlier pick.
-        strHDALocation = NZ_str(DoLookUp("HDA_LOCATIE", "TBL_502", "ALBUM_ID = " & intAlbumID), "")
+        ' The album's stored location is re-read on every open. The linked file's location is
+        ' only replaced once a new file is accepted.
+        Dim strAlbumLocatie As String = NZ_str(DoLookUp("HDA_LOCATIE", "TBL_502", "ALBUM_ID = " & intAlbumID), "")
         OpenFileDialog1.Multiselect = False
         ' For an HDA album track, the dialog starts in the album folder. Otherwise it tries the
         ' linked file's folder, then the album location, then the source folder with priority 1.
         If blTrackIsHDA = True And intAlbumID <> 0 Then
-            OpenFileDialog1.InitialDirectory = strHDALocation
+            OpenFileDialog1.InitialDirectory = strAlbumLocatie
         Else
             If lblAudioFileName.Text.Length > 0 Then
-                OpenFileDialog1.InitialDirectory = ReturnUniformPad(Path.GetDirectoryName(lblAudioFileName.Text))
-            ElseIf strHDALocation.Length > 0 Then
-                OpenFileDialog1.InitialDirectory = strHDALocation
+                OpenFileDialog1.InitialDirectory = ReturnUniformPad(Path.GetDirectoryName(Replace(lblAudioFileName.Text, "&&", "&")))
+            ElseIf strAlbumLocatie.Length > 0 Then
+                OpenFileDialog1.InitialDirectory = strAlbumLocatie
             Else
                 OpenFileDialog1.InitialDirectory = DoLookUp("BRONMAP_PATH", "TBL_009", "BRONMAP_PRIO = " & 1)
             End If
@@ -507,7 +517,7 @@ Partial Public Class Frm_203
                         ' This is a case-insensitive substring match on the album location. An
                         ' empty location matches any path, since InStr returns 1 for an empty
                         ' search string.
-                        If InStr(strPath.ToLower, strHDALocation.ToLower) > 0 Then
+                        If InStr(strPath.ToLower, strAlbumLocatie.ToLower) > 0 Then
 
                             ' Paths not in Unicode Normalization Form C are rejected with 30039.
                             If strPath.IsNormalized Then
@@ -530,7 +540,7 @@ Partial Public Class Frm_203
 
                                 ' Unlink and rename are enabled only after a file has been linked
                                 ' this way.
-                                OpmaakTabControl(tpgTags.Name) : btnOntkoppelen.Enabled = True : btnRenameAudioFile.Enabled = True
+                                OpmaakTabControl(tpgTags.Name) : OpmaakTabControl(tpgBestandsGegevens.Name) : btnOntkoppelen.Enabled = True : btnRenameAudioFile.Enabled = True
 
                             Else
                                 ErrorHandling(30039, Me.Text, Me, "")
@@ -555,7 +565,7 @@ Partial Public Class Frm_203
                                 funcBassNetFreeAudioFile(bnlafrX.intID)
                             End If
 
-                            OpmaakTabControl(tpgTags.Name) : btnOntkoppelen.Enabled = True : btnRenameAudioFile.Enabled = True
+                            OpmaakTabControl(tpgTags.Name) : OpmaakTabControl(tpgBestandsGegevens.Name) : btnOntkoppelen.Enabled = True : btnRenameAudioFile.Enabled = True
 
                         Else
                             ErrorHandling(30039, Me.Text, Me, "")
