@@ -75,7 +75,7 @@ Partial Public Class Frm_203
                 txtDiscKant.Text = Mid(txtDiscKant.Text, 1, 1)
             End If
             ' Only the letters A to Z (codes 65 to 90) are accepted as an analogue side.
-            If Asc(txtDiscKant.Text) > 64 And Asc(txtDiscKant.Text) < 91 Then
+            If txtDiscKant.Text <> "" AndAlso Asc(txtDiscKant.Text) > 64 AndAlso Asc(txtDiscKant.Text) < 91 Then
                 ' Side letters count from A = 1. With 2 sides, "A" and "B" are accepted and "C"
                 ' (3) is rejected.
                 If Asc(txtDiscKant.Text) - 64 <= intMediumType_CountOfDiscsOrSides Then
