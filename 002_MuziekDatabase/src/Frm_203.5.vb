@@ -90,8 +90,8 @@ Partial Public Class Frm_203
         strFont = tscbFont1.Text
 
         ' Obtain the selected fontsize in the combobox
-        If Len(tscbFontSize1.Text) = 0 Then
-            ' An empty size box falls back to 8. Any other text must be numeric for CSng.
+        If Len(tscbFontSize1.Text) = 0 OrElse Not Single.TryParse(tscbFontSize1.Text, sngFontSize) Then
+            ' An empty or non-numeric size box falls back to 8.
             sngFontSize = 8
         Else
             sngFontSize = CSng(tscbFontSize1.Text)
@@ -118,7 +118,7 @@ Partial Public Class Frm_203
         strFont = tscbFont1.Text
 
         ' Obtain the selected fontsize in the combobox
-        If Len(tscbFontSize1.Text) = 0 Then
+        If Len(tscbFontSize1.Text) = 0 OrElse Not Single.TryParse(tscbFontSize1.Text, sngFontSize) Then
             sngFontSize = 8
         Else
             sngFontSize = CSng(tscbFontSize1.Text)
@@ -380,6 +380,7 @@ Partial Public Class Frm_203
                     cbFilmType.Text = "(Rock)opera"
                 Case Else
             End Select
+            intFilmID = _frm404.interface_intFilmID
 
             ' Title and year are set after the type, so a reset triggered by the type change
             ' cannot blank them.
@@ -509,7 +510,7 @@ Partial Public Class Frm_203
                 End If
 
                 'Update data in integrated audioplayer tracklist
-                If Not IsNothing(frmAudioPlayer) Then
+                If Not IsNothing(frmAudioPlayer) AndAlso _strFilePathAndNameNew.Length > 0 Then
                     ' Playlist entries holding the old full path are pointed at the new path in
                     ' place.
                     For Each _playlistitem As Frm_013.classPlaylistItem In frmAudioPlayer.interface_ListPlaylistItems
