@@ -322,20 +322,21 @@ Partial Public Class Frm_204
                 lstOfTracks.RemoveAt(intClassIndex)
                 lstOfTracks.Insert(intClassIndex, classTemp)
 
-                ' Every removal uses this same index, so each one takes the entry that slid into
-                ' that slot. The merged rows' entries are expected to follow the first one
-                ' directly in lstOfTracks.
+                ' Each removal uses the Tag of the row being removed, so the entry behind that
+                ' row is taken out of lstOfTracks.
                 Dim intSecondIndex As Integer = CInt(lstvTracks.SelectedItems(1).Tag)
                 'Delete Listviewitem
                 For Each lviSelectedTrack As ListViewItem In lstvTracks.SelectedItems
                     If lviSelectedTrack.Tag <> lstvTracks.SelectedItems(0).Tag Then
+                        intSecondIndex = CInt(lviSelectedTrack.Tag)
                         lstOfTracks.RemoveAt(intSecondIndex)
-                        ' The row after a removed one takes over the removed row's Tag, matching
-                        ' the one-place shift in lstOfTracks.
-                        If lviSelectedTrack.Index < lstvTracks.Items.Count - 1 Then
-                            Dim lviNextItem As ListViewItem = lstvTracks.Items(lviSelectedTrack.Index + 1)
-                            lviNextItem.Tag = lviSelectedTrack.Tag
-                        End If
+                        ' Every row whose Tag lies past the removed entry moves down one place,
+                        ' matching the one-place shift in lstOfTracks.
+                        For Each lviOtherItem As ListViewItem In lstvTracks.Items
+                            If CInt(lviOtherItem.Tag) > intSecondIndex Then
+                                lviOtherItem.Tag = CInt(lviOtherItem.Tag) - 1
+                            End If
+                        Next
                         lviSelectedTrack.Remove()
                         shtDeletedLines = shtDeletedLines + 1
                     End If
