@@ -531,11 +531,14 @@ Partial Public Class Frm_204
                 End If
             End If
 
-            If gbSelectAlbum.Visible = True Then
+            If gbSelectAlbum.Visible = True And lstvAlbumsToBeCompleted.SelectedItems.Count = 0 Then
+                ErrorHandling(30062, Me.Text, Me, "")
+                blCanGoNext = False
+            ElseIf gbSelectAlbum.Visible = True Then
                 Dim obj As New cstmListviewItemSelectAlbumToBeCompleted
 
-                ' A selected item is required; with none, SelectedItems(0) throws
-                ' ArgumentOutOfRangeException. Items in this list must be
+                ' A selected item is required; with none, error 30062 is shown
+                ' above instead. Items in this list must be
                 ' cstmListviewItemSelectAlbumToBeCompleted, because the album and medium fields
                 ' are read from it.
                 obj = lstvAlbumsToBeCompleted.SelectedItems(0)
