@@ -43,6 +43,7 @@ Partial Public Class Frm_204
     Private intUserRatingAlbum As Short
     Private strOldAlbumRTF As String
     Private blAlbumDetailsFetched As Boolean
+    Private blAlbumSaveSucceeded As Boolean
 
     Private MyAlbumArtistData As class_ArtistData
     Private blInitializingAlbumData As Boolean
@@ -477,6 +478,7 @@ Partial Public Class Frm_204
                 ' Save the image collection.
 
                 subSaveAlbumImageCollection(intAlbumID, caicX)
+                blAlbumSaveSucceeded = True
             Else
                 ErrorHandling(30017, Me.Text, Me, "")
             End If
@@ -487,10 +489,13 @@ Partial Public Class Frm_204
 
     Private Sub btnAlbumBevestig_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnAlbumBevestig.Click
 
+        blAlbumSaveSucceeded = False
         ProcessAlbumData(True)
         ' ProcessAlbumData reports a failed validation through ErrorHandling and returns normally,
-        ' so these flags are set whether or not anything was saved.
-        blAlbumInfoModified = False
+        ' so the modified flag is cleared only when the album was actually saved.
+        If blAlbumSaveSucceeded = True Then
+            blAlbumInfoModified = False
+        End If
         blAlbumDetailsFetched = True
     End Sub
 

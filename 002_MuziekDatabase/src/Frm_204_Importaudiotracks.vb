@@ -423,15 +423,17 @@ Partial Public Class Frm_204
                     If ndPreviouslySelectedNode.DatabaseState <> cstmTreeNode.enumDatabaseState.CREATED Then
                         If funcLocalCheckIfExistingAlbumIsModified(ndPreviouslySelectedNode.AlbumOrTrackID) = True Then
                             If CustomMessagebox(Text, Me, "Het album is gewijzigd. Wil je deze gegevens nu opslaan?", enumButtonType.TypeYesNo, enumIconType.TypeQuestion) = True Then
+                                blAlbumSaveSucceeded = False
                                 Call ProcessAlbumData(False)
-                                blAlbumInfoModified = False
+                                If blAlbumSaveSucceeded Then blAlbumInfoModified = False
                                 blAlbumDetailsFetched = True
                             End If
                         End If
                     Else
                         If CustomMessagebox(Text, Me, "Het album is nog niet opgeslagen. Wil je het album nu opslaan?", enumButtonType.TypeYesNo, enumIconType.TypeQuestion) = True Then
+                            blAlbumSaveSucceeded = False
                             Call ProcessAlbumData(False)
-                            blAlbumInfoModified = False
+                            If blAlbumSaveSucceeded Then blAlbumInfoModified = False
                             blAlbumDetailsFetched = True
                         End If
                     End If
