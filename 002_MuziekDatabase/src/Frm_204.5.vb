@@ -96,7 +96,6 @@ Partial Public Class Frm_204
                     strSQL = "INSERT INTO TBL_102 ( TITEL_ID, TITEL ) VALUES ( " & intAlbumTitelID & ", """ & txtAlbumTitle.Text.Replace("""", """""") & """ );"
                     mod_Query.qryRunSQL(strSQL, Mod_Variabelen.pub_DB_Server_Type, "Frm_204.funcLocalCheckAttributesAlbum")
 
-                    blResult = True
 
                 End If
 
@@ -131,7 +130,6 @@ Partial Public Class Frm_204
                     strSQL = "INSERT INTO TBL_104 ( GENRE_ID, GENRE ) VALUES ( " & intAlbumGenreID & ", """ & txtAlbumGenre.Text.Replace("""", """""") & """ );"
                     mod_Query.qryRunSQL(strSQL, Mod_Variabelen.pub_DB_Server_Type, "Frm_204.funcLocalCheckAttributesAlbum")
 
-                    blResult = True
 
                 End If
 
@@ -167,7 +165,6 @@ Partial Public Class Frm_204
                         strSQL = "INSERT INTO TBL_105 ( LABEL_ID, LABEL ) VALUES ( " & intAlbumLabelID & ", """ & txtAlbumLabel.Text.Replace("""", """""") & """ );"
                         mod_Query.qryRunSQL(strSQL, Mod_Variabelen.pub_DB_Server_Type, "Frm_204.funcLocalCheckAttributesAlbum")
 
-                        blResult = True
 
                     End If
 
@@ -204,7 +201,6 @@ Partial Public Class Frm_204
                         strSQL = "INSERT INTO TBL_108 ( TAAL_ID, TAAL ) VALUES ( " & intAlbumTaalID & ", """ & cbAlbumTaal.Text.Replace("""", """""") & """ );"
                         mod_Query.qryRunSQL(strSQL, Mod_Variabelen.pub_DB_Server_Type, "Frm_204.funcLocalCheckAttributesAlbum")
 
-                        blResult = True
 
                     End If
 
@@ -240,7 +236,6 @@ Partial Public Class Frm_204
                         strSQL = "INSERT INTO TBL_106 ( KWALITEIT_ID, KWALITEIT ) VALUES ( " & intAlbumKwaliteitID & ", """ & cbAlbumKwaliteit.Text.Replace("""", """""") & """ );"
                         mod_Query.qryRunSQL(strSQL, Mod_Variabelen.pub_DB_Server_Type, "Frm_204.funcLocalCheckAttributesAlbum")
 
-                        blResult = True
 
                     End If
 
@@ -316,7 +311,6 @@ Partial Public Class Frm_204
                         strSQL = "INSERT INTO TBL_109 ( WINKEL_ID, WINKEL ) VALUES ( " & intWinkelID & ", """ & cbAanschafWinkel.Text.Replace("""", """""") & """ );"
                         mod_Query.qryRunSQL(strSQL, Mod_Variabelen.pub_DB_Server_Type, "Frm_204.funcLocalCheckAttributesAlbum")
 
-                        blResult = True
 
                     End If
 
@@ -411,7 +405,6 @@ Partial Public Class Frm_204
                     strSQL = "INSERT INTO TBL_102 ( TITEL_ID, TITEL ) VALUES ( " & intTrackTitelID & ", """ & txtTrackTitle.Text.Replace("""", """""") & """ );"
                     mod_Query.qryRunSQL(strSQL, Mod_Variabelen.pub_DB_Server_Type, "Frm_204.funcLocalCheckAttributesTrack")
 
-                    blResult = True
 
 
                 End If
@@ -448,7 +441,6 @@ Partial Public Class Frm_204
                         strSQL = "INSERT INTO TBL_103 ( COMPONIST_ID, COMPONIST ) VALUES ( " & intTrackComponistID & ", """ & txtTrackComposer.Text.Replace("""", """""") & """ );"
                         mod_Query.qryRunSQL(strSQL, Mod_Variabelen.pub_DB_Server_Type, "Frm_204.funcLocalCheckAttributesTrack")
 
-                        blResult = True
 
                     End If
 
@@ -486,7 +478,6 @@ Partial Public Class Frm_204
                     strSQL = "INSERT INTO TBL_104 ( GENRE_ID, GENRE ) VALUES ( " & intTrackGenreID & ", """ & txtTrackGenre.Text.Replace("""", """""") & """ );"
                     mod_Query.qryRunSQL(strSQL, Mod_Variabelen.pub_DB_Server_Type, "Frm_204.funcLocalCheckAttributesTrack")
 
-                    blResult = True
                 End If
 
                 qryDataSet.dsResults.Dispose()
@@ -520,7 +511,6 @@ Partial Public Class Frm_204
                         strSQL = "INSERT INTO TBL_108 ( TAAL_ID, TAAL ) VALUES ( " & intTrackTaalID & ", """ & cbTrackTaal.Text.Replace("""", """""") & """ );"
                         mod_Query.qryRunSQL(strSQL, Mod_Variabelen.pub_DB_Server_Type, "Frm_204.funcLocalCheckAttributesTrack")
 
-                        blResult = True
 
                     End If
 
@@ -557,7 +547,6 @@ Partial Public Class Frm_204
                         strSQL = "INSERT INTO TBL_112 ( MUZIEKUITGEVER_ID, MUZIEKUITGEVER ) VALUES ( " & intTrackMuziekUitgeverID & ", """ & cbTrackMuziekUitgever.Text.Replace("""", """""") & """ );"
                         mod_Query.qryRunSQL(strSQL, Mod_Variabelen.pub_DB_Server_Type, "Frm_204.funcLocalCheckAttributesTrack")
 
-                        blResult = True
 
                     End If
 
@@ -592,7 +581,7 @@ Partial Public Class Frm_204
                         txtTrackCoverArtist.Text = ""
                         txtTrackCoverArtist.Tag = ""
                         intCoverArtiestID = 0
-                        blResult = True
+                        blResult = False
 
                     End If
 
@@ -629,7 +618,6 @@ Partial Public Class Frm_204
                         strSQL = "INSERT INTO TBL_102 ( TITEL_ID, TITEL ) VALUES ( " & intCoverTitelID & ", """ & txtTrackCoverTitle.Text.Replace("""", """""") & """ );"
                         mod_Query.qryRunSQL(strSQL, Mod_Variabelen.pub_DB_Server_Type, "Frm_204.funcLocalCheckAttributesTrack")
 
-                        blResult = True
 
                     End If
 
@@ -667,7 +655,6 @@ Partial Public Class Frm_204
                         strSQL = "INSERT INTO TBL_106 ( KWALITEIT_ID, KWALITEIT ) VALUES ( " & intTrackKwaliteitID & ", """ & cbTrackKwaliteit.Text.Replace("""", """""") & """ );"
                         mod_Query.qryRunSQL(strSQL, Mod_Variabelen.pub_DB_Server_Type, "Frm_204.funcLocalCheckAttributesTrack")
 
-                        blResult = True
 
                     End If
 
