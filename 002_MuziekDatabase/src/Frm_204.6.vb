@@ -373,6 +373,8 @@ Partial Public Class Frm_204
                 intAlbumImageSequence += 1
                 sht_ImageCount += 1
             End If
+            If Not IsNothing(bmpImage) Then bmpImage.Dispose()
+            myPictureBoxItemImageSelect.Dispose()
 
             ' The bar advances once per URI whether or not the download succeeded, so its Maximum
             ' must be at least lstImage.Count; a Value above Maximum throws
