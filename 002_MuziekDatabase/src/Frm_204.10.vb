@@ -575,6 +575,7 @@ Partial Public Class Frm_204
             txtAlbumArtiest.Text = MyAlbumArtistData.strArtist
             txtAlbumTitel.Text = strAlbumTitel
 
+            lstFNIAllSections.Clear()
             For Each value As String In lstHDAFilesSelectedByUser
 
                 FNISections = funcFNIGetSections(value, Path.GetFileNameWithoutExtension(value))

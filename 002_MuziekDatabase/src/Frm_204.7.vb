@@ -266,7 +266,7 @@ Partial Public Class Frm_204
                         Me.Cursor = Cursors.Arrow
                         Frm_000.Cursor = Cursors.Arrow
                     Else
-                        Frm_804.BringToFront()
+                        Application.OpenForms("Frm_804").BringToFront()
                     End If
                 End If
 
@@ -473,6 +473,7 @@ Partial Public Class Frm_204
 
         Dim lstSections As List(Of String) = New List(Of String)
         Dim intIndexNoSection As Integer = 0
+        lstFNIAllSections.Clear()
         For Each value As String In lstHDAFilesSelectedByUser
             lstSections = funcFNIGetSections(value, System.IO.Path.GetFileNameWithoutExtension(value))
             If IsNothing(lstSections) = False Then
@@ -644,6 +645,7 @@ Partial Public Class Frm_204
     Public Function funcLocalExecuteDragAndDropTags(ByVal _ListOfFiles As List(Of String)) As Short
         'Vul Harddiskaudio-bestandsnamenlijst met gettags
         Dim intResult As Short = 0
+        Dim lstNewItems As New List(Of ListViewItem)
         'Tags
         For intIndex As Integer = 0 To _ListOfFiles.Count - 1
             Dim lviFile As System.IO.FileInfo = My.Computer.FileSystem.GetFileInfo(_ListOfFiles(intIndex))
@@ -659,6 +661,7 @@ Partial Public Class Frm_204
                 lviNewChildItem.Tag = lviFile.ToString
 
                 lstvSelectedAudioFiles.Items.Add(lviNewChildItem)
+                lstNewItems.Add(lviNewChildItem)
             End If
         Next
 
@@ -668,9 +671,9 @@ Partial Public Class Frm_204
         If lstvSelectedAudioFiles.Columns(0).Width < lstvSelectedAudioFiles.DisplayRectangle.Width Then lstvSelectedAudioFiles.Columns(0).Width = lstvSelectedAudioFiles.DisplayRectangle.Width
 
         'Zet de bestanden in volgorde aan de hand van tags
-        If lstvSelectedAudioFiles.Items.Count > 0 Then
+        If lstNewItems.Count > 0 Then
             'Check if the number of files dragged is the same as the accepted number of files
-            If _ListOfFiles.Count <> lstvSelectedAudioFiles.Items.Count Then
+            If _ListOfFiles.Count <> lstNewItems.Count Then
                 'Incorrect amount of files
                 intResult = 1 'Tenminste één geselecteerd bestand is geen audiobestand!
             End If
@@ -680,7 +683,7 @@ Partial Public Class Frm_204
             lstvSelectedAudioFiles.Sort()
 
             'Maak een collectieobject aan met de namen van de geselecteerde bestanden
-            For Each lviFile As ListViewItem In lstvSelectedAudioFiles.Items
+            For Each lviFile As ListViewItem In lstNewItems
                 Dim rciNew As New ClassFileNameImport
                 Dim strDirectoryOfFile As String = ReturnUniformPad(System.IO.Path.GetDirectoryName(lviFile.Tag))
                 Dim strFileName As String = System.IO.Path.GetFileName(lviFile.Tag)
@@ -732,10 +735,9 @@ Partial Public Class Frm_204
                             fltFileSizeMB = Math.Round(di.Length / 1024 / 1024, 4)
 
                             strFileSize = fltFileSizeMB.ToString
-                            ' Keeps two digits after the first comma, so "3,1416" becomes "3,14
-                            ' MB". This relies on the current culture writing a comma as the
-                            ' decimal separator.
-                            strFileSize = Mid(strFileSize, 1, InStr(strFileSize, ",") + 2) & " MB"
+                            ' Keeps two decimals, cut off rather than rounded, with the current
+                            ' culture's decimal separator, so "3,1416" becomes "3,14 MB".
+                            strFileSize = (Math.Truncate(CDec(fltFileSizeMB) * 100) / 100).ToString("0.00") & " MB"
                             rciNew.strFileSize = strFileSize
                             rciNew.blFileNameContainsUnicodeChars = blContainsUnicodeCharacters
                             rciNew.strTrackTijd = bnAudioFileProperties.strTime
