@@ -113,9 +113,9 @@ Partial Public Class Frm_204
                     frmAudioPlayer.StartUp(True)
                 End If
 
-                Me.Cursor = Cursors.Arrow
-                Frm_000.Cursor = Cursors.Arrow
             End If
+            Me.Cursor = Cursors.Arrow
+            Frm_000.Cursor = Cursors.Arrow
         Else
             'Directory does not exist
             Me.Cursor = Cursors.Arrow
@@ -282,7 +282,7 @@ Partial Public Class Frm_204
 
                 ' Both the player's playlist items and the Tag objects of its lstvHDATracks rows
                 ' are updated, so both keep pointing at the renamed file.
-                If Not (IsNothing(frmAudioPlayer)) Then 'IF frmAudioplayer is geladen THEN
+                If Not (IsNothing(frmAudioPlayer)) AndAlso strReturnNewFilePath.Length <> 0 Then 'IF frmAudioplayer is geladen THEN
                     'ListPlaylistItems verwerken
                     For Each _PlaylistItem As Frm_013.classPlaylistItem In frmAudioPlayer.interface_ListPlaylistItems
                         If _PlaylistItem.FileName = _FilePathAndNameOld Then _PlaylistItem.FileName = strReturnNewFilePath
@@ -406,12 +406,15 @@ Partial Public Class Frm_204
             file.Tag.Composers = New String() {txtTagComponist.Text}
             file.Tag.Genres = New String() {txtTagGenre.Text}
             ' An empty box gives Nothing, which is 0 for the numeric Year property. CInt throws on
-            ' text that is not a whole number; this happens before the Try, so only a failing Save
-            ' is turned into False.
+            ' text that is not a whole number; that is caught and returns False.
             If Len(txtTagJaar.Text) = 0 Then
                 file.Tag.Year = Nothing
             Else
-                file.Tag.Year = CInt(txtTagJaar.Text)
+                Try
+                    file.Tag.Year = CInt(txtTagJaar.Text)
+                Catch
+                    Return False
+                End Try
             End If
 
             Dim arrStr As String() = New String() {txtTagAlbumArtiest.Text}
@@ -421,8 +424,12 @@ Partial Public Class Frm_204
                 file.Tag.Track = Nothing
             Else
                 ' The text is converted implicitly to the numeric Track property: "7" gives 7,
-                ' while text such as "7/12" throws before the Try.
-                file.Tag.Track = txtTagTrackNummer.Text
+                ' while text such as "7/12" is caught and returns False.
+                Try
+                    file.Tag.Track = txtTagTrackNummer.Text
+                Catch
+                    Return False
+                End Try
             End If
             file.Tag.Comment = txtTagComment.Text
 
@@ -483,7 +490,7 @@ Partial Public Class Frm_204
                 Case 1 ' 0_CoverFileOnly
                     ' Option 1 appends the first release image to lstImage; option 2 replaces
                     ' lstImage with the release's own list.
-                    lstImage.Add(objDiscogsReleaseDetails.lstOfAlbumImages(0))
+                    If objDiscogsReleaseDetails.lstOfAlbumImages.Count > 0 Then lstImage.Add(objDiscogsReleaseDetails.lstOfAlbumImages(0))
                 Case 2 'All available album images
                     lstImage = objDiscogsReleaseDetails.lstOfAlbumImages
             End Select

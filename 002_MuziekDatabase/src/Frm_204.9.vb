@@ -566,9 +566,10 @@ Partial Public Class Frm_204
 
                         Case 1 'One image
 
-                            ' Only the first image is taken, so the release must have at least one
-                            ' image. It replaces the image of a release selected earlier.
-                            lstImage = New List(Of String) From {objDiscogsDetails.lstOfAlbumImages(0)}
+                            ' Only the first image is taken, if the release has one. It replaces the
+                            ' image of a release selected earlier.
+                            lstImage = New List(Of String)
+                            If objDiscogsDetails.lstOfAlbumImages.Count > 0 Then lstImage.Add(objDiscogsDetails.lstOfAlbumImages(0))
 
                         Case 2 'All images
 
