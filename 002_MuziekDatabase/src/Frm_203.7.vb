@@ -604,7 +604,7 @@ Partial Public Class Frm_203
     End Sub
 
     Public Sub subLocalDoPasteText()
-        Dim objTemp As New RichTextBox
+        Using objTemp As New RichTextBox
         If Clipboard.ContainsText Then
             objTemp.Paste()
             If funcRTFCheckImage(objTemp) Then
@@ -613,6 +613,7 @@ Partial Public Class Frm_203
                 rtxtTrackInformatie.Paste()
             End If
         End If
+        End Using
     End Sub
 
     Private Sub tsmiKnippen_Click(sender As Object, e As EventArgs) Handles tsmiKnippen.Click

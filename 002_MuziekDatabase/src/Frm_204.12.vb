@@ -663,6 +663,11 @@ Partial Public Class Frm_204
             thisFont = New Font(e.Font.Name, e.Font.Size, FontStyle.Regular)
         End If
         g.DrawString(pageCurrent.Text, thisFont, textBrush, tabArea, tabFont)
+        thisFont.Dispose()
+        tabFont.Dispose()
+        selectedBrush.Dispose()
+        unselectedBrush.Dispose()
+        textBrush.Dispose()
     End Sub
 
     ''' <summary>

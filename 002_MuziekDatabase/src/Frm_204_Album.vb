@@ -204,7 +204,7 @@ Partial Public Class Frm_204
     ''' bitmap, nothing is pasted and no message appears.
     ''' </summary>
     Public Sub subLocalDoPasteText(ByRef _RichTextBox As RichTextBox)
-        Dim objTemp As New RichTextBox
+        Using objTemp As New RichTextBox
 
         ' 22/12/2010
         'De tekst eerst in een temp box
@@ -227,6 +227,7 @@ Partial Public Class Frm_204
                 _RichTextBox.Paste()
             End If
         End If
+        End Using
 
     End Sub 'subLocalDoPasteText
 
@@ -262,7 +263,7 @@ Partial Public Class Frm_204
     Private Sub TabControlAlbum_DrawItem(ByVal sender As Object, ByVal e As System.Windows.Forms.DrawItemEventArgs) Handles TabControlAlbum.DrawItem
         Dim g As Graphics = e.Graphics
         Dim outline As Pen = New Pen(Color.Blue)
-        Dim thisFont As Font
+        Dim thisFont As Font = Nothing
         Dim pageCurrent As TabPage = TabControlAlbum.TabPages(e.Index)
         Dim tabArea As Rectangle = TabControlAlbum.GetTabRect(e.Index)
         'We have to create a new StringFormat object as in other case this will be stretched in a weird way
@@ -385,6 +386,13 @@ Partial Public Class Frm_204
 
         End Select
 
+        outline.Dispose()
+        tabFont.Dispose()
+        selectedBrush.Dispose()
+        unselectedBrush.Dispose()
+        textBrush.Dispose()
+        If thisFont IsNot Nothing Then thisFont.Dispose()
+
     End Sub 'TabControlAlbum_DrawItem
 
     ''' <summary>
@@ -436,7 +444,7 @@ Partial Public Class Frm_204
         End If
 
         ' Only images not marked Deleted count. Two or more always count. Exactly one counts
-        ' only when the first entry in the list is not a resource image. An empty or missing
+        ' only when that one image is not a resource image. An empty or missing
         ' list counts as no images.
         If Not IsNothing(caicX.lstAlbumImages) Then
             If caicX.lstAlbumImages.FindAll(Function(x) x.DatabaseAction <> enumDatabaseAction.Deleted).Count > 0 Then
@@ -444,7 +452,7 @@ Partial Public Class Frm_204
                     blContainsImages = True
                 Else
                     If caicX.lstAlbumImages.FindAll(Function(x) x.DatabaseAction <> enumDatabaseAction.Deleted).Count = 1 And
-                      caicX.lstAlbumImages(0).IsResourceImage = False Then
+                      caicX.lstAlbumImages.Find(Function(x) x.DatabaseAction <> enumDatabaseAction.Deleted).IsResourceImage = False Then
                         blContainsImages = True
                     Else
                         blContainsImages = False

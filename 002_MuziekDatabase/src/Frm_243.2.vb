@@ -540,7 +540,7 @@ Partial Public Class Frm_243
 #Region "Tekstverwerker"
 
     Public Sub subLocalDoPasteText()
-        Dim objTemp As New RichTextBox
+        Using objTemp As New RichTextBox
         If Clipboard.ContainsText Then
             objTemp.Paste()
             If funcRTFCheckImage(objTemp) Then
@@ -549,6 +549,7 @@ Partial Public Class Frm_243
                 rtxtAlbumInformatie.Paste()
             End If
         End If
+        End Using
     End Sub
 
     Private Sub rtxtAlbumInformatie_TextChanged(sender As Object, e As EventArgs) Handles rtxtAlbumInformatie.TextChanged
