@@ -756,8 +756,8 @@ Partial Public Class Frm_204
         Dim sngFontSize As Single
         If Len(tscbTrackFontSize.Text) = 0 Then
             sngFontSize = 8
-        Else
-            sngFontSize = CSng(tscbTrackFontSize.Text)
+        ElseIf Single.TryParse(tscbTrackFontSize.Text, sngFontSize) = False Then
+            sngFontSize = 8
         End If
         rtxtTrackInformatie.Rtf = funcRTFChangeFontOfSelectedText(rtxtTrackInformatie, tscbTrackFont.Text, sngFontSize)
         Me.Cursor = Cursors.Arrow

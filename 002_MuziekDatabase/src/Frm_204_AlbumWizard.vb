@@ -169,8 +169,8 @@ Partial Public Class Frm_204
                         End If
                     End If
 
-                    ' The opposite of language: a missing quality resets to 0, and an empty one
-                    ' keeps the previous value.
+                    ' Unlike language, a missing quality resets to 0, and an empty one also
+                    ' resets to 0.
                     If IsNothing(objFNI.strKwaliteit) = False Then
                         If objFNI.strKwaliteit.Length > 0 Then
                             Dim myQuality As New classTextboxSuggestionListQuality
@@ -180,6 +180,8 @@ Partial Public Class Frm_204
                             Else
                                 intQualityID = myQuality.QUALITY_ID
                             End If
+                        Else
+                            intQualityID = 0
                         End If
                     Else
                         intQualityID = 0
@@ -510,11 +512,11 @@ Partial Public Class Frm_204
         Me.Cursor = Cursors.WaitCursor
         Frm_000.Cursor = Cursors.WaitCursor
         Dim sngFontSize As Single
-        ' An empty size box means 8 pt. Text that CSng cannot convert raises an error.
+        ' An empty size box means 8 pt. Text that is not a number also means 8 pt.
         If Len(tscbAlbumFontSize.Text) = 0 Then
             sngFontSize = 8
-        Else
-            sngFontSize = CSng(tscbAlbumFontSize.Text)
+        ElseIf Single.TryParse(tscbAlbumFontSize.Text, sngFontSize) = False Then
+            sngFontSize = 8
         End If
         ' The whole Rtf is replaced by the result, which carries the new font on the selection.
         rtxtAlbumInformatie.Rtf = funcRTFChangeFontOfSelectedText(rtxtAlbumInformatie, tscbAlbumFont.Text, sngFontSize)
@@ -532,8 +534,8 @@ Partial Public Class Frm_204
 
         If Len(tscbAlbumFontSize.Text) = 0 Then
             sngFontSize = 8
-        Else
-            sngFontSize = CSng(tscbAlbumFontSize.Text)
+        ElseIf Single.TryParse(tscbAlbumFontSize.Text, sngFontSize) = False Then
+            sngFontSize = 8
         End If
         rtxtAlbumInformatie.Rtf = funcRTFChangeFontOfSelectedText(rtxtAlbumInformatie, tscbAlbumFont.Text, sngFontSize)
         Me.Cursor = Cursors.Arrow
