@@ -178,8 +178,8 @@ Partial Public Class Frm_204
         Dim blAddNewTrackToList As Boolean
         Dim subsq As classTextboxSuggestionListArtist
 
-        ' The flag is set once here and carried from row to row. A row that neither matches nor
-        ' finds a lower track number reuses the previous row's decision.
+        ' The flag is set here and set again at the start of each row, so a row that does not
+        ' match is added.
         blAddNewTrackToList = True
 
 
@@ -226,6 +226,7 @@ Partial Public Class Frm_204
                         ' then stops lower entries from switching back to adding.
                         Dim intTrackIndex As Integer = 0
                         Dim blSameDiscAndTrackNumber As Boolean = False
+                        blAddNewTrackToList = True
 
                         'we now loop through the collection from "bottom" to "top"
                         For x = lstOfTracks.Count - 1 To i Step -1
@@ -320,7 +321,7 @@ Partial Public Class Frm_204
         End Select
 
         ' List.Sort is not stable, so entries with equal keys may change places.
-        lstOfTracks.Sort(Function(x, y) x.intSortDiscAndTrackNumber.CompareTo(y.intSortDiscAndTrackNumber))
+        lstOfTracks.Sort(Function(x, y) If(x.intDiscNumber <> y.intDiscNumber, x.intDiscNumber.CompareTo(y.intDiscNumber), x.intTrackNumber.CompareTo(y.intTrackNumber)))
 
         ' Placeholders are added only when the list is still empty. There is one per disc or side,
         ' each with track 1, so disc 3 gets key "31", and a count of 0 adds nothing.
