@@ -294,6 +294,7 @@ Partial Public Class Frm_203
                         Else
                             intUitvoeringID = autVersion.UITVOERING_ID
                             txtUitvoering.Text = autVersion.UITVOERING
+                            txtUitvoering.Tag = autVersion.UITVOERING
                         End If
                     Else
                         Dim _strVersion As String = ns_Functions.DoDeleteHaakje(txtUitvoering.Text)

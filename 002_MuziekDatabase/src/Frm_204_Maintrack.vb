@@ -277,9 +277,9 @@ Partial Public Class Frm_204
 
                         For Each rolCredit As classTrackCreditRoleItem In Credit.ListOfRollen.FindAll(Function(x) Not x.DatabaseAction = enumDatabaseAction.Deleted)
                             ' The separator is left out only for the role whose RoleID equals that
-                            ' of the last entry in ListOfRollen, including entries flagged
+                            ' of the last entry in ListOfRollen that is not flagged
                             ' Deleted.
-                            If Not rolCredit.RoleID = Credit.ListOfRollen(Credit.ListOfRollen.Count - 1).RoleID Then
+                            If Not rolCredit.RoleID = Credit.ListOfRollen.FindLast(Function(x) Not x.DatabaseAction = enumDatabaseAction.Deleted).RoleID Then
                                 strCredit = strCredit & rolCredit.Role & ", "
                             Else
                                 strCredit = strCredit & rolCredit.Role
@@ -375,6 +375,7 @@ Partial Public Class Frm_204
                         Else
                             intTrackUitvoeringID = objTXTVersie.UITVOERING_ID
                             txtTrackUitvoering.Text = objTXTVersie.UITVOERING
+                            txtTrackUitvoering.Tag = objTXTVersie.UITVOERING
                         End If
                     Else
                         strConvertedValue = DoDeleteHaakje(txtTrackUitvoering.Text)
