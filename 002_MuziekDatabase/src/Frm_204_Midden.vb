@@ -312,7 +312,7 @@ Partial Public Class Frm_204
             & ", TBL_503.MOOD = """ & SqlTekst(NZ_str(cbTrackMood.Text, "")) & """" _
             & ", TBL_503.TRACKINFO = """ & NZ_str(DoDeleteHaakje(rtxtTrackInformatie.Rtf), "") & """" _
             & ", TBL_503.DATUM_WIJZIG = """ & strNow & """"
-        If Not IsNothing(strHDAPath) Or Not IsNothing(strHDAFileName) Then
+        If Not IsNothing(strHDAPath) AndAlso Not IsNothing(strHDAFileName) Then
             If strHDAPath.Length > 0 And strHDAFileName.Length > 0 Then
                 strSQL = strSQL & ", TBL_503.HDA_BESTAND_LOCATIE = """ & SqlTekst(strHDAPath) & """, TBL_503.HDA_BESTAND_NAAM = """ & SqlTekst(strHDAFileName.Normalize) & """"
             Else
