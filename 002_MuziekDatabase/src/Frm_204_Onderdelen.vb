@@ -136,6 +136,7 @@ Partial Public Class Frm_204
                 ' ExecuteReader fails on a closed connection.
                 Dim comAccessCommand As New OleDb.OleDbCommand(strSqlString_1, pub_MDB_DatabaseVerbinding)
                 Dim comAccessRecords As OleDb.OleDbDataReader = comAccessCommand.ExecuteReader(CommandBehavior.Default)
+                Try
 
                 ' With no row for this TRACK_ID the loop never runs and blResult keeps its default
                 ' False, so a missing record is reported as unmodified. With several rows, each
@@ -403,9 +404,11 @@ Partial Public Class Frm_204
                     End While
                 End If
 
+                Finally
                 ' Closing the reader releases the shared Access connection for the next command
                 ' that uses it.
                 comAccessRecords.Close()
+                End Try
 
             ElseIf pub_DB_Server_Type = "MySQL" Then
 
@@ -414,6 +417,7 @@ Partial Public Class Frm_204
                 ' result.
                 Dim comMySqlCommand As New MySql.Data.MySqlClient.MySqlCommand(strSqlString_1, pub_MySQL_DatabaseVerbinding)
                 Dim comSqlRecords As MySql.Data.MySqlClient.MySqlDataReader = comMySqlCommand.ExecuteReader(CommandBehavior.Default)
+                Try
 
                 ' As in the Access branch, a missing row gives False, and with several rows the
                 ' last row read decides.
@@ -638,9 +642,11 @@ Partial Public Class Frm_204
                     End While
                 End If
 
+                Finally
                 ' A MySqlConnection allows only one open reader at a time, so this Close must
                 ' happen before the shared connection runs any other command.
                 comSqlRecords.Close()
+                End Try
 
             End If
 
