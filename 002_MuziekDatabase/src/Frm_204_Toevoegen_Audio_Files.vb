@@ -300,6 +300,13 @@ Partial Public Class Frm_204
         Dim listDCI As List(Of class_DiscogsGetCollectionItem)
         Dim intListCounter As Integer
 
+        Try
+            intListCounter = CInt(txtDiscogsReleaseCode.Text)
+        Catch ex As Exception
+            ErrorHandling(30050, Me.Text, Me, "")
+            Exit Sub
+        End Try
+
         Me.Cursor = Cursors.WaitCursor
         Frm_000.Cursor = Cursors.WaitCursor
 

@@ -386,6 +386,14 @@ Partial Public Class Frm_243
         Dim blAdd As Boolean = False
         Dim dcgt As New class_DiscogsGetCollectionItem
         Dim detector As Integer
+        Dim intReleaseCode As Integer
+
+        Try
+            intReleaseCode = CInt(txtDiscogsReleaseCode.Text)
+        Catch ex As Exception
+            ErrorHandling(30050, Me.Text, Me, "")
+            Exit Sub
+        End Try
 
         Me.Cursor = Cursors.WaitCursor
         Frm_000.Cursor = Cursors.WaitCursor
