@@ -78,6 +78,7 @@ Partial Public Class Frm_204
             'Tevens de eventueel ingevoegde AUDIO_FRAGMENT ID verwijderen
             strSQL = "UPDATE TBL_503 SET TBL_503.SOUND_ID = null WHERE TBL_503.TRACK_ID = " & intTrackID
             qryRunSQL(strSQL, pub_DB_Server_Type, "Frm_204.subLocalSaveAudioFragmenten")
+            intSoundID = 0
         End If
     End Sub
     ''' <summary>
