@@ -103,8 +103,12 @@ Partial Public Class Frm_243
 
             Case 1
                 'Error
+                Me.Cursor = Cursors.Arrow
+                Frm_000.Cursor = Cursors.Arrow
             Case 2
                 'No connection
+                Me.Cursor = Cursors.Arrow
+                Frm_000.Cursor = Cursors.Arrow
         End Select
 
     End Sub
