@@ -95,6 +95,7 @@ Partial Public Class Frm_325
                     ' points through ALIAS_ARTIEST_ID at the artist being edited (intArtiestID).
                     Call qryRunSQL(strQuery, pub_DB_Server_Type, "Not specified")
                     lngNewNumber = lngNewNumber + 1
+                    intCreatedAliasCounter = intCreatedAliasCounter + 1S
                 Next Alias_x
             ElseIf pub_DB_Server_Type = "MySQL" Then
                 strValueClause = ""
@@ -111,6 +112,7 @@ Partial Public Class Frm_325
                     strValueClause = strValueClause & _
                                 "( " & lngNewNumber & ", """ & Replace(Alias_x.ArtistAliasName, """", """""") & """, TRUE, " & intArtiestID & " ), "
                     lngNewNumber = lngNewNumber + 1
+                    intCreatedAliasCounter = intCreatedAliasCounter + 1S
 
                 Next Alias_x
                 'Strip off last comma and space
@@ -473,6 +475,12 @@ Partial Public Class Frm_325
                     End If
             End Select
         End If
+
+        If fntTab IsNot Nothing Then fntTab.Dispose()
+        sfTab.Dispose()
+        brushSelected.Dispose()
+        brushBackground.Dispose()
+        brushText.Dispose()
 
     End Sub
 
