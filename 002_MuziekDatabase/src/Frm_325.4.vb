@@ -90,9 +90,9 @@ Partial Public Class Frm_325
                 blMainRecord = True
             End If
         ElseIf varLookupResult.intReturnvalue = 1 Then
-
+            Exit Sub
         ElseIf varLookupResult.intReturnvalue = 2 Then
-
+            Exit Sub
         End If
 
         If pub_DB_Server_Type = "MDB" Then
@@ -250,9 +250,9 @@ Partial Public Class Frm_325
                 blMainRecord = True
             End If
         ElseIf varLookupResult.intReturnvalue = 1 Then
-
+            Exit Sub
         ElseIf varLookupResult.intReturnvalue = 2 Then
-
+            Exit Sub
         End If
 
         If pub_DB_Server_Type = "MDB" Then
