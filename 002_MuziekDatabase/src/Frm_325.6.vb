@@ -318,14 +318,14 @@ Partial Public Class Frm_325
                     _ArtistImageLocation = FileSecondsSinceUnixEpoch & ".jpeg"
                     _PictureboxArtistImage.Image.Save(strArtistImageFolder & FileSecondsSinceUnixEpoch & ".jpeg", Drawing.Imaging.ImageFormat.Jpeg)
 
+                    _ButtonArtistImageAdd.Enabled = False
+                    _ButtonArtistImageDelete.Enabled = True
+                    _ButtonArtistImageSelect.Enabled = False
+
                 Catch ex As Exception
                     Me.Cursor = Cursors.Arrow
                     ErrorHandling(30275, _FormTitle, _CallingForm, "")
                 End Try
-
-                _ButtonArtistImageAdd.Enabled = False
-                _ButtonArtistImageDelete.Enabled = True
-                _ButtonArtistImageSelect.Enabled = False
             Else
                 ' When no image folder is set, nothing is downloaded and the buttons are left as
                 ' they were.
@@ -443,8 +443,8 @@ Partial Public Class Frm_325
                     ' "the beatles" is changed to "The Beatles".
                     If txtArtiest.Text.ToUpper <> txtArtiest.Tag.ToString.ToUpper Then
                         strArtistNameOld = CStr(txtArtiest.Tag)
-                        strArtistNameNew = txtArtiest.Text
                         txtArtiest.Text = DoTekstConversie(txtArtiest.Text, intGlobalTxtConvert_Artist_ArtistName)
+                        strArtistNameNew = txtArtiest.Text
                         txtArtiest.Tag = txtArtiest.Text
                         blArtistNameHasChanged = True
 
