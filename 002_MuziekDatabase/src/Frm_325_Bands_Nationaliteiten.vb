@@ -520,10 +520,10 @@ Partial Public Class Frm_325
 
                         itmFoundAlbumOrTrackCredit.ListOfCredits.Add(ItemToAdd)
 
-                        ' A count of 1 right after the Add means the current credit had no items
-                        ' of its own left, so the whole credit is marked Deleted instead of
+                        ' When every item of the current credit is flagged Deleted, it had no
+                        ' items of its own left, so the whole credit is marked Deleted instead of
                         ' Updated.
-                        If itmFoundAlbumOrTrackCredit.ListOfCredits.Count = 1 Then
+                        If itmFoundAlbumOrTrackCredit.ListOfCredits.TrueForAll(Function(itmItem) itmItem.DatabaseAction = enumDatabaseAction.Deleted) Then
 
                             ' This is the last role in the collection of roles.
                             itmFoundAlbumOrTrackCredit.DatabaseAction = enumDatabaseAction.Deleted
