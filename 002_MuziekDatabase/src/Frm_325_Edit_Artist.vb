@@ -69,11 +69,12 @@ Partial Public Class Frm_325
                         newAlbumTreenode = _TreeNode
                     End If
 
-                    ' Starts at 1 so that a first row on disc 1 reuses the node made above. Each
+                    ' Starts at the first row's disc when a disc node was made above, so the first
+                    ' row reuses that node, and at 1 otherwise. Each
                     ' later row is compared with the previous row's disc, and any change appends
                     ' another disc node under the album, whatever COUNT_OF_DISCS_OR_SIDES said. A
                     ' null disc counts as 1.
-                    Dim lngCounter2 As Short = 1
+                    Dim lngCounter2 As Short = If(newAlbumTreenode Is _TreeNode, 1, NZ_int(dr.Item("DISC_OR_SIDE"), 1))
 
                     For Each dr2 As DataRow In ds.dsResults.Tables(0).Rows
                         If lngCounter2 <> NZ_int(dr2.Item("DISC_OR_SIDE"), 1) Then
@@ -163,6 +164,19 @@ Partial Public Class Frm_325
             blAliasEditing = False
         End If
     End Sub
+
+    <DllImport("user32.dll")>
+    Private Shared Function DestroyIcon(ByVal hIcon As IntPtr) As Boolean
+    End Function
+
+    Private Function funcLocalIconFromImage(ByVal strKey As String) As Icon
+        Dim hIcon As IntPtr = CType(ilFormIcon.Images(strKey), Bitmap).GetHicon
+        Dim icoTemp As Icon = System.Drawing.Icon.FromHandle(hIcon)
+        Dim icoResult As Icon = CType(icoTemp.Clone(), Icon)
+        icoTemp.Dispose()
+        If Environment.OSVersion.Platform = PlatformID.Win32NT Then DestroyIcon(hIcon)
+        Return icoResult
+    End Function
 
     Private Sub Frm_325_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         txtArtiest.CausesValidation = False
@@ -266,7 +280,7 @@ Partial Public Class Frm_325
         If FormMode = enumFormMode.Add Then 'Toevoegmodus
             strFormTitle = "Artiest toevoegen"
             Me.Text = strFormTitle
-            Me.Icon = System.Drawing.Icon.FromHandle(CType(ilFormIcon.Images("artist_add"), Bitmap).GetHicon)
+            Me.Icon = funcLocalIconFromImage("artist_add")
 
             chkArtistVerified.Visible = False
             btnChangeArtiestType.Visible = False
@@ -301,7 +315,7 @@ Partial Public Class Frm_325
 
             strFormTitle = "Artiest bewerken"
             Me.Text = strFormTitle
-            Me.Icon = System.Drawing.Icon.FromHandle(CType(ilFormIcon.Images("artist_edit"), Bitmap).GetHicon)
+            Me.Icon = funcLocalIconFromImage("artist_edit")
 
             chkArtistVerified.Visible = False
             btnChangeArtiestType.Visible = True
@@ -341,7 +355,7 @@ Partial Public Class Frm_325
 
             strFormTitle = "Artiest bewerken"
             Me.Text = strFormTitle
-            Me.Icon = System.Drawing.Icon.FromHandle(CType(ilFormIcon.Images("artist_edit"), Bitmap).GetHicon)
+            Me.Icon = funcLocalIconFromImage("artist_edit")
 
             chkArtistVerified.Visible = True
             btnChangeArtiestType.Visible = True
