@@ -9,6 +9,8 @@ Imports MuziekDatabase.MuziekDatabase.Functions
 Partial Public Class Frm_351
     Inherits System.Windows.Forms.Form
 
+    Private intLastDosExitCode As Integer
+
 
     Public Sub DoInitializeForm()
         'Statistieken
@@ -203,6 +205,8 @@ Partial Public Class Frm_351
         ' permanent set to True, the /K switch keeps cmd running after the command, so this call
         ' does not return until that process ends.
         process.WaitForExit()
+        intLastDosExitCode = process.ExitCode
+        process.Dispose()
 
     End Sub
     Private Sub btnBackupMaken_Click(sender As Object, e As EventArgs) Handles btnBackupMaken.Click
@@ -218,11 +222,17 @@ Partial Public Class Frm_351
             pub_MDB_DatabaseVerbinding.Close()
 
             'Nu de databse zipen
-            Using Zip As ZipArchive = ZipFile.Open(strTemlBackUpLocation & GetBackupBestandsNaam, ZipArchiveMode.Update)
-                Zip.CreateEntryFromFile(pub_DB_ConnectionString, Path.GetFileName(pub_DB_ConnectionString), CompressionLevel.Optimal)
-            End Using
-
-            pub_MDB_DatabaseVerbinding.Open()
+            Try
+                Using Zip As ZipArchive = ZipFile.Open(strTemlBackUpLocation & GetBackupBestandsNaam, ZipArchiveMode.Update)
+                    Zip.CreateEntryFromFile(pub_DB_ConnectionString, Path.GetFileName(pub_DB_ConnectionString), CompressionLevel.Optimal)
+                End Using
+            Catch
+                Me.Cursor = Cursors.Arrow
+                Frm_000.Cursor = Cursors.Arrow
+                Throw
+            Finally
+                pub_MDB_DatabaseVerbinding.Open()
+            End Try
 
         ElseIf pub_DB_Server_Type = "MySQL" Then
 
@@ -245,6 +255,13 @@ Partial Public Class Frm_351
             strExeArguments = "-h """ & Replace(pub_DB_Host, """", "") & """ -P " & pub_DB_Port & " -u usr_bu -p""BACKUP_PASSWORD"" """ & Replace(pub_DB_DatabaseName, """", "") & """ > """ & Path.GetTempPath & strBackUpNameDB & """"
             'Commando uitvoeren in DOS
             RunDosCommand(strExeName, strExeArguments, False)
+            If intLastDosExitCode <> 0 Then
+                File.Delete(Path.GetTempPath & "\" & strBackUpNameDB)
+                Me.Cursor = Cursors.Arrow
+                Frm_000.Cursor = Cursors.Arrow
+                MessageBox.Show(Me, "De back-up is mislukt.", Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                Exit Sub
+            End If
             '-- Vervolgens zip toevoegen
             'Sql-bestand toevoegen aan zip en zip opslaan.
             Using zip As ZipArchive = ZipFile.Open(strTemlBackUpLocation & strZipName, ZipArchiveMode.Update)
@@ -398,6 +415,7 @@ Partial Public Class Frm_351
             strNewConnectionstring = destPath & Path.GetFileName(entry.FullName)
             Exit For
         Next
+        zip1.Dispose()
 
         Return strNewConnectionstring
 
