@@ -10,6 +10,7 @@ Partial Public Class Frm_351
         Dim drResult As DataRow
         Dim lngUnusedAttributes As New List(Of Integer)
         Dim dsOutput As New qryOutputDataSet
+        Dim blQueryFailed As Boolean = False
 
         Dim strReturnMessage As String
 
@@ -33,13 +34,16 @@ Partial Public Class Frm_351
                 ' This only happens on success.
                 dsOutput.dsResults.Dispose()
 
-            ' The lost connection is only recorded in a flag kept outside this method. The method
-            ' carries on and reports whatever ids it has already collected.
+            ' The lost connection is recorded in a flag kept outside this method. The method
+            ' carries on, and the report at the end shows that the check failed.
             Case qryGetDataSetResult.ConnectToDBLost
                 blDatabaseConnectionLost = True
+                blQueryFailed = True
 
-            ' A rejected query changes nothing here. The list keeps its current contents.
+            ' A rejected query leaves the list as it is, and the report at the end shows that the
+            ' check failed.
             Case qryGetDataSetResult.Rejected
+                blQueryFailed = True
 
         End Select
 
@@ -52,8 +56,8 @@ Partial Public Class Frm_351
             strQuery = "SELECT TBL_111.FILM_ID FROM TBL_111 LEFT JOIN TBL_503 ON TBL_111.FILM_ID = TBL_503.FILM_ID " &
                        " WHERE TBL_503.FILM_ID IS NULL AND TBL_111.FILM_ID IN (" & String.Join(",", lngUnusedAttributes.ToArray) & ");"
             ' The list is replaced before the query runs. If this query fails or is rejected, the
-            ' list stays empty, so the method reports no unused films and deletes nothing, even if
-            ' the first pass found some.
+            ' list stays empty, so nothing is deleted, and the report at the end shows that the
+            ' check failed.
             lngUnusedAttributes = New List(Of Integer)
             dsOutput = New qryOutputDataSet
             dsOutput = qryGetDataSet(strQuery, blConnectStatus, pub_DB_Server_Type, "Not specified")
@@ -69,8 +73,10 @@ Partial Public Class Frm_351
 
                 Case qryGetDataSetResult.ConnectToDBLost
                     blDatabaseConnectionLost = True
+                    blQueryFailed = True
 
                 Case qryGetDataSetResult.Rejected
+                    blQueryFailed = True
 
             End Select
         End If
@@ -113,8 +119,13 @@ Partial Public Class Frm_351
             End If
         End If
 
+        If blQueryFailed Then
+            pbFilm.Image = My.Resources.Resources.MessageboxIconInformation
+            strReturnMessage = "Controle op ongebruikte films mislukt."
+        End If
+
         ' The label and icon are set for both actions. The information icon means candidates were
-        ' found or deleted, and the green check means none were.
+        ' found or deleted, or a query failed, and the green check means none were.
         lblFilm.Text = strReturnMessage
         pbFilm.Visible = True
 
