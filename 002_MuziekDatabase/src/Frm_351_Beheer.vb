@@ -237,6 +237,7 @@ Partial Public Class Frm_351
                         ' Kept so a group split across pages gets its header repeated with
                         ' "(vervolg)" at the top of the next page.
                         strLastPrinterHeader = lp.strValue1 & " (vervolg)"
+                        blNextPage = False
 
                         'Precalculate the width for every value in the colum and adjust the xPosValue accordingly
                         i = i_found + 1
@@ -292,7 +293,8 @@ Partial Public Class Frm_351
                         Dim xPosData, xPosDataTotaal As Single
 
                         ' blNextPage is set only when another page was requested, so the
-                        ' continuation header appears once, before the first item on the new page.
+                        ' continuation header appears once, before the first item on a new page
+                        ' that does not start with a header.
                         If blNextPage = True Then
                             e.Graphics.DrawString(strLastPrinterHeader, objHeaderFont, Brushes.Black, xPos, yPos, New StringFormat())
                             intLetterhoogte = objHeaderFont.GetHeight(e.Graphics)
@@ -306,6 +308,8 @@ Partial Public Class Frm_351
                         If xPosValue > e.PageBounds.Width - 200 Then
                             'Foutief bovengrens overschreden
                             xPosValue = 0
+                            xPosData = xPos + 250
+                            xPosDataTotaal = xPosData + 70
                         ElseIf xPosValue <= xPos + 250 Then
                             'Foutief ondergrens overschreden, stel de waarde opnieuw in
                             xPosValue = xPos + 250
@@ -393,6 +397,11 @@ Partial Public Class Frm_351
             e.HasMorePages = False
         End If
         intLastH = i_LastH
+
+        objFont.Dispose()
+        objHeaderFont.Dispose()
+        objTitleFont.Dispose()
+        objSignatureFont.Dispose()
     End Sub
 
 
@@ -560,6 +569,7 @@ Partial Public Class Frm_351
                 End While
             End If
             AccountsMySQLRecordSet.Close()
+            oMySQLConnectionAccounts.Close()
 
         End If
     End Sub
@@ -615,8 +625,6 @@ Partial Public Class Frm_351
                     Else
                         blDropDatabaseSuccess = False
                     End If
-                End If
-
                 If blDropDatabaseSuccess = True Then
                     SelectedDatabaseItem.Remove()
 
@@ -625,6 +633,7 @@ Partial Public Class Frm_351
                 Else
                     Me.Cursor = Cursors.Arrow
                     CustomMessagebox(Me.Text, Me, "Er heeft zich een fout voorgedaan ...", enumButtonType.TypeOK, enumIconType.TypeInformation)
+                End If
                 End If
             ElseIf SelectedDatabaseItem.Tag = "CONNECTED" Then
                 CustomMessagebox(Me.Text, Me, "De database" & vbNewLine & SelectedDatabaseItem.Text & vbNewLine & "kan niet verwijderd worden omdat deze nu geopend is.", enumButtonType.TypeOK, enumIconType.TypeInformation)
@@ -643,7 +652,7 @@ Partial Public Class Frm_351
         ' or a comment before the keyword is rejected.
         Dim strCommand As String = Strings.Left(txtSQL.Text, 6).ToUpper
         ' This single-line text is what the MDB branch sends.
-        Dim strEditedSQl As String = txtSQL.Text.Replace(vbCr, "").Replace(vbLf, "").Replace(vbCrLf, "")
+        Dim strEditedSQl As String = txtSQL.Text.Replace(vbCrLf, " ").Replace(vbCr, " ").Replace(vbLf, " ")
 
         ' Only statements starting with INSERT, DELETE or UPDATE run, and only after the user
         ' confirms. SELECT gets its own message.
@@ -652,7 +661,7 @@ Partial Public Class Frm_351
                 If pub_DB_Server_Type = "MDB" Then
                     Try
                         Dim MDB_MDBCmd As OleDbCommand
-                        Dim intNumberOfRecords As Int16
+                        Dim intNumberOfRecords As Integer
 
                         MDB_MDBCmd = New OleDbCommand(strEditedSQl, pub_MDB_DatabaseVerbinding)
                         intNumberOfRecords = MDB_MDBCmd.ExecuteNonQuery
@@ -671,7 +680,7 @@ Partial Public Class Frm_351
                 ElseIf pub_DB_Server_Type = "MySQL" Then
                     Try
                         Dim MySQL_MyCmd As MySqlCommand
-                        Dim intNumberOfRecords As Int16
+                        Dim intNumberOfRecords As Integer
                         strEditedSQl = Replace(strEditedSQl, "\", "\\")
                         MySQL_MyCmd = New MySqlCommand(txtSQL.Text, pub_MySQL_DatabaseVerbinding)
                         intNumberOfRecords = MySQL_MyCmd.ExecuteNonQuery
