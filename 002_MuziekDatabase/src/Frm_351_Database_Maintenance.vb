@@ -62,6 +62,7 @@ Partial Public Class Frm_351
         Dim strPassword As String
         Dim strHostedMySQLDatabaseUser As String
         Dim isHostedMySQLDatabase As Boolean
+        Dim blOriginalDBIsReopened As Boolean
 
         ' Snapshot of the active configuration. The rollback below writes these values back to the
         ' globals and to My.Settings. The active connection is closed so the backup file can be
@@ -115,13 +116,18 @@ Partial Public Class Frm_351
 
                 ' ZipFile.ExtractToDirectory throws an IOException when an extracted file already
                 ' exists in the target folder.
-                ZipFile.ExtractToDirectory(strTemlBackUpLocation & strSelectedBackUp, Path.GetFullPath(strNewLocation))
-                strNewDBLocation = GetNewConnectionStringFromBackUp(Path.GetFullPath(strTemlBackUpLocation & strSelectedBackUp), Path.GetFullPath(strNewLocation))
+                Try
+                    ZipFile.ExtractToDirectory(strTemlBackUpLocation & strSelectedBackUp, Path.GetFullPath(strNewLocation))
+                    strNewDBLocation = GetNewConnectionStringFromBackUp(Path.GetFullPath(strTemlBackUpLocation & strSelectedBackUp), Path.GetFullPath(strNewLocation))
 
-                Cursor = Cursors.Arrow
-                Refresh()
-                blSourceDBConnectionIsOpened = funcOpenConnectionWithDatabase("MDB", strNewDBLocation,
-                                                                              "", "", "", "", "", "", Me)
+                    Cursor = Cursors.Arrow
+                    Refresh()
+                    blSourceDBConnectionIsOpened = funcOpenConnectionWithDatabase("MDB", strNewDBLocation,
+                                                                                  "", "", "", "", "", "", Me)
+                Catch ex As IOException
+                    Cursor = Cursors.Arrow
+                    blSourceDBConnectionIsOpened = False
+                End Try
                 If blSourceDBConnectionIsOpened Then
                     If Check_DB_Format("MDB") Then
                         blBackUpIsAccessFile = True
@@ -246,10 +252,10 @@ Partial Public Class Frm_351
                 'Het is niet gelukt om de database te openenen
                 'brenmg. terug naar de oorspronkelijke situatie.
                 If strServerType = "MDB" Then
-                    funcOpenConnectionWithDatabase("MDB", strOriginalDBLocation,
+                    blOriginalDBIsReopened = funcOpenConnectionWithDatabase("MDB", strOriginalDBLocation,
                                                "", "", "", "", "", "", Me)
                 ElseIf strServerType = "MySQL" Then
-                    funcOpenConnectionWithDatabase("MySQL", "", strHost,
+                    blOriginalDBIsReopened = funcOpenConnectionWithDatabase("MySQL", "", strHost,
                                                strPort, strDatabaseName, strUser,
                                                strPassword, strGlobalCloudServerIPAddress, Me)
                 End If
@@ -279,9 +285,9 @@ Partial Public Class Frm_351
 
                 My.Settings.Save()
 
-                ' After the rollback the original database is connected again, so the desktop may
-                ' be reopened.
-                blConnectStatus = True
+                ' The desktop may be reopened only when the rollback connected the original
+                ' database again.
+                blConnectStatus = blOriginalDBIsReopened
 
                 DoInitializeForm()
 
@@ -330,10 +336,6 @@ Partial Public Class Frm_351
             Cursor = Cursors.WaitCursor
             Frm_000.Cursor = Cursors.WaitCursor
 
-            ' The dump is extracted into the temp folder. ExtractToDirectory throws when a file
-            ' with the same name is already there.
-            ZipFile.ExtractToDirectory(_File, Path.GetTempPath)
-
             ' Only the first archive entry is taken as the dump file. An empty archive leaves
             ' DatabaseName unset.
             Using archive As ZipArchive = ZipFile.OpenRead(_File)
@@ -342,6 +344,13 @@ Partial Public Class Frm_351
                     Exit For
                 Next
             End Using
+
+            ' The dump is extracted into the temp folder. ExtractToDirectory throws when a file
+            ' with the same name is already there, so a leftover dump is removed first.
+            If File.Exists(DatabaseName) Then
+                File.Delete(DatabaseName)
+            End If
+            ZipFile.ExtractToDirectory(_File, Path.GetTempPath)
 
             ' The password is wrapped in double quotes within the connection string. Pooling=false
             ' keeps this connection out of the connection pool.
@@ -358,6 +367,9 @@ Partial Public Class Frm_351
                 blCloudDatabaseConnectionIsSuccesfullyOpened = True
             Catch ex As Exception
                 blCloudDatabaseConnectionIsSuccesfullyOpened = False
+                Cursor = Cursors.Arrow
+                Frm_000.Cursor = Cursors.Arrow
+                CustomMessagebox(strCaption, Me, ex.Message, enumButtonType.TypeOK, enumIconType.TypeError)
             End Try
 
             If blCloudDatabaseConnectionIsSuccesfullyOpened Then
@@ -374,6 +386,7 @@ Partial Public Class Frm_351
 
                 strSQL = "CREATE DATABASE `" & Replace(pub_DB_DatabaseName, "`", "``") & "`;"
                 ExecuteSQL(strSQL, MySQLConnection)
+                MySQLConnection.Dispose()
 
                 Dim Exe As String = "mysql.exe"
                 ' The mysql client expects the password directly after -p with no space. The dump
@@ -415,6 +428,9 @@ Partial Public Class Frm_351
                             ' runs.
                             FrmDBUpgrade.TopMost = True
                             FrmDBUpgrade.ShowDialog()
+                            If FrmDBUpgrade.DialogResult <> DialogResult.OK Then
+                                blConnectStatus = False
+                            End If
                         Else
                             Cursor = Cursors.Arrow
                             blConnectStatus = False
@@ -432,17 +448,26 @@ Partial Public Class Frm_351
 
 
 
-                    ' These steps, including the success message, run after every version outcome
-                    ' above, also after one that reported an error.
-                    subHashCloudDatabasePassword(pub_DB_User, pub_DB_Password)
+                    ' These steps, including the success message, run only when the version
+                    ' outcome above left the connection usable.
+                    If blConnectStatus Then
+                        subHashCloudDatabasePassword(pub_DB_User, pub_DB_Password)
 
-                    subParameterLoadFromConfigTable()
-                    ParameterCheckAndConvert()
-                    subOpenMuziekDatabaseDesktop()
-                    DoInitializeForm()
-                    Cursor = Cursors.Arrow
-                    Frm_000.Cursor = Cursors.Arrow
-                    CustomMessagebox(Text, Me, "De back-up is succesvol teruggezet!", enumButtonType.TypeOK, enumIconType.TypeInformation)
+                        subParameterLoadFromConfigTable()
+                        ParameterCheckAndConvert()
+                        subOpenMuziekDatabaseDesktop()
+                        DoInitializeForm()
+                        Cursor = Cursors.Arrow
+                        Frm_000.Cursor = Cursors.Arrow
+                        If intLastDosExitCode = 0 Then
+                            CustomMessagebox(Text, Me, "De back-up is succesvol teruggezet!", enumButtonType.TypeOK, enumIconType.TypeInformation)
+                        Else
+                            MessageBox.Show(Me, "Het terugzetten van de back-up is mislukt.", Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                        End If
+                    Else
+                        Cursor = Cursors.Arrow
+                        Frm_000.Cursor = Cursors.Arrow
+                    End If
                 Else
                     Cursor = Cursors.Arrow
                     blConnectStatus = False
