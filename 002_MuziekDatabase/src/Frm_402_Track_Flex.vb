@@ -13,6 +13,7 @@ Partial Public Class Frm_402
     Private Sub cbSourceFolder_TextChanged(sender As Object, e As EventArgs) Handles cbSourceFolder.TextChanged, cbSourceFolder.SelectedIndexChanged
         Dim _pntNodeKey As TreeNode
         trvwFolders.Nodes.Clear()
+        MyHDAFolderCollection.Clear()
         Dim _intCounter As Integer = 0
         ' The source folder is found by its abbreviated label, so each abbreviation has to map
         ' back to exactly one folder.
@@ -144,13 +145,19 @@ Partial Public Class Frm_402
                 Me.Label3.Visible = False
                 Me.pgb2.Visible = False
                 Me.lstvSelectedFiles.Visible = True
-                subLocalProcesSelectedFiles()
+                If lstMainSelectedFiles.Count > 0 Then
+                    subLocalProcesSelectedFiles()
+                End If
             Else
                 If lstNewHarddiskAudioTracksFromFrm_411.Count > 0 Then
                     Me.lblFileNameImportHint.Visible = False
                     Me.Label3.Visible = False
                     Me.pgb2.Visible = False
                     Me.lstvSelectedFiles.Visible = True
+                    lstMainSelectedFiles.Clear()
+                    MyHDAListWorking.Clear()
+                    MyHDAListError.Clear()
+                    Me.lstvSelectedFiles.Items.Clear()
                     lstMainSelectedFiles.AddRange(lstNewHarddiskAudioTracksFromFrm_411.ToArray)
                     subLocalProcesSelectedFiles()
                 End If
@@ -427,7 +434,7 @@ Partial Public Class Frm_402
                 _strucHDABestandBestaatAl.ERROR_ALREADY_EXISTS_IN_DB = True
                 _strucHDABestandBestaatAl.ERROR_BNI = False
                 _strucHDABestandBestaatAl.ERROR_NO_AUDIOFILE = False
-                _strucHDABestandBestaatAl.ERROR_NOT_IN_SOURCEFOLDER = True
+                _strucHDABestandBestaatAl.ERROR_NOT_IN_SOURCEFOLDER = False
                 _strucHDABestandBestaatAl.ERROR_PATH_TOO_LONG = False
                 _strucHDABestandBestaatAl.ERROR_FILE_NOT_SELECTED_BY_USER = False
                 MyHDAListError.Add(_strucHDABestandBestaatAl)
@@ -571,7 +578,7 @@ Partial Public Class Frm_402
         Else
             _strInitialDirectory = My.Computer.FileSystem.SpecialDirectories.MyMusic
         End If
-        Dim _lstDefaultFolders() As String = Directory.GetDirectories(_strInitialDirectory, "*.", SearchOption.TopDirectoryOnly)
+        Dim _lstDefaultFolders() As String = Directory.GetDirectories(_strInitialDirectory, "*", SearchOption.TopDirectoryOnly)
         If _lstDefaultFolders.Length = 0 Then
             FolderBrowserDialog1.SelectedPath = _strInitialDirectory
         Else
@@ -579,6 +586,7 @@ Partial Public Class Frm_402
         End If
         FolderBrowserDialog1.ShowNewFolderButton = False
         FolderBrowserDialog1.Description = "Map voor te importeren bestandsnamen ..."
+        OpenFileDialog1.InitialDirectory = _strInitialDirectory
         Dim _result As DialogResult = OpenFileDialog1.ShowDialog()
         ' After OK the dialog returns at least one file, which the processing step needs.
         If _result = Windows.Forms.DialogResult.OK Then
