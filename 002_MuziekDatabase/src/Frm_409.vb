@@ -148,7 +148,8 @@ Public Class Frm_409
                         trvwNode.Nodes.Add(trvwChildNode)
                         ScanAndDoAddFolder(ns_Functions.ReturnUniformPad(strSubFolder), True, trvwChildNode)
                     Next
-                Catch
+                Catch ex As Exception
+                    MessageBox.Show(strFolder & vbCrLf & ex.Message, Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 End Try
             Else
                 ErrorHandling(30286, Me.Text, Me, "")

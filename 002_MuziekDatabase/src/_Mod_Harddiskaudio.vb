@@ -93,6 +93,7 @@ Module _Mod_Harddiskaudio
 						subScanAndDoAddFolder(ns_Functions.ReturnUniformPad(strFolder), True, sstrFolder, _frmCalling)
 					Next
 				Catch ex As Exception
+					MessageBox.Show(_strFolder & vbCrLf & ex.Message, _frmCalling.Text, MessageBoxButtons.OK, MessageBoxIcon.Warning)
 				End Try
 			Else
 				_frmCalling.Cursor = Cursors.Arrow
