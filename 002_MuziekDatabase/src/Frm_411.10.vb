@@ -47,11 +47,15 @@ Partial Public Class Frm_411
 
                 Dim diParentFolder As IO.DirectoryInfo = IO.Directory.GetParent(strPath)
 
-                tvnTreenode = trvwFolders.Nodes.Find(diParentFolder.FullName, True)
+                If IsNothing(diParentFolder) = False Then
+                    tvnTreenode = trvwFolders.Nodes.Find(diParentFolder.FullName, True)
 
-                tvnTreenode(0).Expand()
+                    If tvnTreenode.Length > 0 Then
+                        tvnTreenode(0).Expand()
 
-                tvnTreenode = trvwFolders.Nodes.Find(strPath, True)
+                        tvnTreenode = trvwFolders.Nodes.Find(strPath, True)
+                    End If
+                End If
 
                 If tvnTreenode.Length = 0 Then
                 Else
@@ -118,7 +122,8 @@ Partial Public Class Frm_411
 
             ' Parent is enabled only when the current node has a parent node, that is, when it is
             ' not a top-level node.
-            If IsNothing(tvnTreenode(0).Parent) = False Then
+            If tvnTreenode.Length = 0 Then
+            ElseIf IsNothing(tvnTreenode(0).Parent) = False Then
                 tsbtnNavParent.Enabled = True
             Else
                 tsbtnNavParent.Enabled = False
@@ -140,7 +145,7 @@ Partial Public Class Frm_411
 
         ' tvnTreenode is only assigned inside the non-empty-history branch, so this line needs at
         ' least one history entry.
-        ns_Functions.WriteToLog("", "Frm_411.subLocalNavigateThroughFoldersBack", swStopWatch.ElapsedMilliseconds, "Target folder: " & tvnTreenode(0).Text, False)
+        ns_Functions.WriteToLog("", "Frm_411.subLocalNavigateThroughFoldersBack", swStopWatch.ElapsedMilliseconds, "Target folder: " & If(tvnTreenode.Length > 0, tvnTreenode(0).Text, strPath), False)
 
     End Sub
 
@@ -172,14 +177,19 @@ Partial Public Class Frm_411
 
             If tvnTreenode.Length = 0 Then
 
-                ' In this fallback the folder is taken from the first selected list item's Tag, so
-                ' at least one list item must be selected when it runs.
-                Dim diParentFolder As IO.DirectoryInfo = IO.Directory.GetParent(lstvwFolderContents.SelectedItems(0).Tag)
-                tvnTreenode = trvwFolders.Nodes.Find(diParentFolder.FullName, True)
+                ' In this fallback the parent folder of the history path is expanded and the
+                ' search is repeated.
+                Dim diParentFolder As IO.DirectoryInfo = IO.Directory.GetParent(strPath)
 
-                tvnTreenode(0).Expand()
+                If IsNothing(diParentFolder) = False Then
+                    tvnTreenode = trvwFolders.Nodes.Find(diParentFolder.FullName, True)
 
-                tvnTreenode = trvwFolders.Nodes.Find(lstvwFolderContents.SelectedItems(0).Tag, True)
+                    If tvnTreenode.Length > 0 Then
+                        tvnTreenode(0).Expand()
+
+                        tvnTreenode = trvwFolders.Nodes.Find(strPath, True)
+                    End If
+                End If
 
                 If tvnTreenode.Length = 0 Then
                 Else
@@ -235,7 +245,8 @@ Partial Public Class Frm_411
             End If
 
 
-            If IsNothing(tvnTreenode(0).Parent) = False Then
+            If tvnTreenode.Length = 0 Then
+            ElseIf IsNothing(tvnTreenode(0).Parent) = False Then
                 tsbtnNavParent.Enabled = True
             Else
                 tsbtnNavParent.Enabled = False
@@ -254,7 +265,7 @@ Partial Public Class Frm_411
 
         swStopWatch.Stop()
 
-        ns_Functions.WriteToLog("", "Frm_411.subLocalNavigateThroughFoldersNext", swStopWatch.ElapsedMilliseconds, "Target folder: " & tvnTreenode(0).Text, False)
+        ns_Functions.WriteToLog("", "Frm_411.subLocalNavigateThroughFoldersNext", swStopWatch.ElapsedMilliseconds, "Target folder: " & If(tvnTreenode.Length > 0, tvnTreenode(0).Text, strPath), False)
 
     End Sub
 
@@ -369,7 +380,8 @@ Partial Public Class Frm_411
 
         ' Unlike Back and Next, this handler also sets the Parent tooltip and stores the parent's
         ' Name, its path key, in Tag.
-        If IsNothing(tvnTreenode(0).Parent) = False Then
+        If tvnTreenode.Length = 0 Then
+        ElseIf IsNothing(tvnTreenode(0).Parent) = False Then
             tsbtnNavParent.Enabled = True
             tsbtnNavParent.ToolTipText = "Omhoog naar " & tvnTreenode(0).Parent.Text & " (ALT + PIJL OMHOOG)"
             tsbtnNavParent.Tag = tvnTreenode(0).Parent.Name
@@ -420,8 +432,8 @@ Partial Public Class Frm_411
 
     Private Sub tsbtnddNavFolders_DropDownOpened(ByVal sender As Object, ByVal e As System.EventArgs) Handles tsbtnddNavFolders.DropDownOpened
 
-        Dim fntBoldMenuItem As New Font(tsbtnddNavFolders.Font.Name, tsbtnddNavFolders.Font.Size, FontStyle.Bold)
-        Dim fntNormalMenuItem As New Font(tsbtnddNavFolders.Font.Name, tsbtnddNavFolders.Font.Size, FontStyle.Regular)
+        Static fntBoldMenuItem As New Font(tsbtnddNavFolders.Font.Name, tsbtnddNavFolders.Font.Size, FontStyle.Bold)
+        Static fntNormalMenuItem As New Font(tsbtnddNavFolders.Font.Name, tsbtnddNavFolders.Font.Size, FontStyle.Regular)
 
         For Each tsddbiNavItem As ToolStripDropDownItem In tsbtnddNavFolders.DropDownItems
             tsddbiNavItem.BackColor = Color.FromKnownColor(KnownColor.Control)
@@ -497,7 +509,9 @@ Partial Public Class Frm_411
 
                     Me.Cursor = Cursors.Arrow
                 Else
-                    My.Forms.Frm_804.BringToFront()
+                    For Each frmOpenForm As Form In Application.OpenForms
+                        If frmOpenForm.Name = "Frm_804" Then : frmOpenForm.BringToFront() : End If
+                    Next
                 End If
 
             End If
@@ -611,8 +625,8 @@ Partial Public Class Frm_411
             Dim thisx As CustomListviewItem_A = CType(x, CustomListviewItem_A)
             Dim thisy As CustomListviewItem_A = CType(y, CustomListviewItem_A)
 
-            ' The result stays -1 for any column not handled below, such as column 2 for folders.
-            intReturnCompare = -1
+            ' The result stays 0 for any column not handled below, such as column 2 for folders.
+            intReturnCompare = 0
 
             ' In ascending order, folders always sort before files; names and dates only compare
             ' items of the same kind.
@@ -736,11 +750,13 @@ Partial Public Class Frm_411
                 End If
             ElseIf thisx.Level = 1 Then
                 ' Level-1 nodes are ordered by BronmapPrio, lowest first. Equal priorities return
-                ' 1, never 0.
+                ' 0.
                 If thisx.BronmapPrio < thisy.BronmapPrio Then
                     tmpReturnValue = -1
-                Else
+                ElseIf thisx.BronmapPrio > thisy.BronmapPrio Then
                     tmpReturnValue = 1
+                Else
+                    tmpReturnValue = 0
                 End If
             ElseIf thisx.Level = 0 Then
             End If
