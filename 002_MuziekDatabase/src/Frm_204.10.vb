@@ -477,7 +477,7 @@ Partial Public Class Frm_204
             SelectedPath = My.Computer.FileSystem.SpecialDirectories.MyMusic
         End If
 
-        Dim strFolders() As String = System.IO.Directory.GetDirectories(SelectedPath, "*.", IO.SearchOption.TopDirectoryOnly)
+        Dim strFolders() As String = System.IO.Directory.GetDirectories(SelectedPath, "*", IO.SearchOption.TopDirectoryOnly)
 
 
         If strFolders.Length = 0 Then

@@ -70,7 +70,7 @@ Partial Public Class Frm_411
 					pseudoRootNode.Nodes.Add(folderTreeNode)
 
 					'Add a temp node to show the expand sign
-					Dim arrFolder_001() As String = Directory.GetDirectories(sPath, "*.", SearchOption.TopDirectoryOnly)
+					Dim arrFolder_001() As String = Directory.GetDirectories(sPath, "*", SearchOption.TopDirectoryOnly)
 					' The TEMP child only shows the expand sign and is added only when the folder
 					' has at least one subfolder. It has no Name or Path.
 					If arrFolder_001.Length > 0 Then
@@ -200,8 +200,8 @@ Partial Public Class Frm_411
 
 		'Initialize and start the filesystemwatchers
 		Dim i As Int16 = 0
-		' Only five watchers exist, and an index of 5 or more matches no Case and keeps
-		' FSW_treeview_1 from above. Child index i follows BRONMAP_PRIO order and skips source
+		' Only five watchers exist, and an index of 5 or more gets no watcher. Child index i
+		' follows BRONMAP_PRIO order and skips source
 		' folders that did not exist.
 		For i = 0 To (pseudoRootNode.Nodes.Count - 1)
 			Dim fswTreeview As FileSystemWatcher = FSW_treeview_1
@@ -216,6 +216,8 @@ Partial Public Class Frm_411
 					fswTreeview = FSW_treeview_4
 				Case 4
 					fswTreeview = FSW_treeview_5
+				Case Else
+					Continue For
 			End Select
 			' The watcher follows the node Tag, which holds the converted path.
 			fswTreeview.Path = CType(pseudoRootNode.Nodes(i).Tag, String)
@@ -680,7 +682,7 @@ Partial Public Class Frm_411
 			ElseIf lstvwFolderContents.SelectedItems.Count = 1 Then
 				'Selection has one item
 				Dim itm As CustomListviewItem_A = CType(lstvwFolderContents.SelectedItems(0), CustomListviewItem_A)
-				If Not blIsFolder Then tsmiAddHarddiskaudioTrack.Enabled = True
+				tsmiAddHarddiskaudioTrack.Enabled = Not blIsFolder
 				If itm.AlbumID = 0 Then
 					If blRadSingleTracksAvailable Then
 						tsmiFileArtistInfo.Enabled = True
@@ -739,15 +741,15 @@ Partial Public Class Frm_411
 					tsmiFileDelete.Enabled = False
 					tsmiFileRename.Enabled = False
 				Else
-					tsmiFileCopy.Enabled = True
-					tsmiFileCut.Enabled = True
+					tsmiFileCopy.Enabled = Not blIsFolder
+					tsmiFileCut.Enabled = Not blIsFolder
 					tsmiFileDelete.Enabled = True
 					tsmiFileRename.Enabled = True
 				End If
 			ElseIf lstvwFolderContents.SelectedItems.Count > 1 Then
 				'Selection has multiple items, if one of them is folder no Info menu items are enabled
 				tsmiOpenInExternalAudioEditor.Enabled = False 'Only one track at the time is allowed for this purpose
-				If Not blIsFolder Then tsmiAddHarddiskaudioTrack.Enabled = True
+				tsmiAddHarddiskaudioTrack.Enabled = Not blIsFolder
 				If blBassNet_audiofile_OK Then
 
 					tsmiFileArtistInfo.Enabled = False
@@ -777,8 +779,8 @@ Partial Public Class Frm_411
 					tsmiFileDelete.Enabled = False
 					tsmiFileRename.Enabled = False
 				Else
-					tsmiFileCopy.Enabled = True
-					tsmiFileCut.Enabled = True
+					tsmiFileCopy.Enabled = Not blIsFolder
+					tsmiFileCut.Enabled = Not blIsFolder
 					tsmiFileDelete.Enabled = True
 					tsmiFileRename.Enabled = True
 				End If
