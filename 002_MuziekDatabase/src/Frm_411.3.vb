@@ -76,7 +76,7 @@ Partial Public Class Frm_411
 
             strFolderNameOld = ns_Functions.ReturnReverseUniformPad(_TreeNode.Tag)
             strFolderNameNew = objDirectoryInfo.FullName & "\" & _NewFolderName
-            If _ListviewItem.Tag = _TreeNode.Tag Then
+            If Not IsNothing(_ListviewItem) AndAlso _ListviewItem.Tag = _TreeNode.Tag Then
                 If Not IsNothing(_ListviewItem) Then
                     _ListviewItem.Text = _NewFolderName
                     _ListviewItem.Tag = strFolderNameNew
@@ -108,8 +108,8 @@ Partial Public Class Frm_411
     End Function
     ''' <summary>
     ''' Both paths are given a trailing backslash before the exact-match UPDATE, so
-    ''' "D:\Muziek\Album" matches a stored "D:\Muziek\Album\". Only rows stored for exactly this
-    ''' folder change; rows for subfolders keep their old path.
+    ''' "D:\Muziek\Album" matches a stored "D:\Muziek\Album\". Rows stored for this folder and
+    ''' for its subfolders change; the old path prefix is replaced by the new one.
     ''' </summary>
     Public Sub subLocalUpdateDatabaseAlbumLocation(ByVal _LocationOld As String, ByVal _LocationNew As String)
         Dim strQuery As String
@@ -121,7 +121,11 @@ Partial Public Class Frm_411
         If Not Microsoft.VisualBasic.Right(_LocationNew, 1) = "\" Then
             _LocationNew = _LocationNew & "\"
         End If
-        strQuery = "UPDATE TBL_502 SET TBL_502.HDA_LOCATIE = " & funcLocalQuoteLiteral(_LocationNew) & " WHERE TBL_502.HDA_LOCATIE = " & funcLocalQuoteLiteral(_LocationOld)
+        If pub_DB_Server_Type = "MySQL" Then
+            strQuery = "UPDATE TBL_502 SET TBL_502.HDA_LOCATIE = CONCAT(" & funcLocalQuoteLiteral(_LocationNew) & ", SUBSTRING(TBL_502.HDA_LOCATIE, " & (_LocationOld.Length + 1) & ")) WHERE LEFT(TBL_502.HDA_LOCATIE, " & _LocationOld.Length & ") = " & funcLocalQuoteLiteral(_LocationOld)
+        Else
+            strQuery = "UPDATE TBL_502 SET TBL_502.HDA_LOCATIE = " & funcLocalQuoteLiteral(_LocationNew) & " & MID(TBL_502.HDA_LOCATIE, " & (_LocationOld.Length + 1) & ") WHERE LEFT(TBL_502.HDA_LOCATIE, " & _LocationOld.Length & ") = " & funcLocalQuoteLiteral(_LocationOld)
+        End If
         Call qryRunSQL(strQuery, pub_DB_Server_Type, "Not specified")
     End Sub
     ''' <summary>
@@ -148,7 +152,11 @@ Partial Public Class Frm_411
         If Not Microsoft.VisualBasic.Right(_LocationNew, 1) = "\" Then
             _LocationNew = _LocationNew & "\"
         End If
-        strQuery = "UPDATE TBL_503 SET TBL_503.HDA_BESTAND_LOCATIE = " & funcLocalQuoteLiteral(_LocationNew) & " WHERE TBL_503.HDA_BESTAND_LOCATIE = " & funcLocalQuoteLiteral(_LocationOld) & ";"
+        If pub_DB_Server_Type = "MySQL" Then
+            strQuery = "UPDATE TBL_503 SET TBL_503.HDA_BESTAND_LOCATIE = CONCAT(" & funcLocalQuoteLiteral(_LocationNew) & ", SUBSTRING(TBL_503.HDA_BESTAND_LOCATIE, " & (_LocationOld.Length + 1) & ")) WHERE LEFT(TBL_503.HDA_BESTAND_LOCATIE, " & _LocationOld.Length & ") = " & funcLocalQuoteLiteral(_LocationOld) & ";"
+        Else
+            strQuery = "UPDATE TBL_503 SET TBL_503.HDA_BESTAND_LOCATIE = " & funcLocalQuoteLiteral(_LocationNew) & " & MID(TBL_503.HDA_BESTAND_LOCATIE, " & (_LocationOld.Length + 1) & ") WHERE LEFT(TBL_503.HDA_BESTAND_LOCATIE, " & _LocationOld.Length & ") = " & funcLocalQuoteLiteral(_LocationOld) & ";"
+        End If
         Call qryRunSQL(strQuery, pub_DB_Server_Type, "Not specified")
     End Sub
     ''' <summary>
