@@ -206,6 +206,8 @@ Partial Public Class Frm_411
 
                             'Remove the DeselectedAlbumFolder from the ListView
                             lstvwDeselectedAlbumfolder.Remove()
+                        Else
+                            subLocalEnableOrDisableFileSystemWatchers(True)
                         End If
 
                         ' When the ListView is left empty, the children of the selected tree node
@@ -264,8 +266,10 @@ Partial Public Class Frm_411
             'Set the active Selecteditem
             If Not IsNothing(lstvwLastSelectedItem) Then
                 lstvwFolderContents.SelectedItems.Clear()
-                If lstvwFolderContents.Items.Count > 0 Then
+                If lstvwLastSelectedItem.Index <> -1 Then
                     lstvwFolderContents.Items(lstvwLastSelectedItem.Index).Selected = True
+                ElseIf lstvwFolderContents.Items.Count > 0 Then
+                    lstvwFolderContents.Items(lstvwFolderContents.Items.Count - 1).Selected = True
                 End If
                 Call subLocalHandleListviewClick()
             Else
@@ -289,8 +293,8 @@ Partial Public Class Frm_411
                     CustomMessagebox(Me.Text, Me, "Eén bestanden is niet verplaatst!", enumButtonType.TypeOK, enumIconType.TypeWarning)
                 Else
                 End If
-            ElseIf NumberOfFailedFileMove = 1 And (Aantal_geselecteerde_items - 1) > 0 Then
-                Dim CountOfOKFiles As Integer = (Aantal_geselecteerde_items - Numberoffailedfilecopies)
+            ElseIf NumberOfFailedFileMove >= 1 And (Aantal_geselecteerde_items - 1) > 0 Then
+                Dim CountOfOKFiles As Integer = NumberOfFailedFileMove
                 If e.Effect = DragDropEffects.Copy Then
                     CustomMessagebox(Me.Text, Me, CountOfOKFiles & " bestanden zijn niet gekopieerd!", enumButtonType.TypeOK, enumIconType.TypeWarning)
                 ElseIf e.Effect = DragDropEffects.Move Then
@@ -613,7 +617,7 @@ Partial Public Class Frm_411
             Case 0, Is > 1 'Multiple
                 tsslCountOfItems.Text = lstvwFolderContents.Items.Count & " items."
             Case 1 'One
-                tsslCountOfItems.Text = lstvwFolderContents.Items.Count & " items"
+                tsslCountOfItems.Text = lstvwFolderContents.Items.Count & " item"
 
         End Select
     End Sub
