@@ -25,7 +25,7 @@ Partial Public Class Frm_411
         ' A single selected folder plays its whole album: track IDs from TBL_503 are ordered
         ' by TRACKNUMMER and the file name is left empty. Any other selection plays only files
         ' that still exist on disk.
-        If _lvcol.Count = 1 And DirectCast(_lvcol(0), CustomListviewItem_A).FolderContentType = CustomListviewItem_A.enumFolderContentType.FOLDER Then
+        If _lvcol.Count = 1 AndAlso DirectCast(_lvcol(0), CustomListviewItem_A).FolderContentType = CustomListviewItem_A.enumFolderContentType.FOLDER Then
             qryOutputTracks = New qryOutputDataSet
             Dim litem As CustomListviewItem_A = DirectCast(_lvcol(0), CustomListviewItem_A)
             ALBUM_ID = litem.AlbumID
