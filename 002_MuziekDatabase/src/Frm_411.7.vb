@@ -538,6 +538,7 @@ Partial Public Class Frm_411
 
             Else
                 intTrackID = _TrackID
+                _lstviX = _lstviX2
             End If
 
             ' DatabaseDetailsFetched only becomes True when a row was returned. After return value
