@@ -373,7 +373,7 @@ Partial Public Class Frm_411
         ' When focus comes from the tree, the toolbar is rebuilt for the listview selection before
         ' the focus marker switches to "listview".
         If strFocusedObject = "treeview" Then
-            If lstvwFolderContents.Focused = False Then
+            If lstvwFolderContents.Focused Then
                 subLocalHandleListviewClick()
             End If
         End If
@@ -629,11 +629,10 @@ Partial Public Class Frm_411
         ' As with the other watcher events, a delete on the marked path leaves the listview alone
         ' and clears the marker once.
         If strFileSystemItemListview <> e.FullPath.ToString Then
+            ' The filtered list is kept in step even when the deleted item is not shown in the
+            ' listview.
+            If tsbtnShowMatchedFiles.Checked Or tsbtnShowUnmatchedFiles.Checked Then subLocalUpdatelstMatchedOrUnmatchedListviewItems(e.FullPath.ToString)
             If lstvwFolderContents.Items.Count > 0 Then
-                ' The filtered list is kept in step even when the deleted item is not shown in the
-                ' listview.
-                If tsbtnShowMatchedFiles.Checked Or tsbtnShowUnmatchedFiles.Checked Then subLocalUpdatelstMatchedOrUnmatchedListviewItems(e.FullPath.ToString)
-
                 If lstvwFolderContents.Items.Find(e.FullPath.ToString, False).Length > 0 Then lstviLocalItem = CType(lstvwFolderContents.Items.Find(e.FullPath.ToString, False)(0), CustomListviewItem_A)
                 If IsNothing(lstviLocalItem) = False Then
                     lstviLocalItem.Remove()
