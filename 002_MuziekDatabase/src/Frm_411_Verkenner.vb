@@ -316,15 +316,15 @@ Partial Public Class Frm_411
                 fileListviewItem.ForeColor = Color.FromArgb(0, 26, 102)
 
                 ' For column 0 or -1 a position is computed from the name. For other columns the
-                ' row goes to an end of the list: index 0 when ascending or unsorted, Count - 1
-                ' when descending. With 5 rows that is index 4, ahead of the current last row.
+                ' row goes to an end of the list: index 0 when ascending or unsorted, Count
+                ' when descending. With 5 rows that is index 5, after the current last row.
                 If sortColumn = 0 Or sortColumn = -1 Then
                     intInsertIndex = funcLocalGetInsertIndexOfListviewItem(fileListviewItem.Text, fileListviewItem.FolderContentType, fileListviewItem.Index, lstvwFolderContents, Nothing)
                 ElseIf sortColumn >= 1 Then
                     If sortOrder = SortOrder.Ascending Then
                         intInsertIndex = 0
                     ElseIf sortOrder = SortOrder.Descending Then
-                        intInsertIndex = lstvwFolderContents.Items.Count - 1
+                        intInsertIndex = lstvwFolderContents.Items.Count
 
                     Else
                         intInsertIndex = 0
