@@ -240,13 +240,15 @@ Partial Public Class Frm_804
 
         'alle posities ordenenen
         For intMyPad = 0 To lstvBronMappen.Items.Count - 1
-            ' Rows whose shown number no longer matches their position are renumbered from 1 and
-            ' re-tagged "z|", keeping the ID from character 3. This runs even when the dialog was
-            ' cancelled.
+            ' Rows whose shown number no longer matches their position are renumbered from 1;
+            ' saved rows are re-tagged "z|", keeping the ID from character 3. This runs even when
+            ' the dialog was cancelled.
             If lstvBronMappen.Items(intMyPad).SubItems(0).Text <> intMyPad + 1 Then
                 lstvBronMappen.Items(intMyPad).SubItems(0).Text = intMyPad + 1
                 'tag veld waarde veranderen
-                lstvBronMappen.Items(intMyPad).Tag = "z|" + Mid(lstvBronMappen.Items(intMyPad).Tag, 3)
+                If Mid(lstvBronMappen.Items(intMyPad).Tag, 1, 1) <> "y" Then
+                    lstvBronMappen.Items(intMyPad).Tag = "z|" + Mid(lstvBronMappen.Items(intMyPad).Tag, 3)
+                End If
             End If
         Next
     End Sub
@@ -633,7 +635,9 @@ Partial Public Class Frm_804
                             If lstvBronMappen.Items(intMyVolgNr).SubItems(0).Text <> intMyVolgNr + 1 Then
                                 lstvBronMappen.Items(intMyVolgNr).SubItems(0).Text = intMyVolgNr + 1
                                 'tag veld messagebox waarde veranderen
-                                lstvBronMappen.Items(intMyVolgNr).Tag = "z|" + Mid(lstvBronMappen.Items(intMyVolgNr).Tag, 3)
+                                If Mid(lstvBronMappen.Items(intMyVolgNr).Tag, 1, 1) <> "y" Then
+                                    lstvBronMappen.Items(intMyVolgNr).Tag = "z|" + Mid(lstvBronMappen.Items(intMyVolgNr).Tag, 3)
+                                End If
                             End If
                         Next
 

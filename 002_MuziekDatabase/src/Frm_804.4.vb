@@ -264,12 +264,13 @@ Partial Public Class Frm_804
             'Update sequence listview
             For i = 0 To lstvBronMappen.Items.Count - 1
                 ' Column 0 holds the 1-based position and is compared with i + 1 through implicit
-                ' conversion. An item out of step is renumbered, and its marker is set to "z" even
-                ' when it was "y". This loop runs even after a cancelled dialog or an error
-                ' message.
+                ' conversion. An item out of step is renumbered, and a saved item's marker is set to
+                ' "z". This loop runs even after a cancelled dialog or an error message.
                 If lstvBronMappen.Items(i).SubItems(0).Text <> (i + 1) Then
                     lstvBronMappen.Items(i).SubItems(0).Text = i + 1
-                    lstvBronMappen.Items(i).Tag = "z|" & Mid(lstvBronMappen.Items(i).Tag, 3)
+                    If Mid(lstvBronMappen.Items(i).Tag, 1, 1) <> "y" Then
+                        lstvBronMappen.Items(i).Tag = "z|" & Mid(lstvBronMappen.Items(i).Tag, 3)
+                    End If
                 End If
             Next i
         Else
