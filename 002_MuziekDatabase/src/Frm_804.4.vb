@@ -10,6 +10,9 @@ Imports MuziekDatabase.MuziekDatabase.Functions
 Partial Public Class Frm_804
     Inherits System.Windows.Forms.Form
 
+    'Designer locations of the aligned fields on tpModifyMultipleTracks
+    Private pntAlignOrigin() As System.Drawing.Point
+
     ''' <summary>
     ''' Replaces the selected hard-disk source folder with a folder the user picks. It then rewrites
     ''' every album location and track file location that contains the old folder. Exactly one list
@@ -349,6 +352,23 @@ Partial Public Class Frm_804
                 cbModifyMultipleTracks_CHECK5.Visible = False
             End If
             'Align location
+            ' The first pass keeps the designer locations, and every later pass starts from them.
+            Dim ctlAlign() As Control = {lblModifyMultipleTracks_CHECK1, cbModifyMultipleTracks_CHECK1, _
+                lblModifyMultipleTracks_CHECK2, cbModifyMultipleTracks_CHECK2, _
+                lblModifyMultipleTracks_CHECK3, cbModifyMultipleTracks_CHECK3, _
+                lblModifyMultipleTracks_CHECK4, cbModifyMultipleTracks_CHECK4, _
+                lblModifyMultipleTracks_CHECK5, cbModifyMultipleTracks_CHECK5, _
+                lblModifyMultipleTracks_EIGENSCHIJF, cbModifyMultipleTracks_EIGENSCHIJF}
+            If pntAlignOrigin Is Nothing Then
+                ReDim pntAlignOrigin(ctlAlign.Length - 1)
+                For intAlign As Integer = 0 To ctlAlign.Length - 1
+                    pntAlignOrigin(intAlign) = ctlAlign(intAlign).Location
+                Next intAlign
+            Else
+                For intAlign As Integer = 0 To ctlAlign.Length - 1
+                    ctlAlign(intAlign).Location = pntAlignOrigin(intAlign)
+                Next intAlign
+            End If
             If cbModifyMultipleTracks_CHECK1.Visible = False Then
                 ' These checks run top to bottom, so the moves cascade. If CHECK1 and CHECK2 are
                 ' both hidden, CHECK2 takes CHECK1's place and CHECK3 then takes that same place.
