@@ -225,6 +225,7 @@ Partial Public Class Frm_804
             mijnCmd = New System.Data.OleDb.OleDbCommand(sqltxt, pub_MDB_DatabaseVerbinding)
 
             mijnDBReader = mijnCmd.ExecuteReader(CommandBehavior.Default)
+            Try
 
             ' An empty TBL_012 is the only case that sets the flag below to True. If the server
             ' type is neither "MDB" nor "MySQL", the flag keeps its default False and none of
@@ -435,9 +436,11 @@ Partial Public Class Frm_804
                 ''Fout lozen
                 foutLezenTBL_012 = True
             End If
+            Finally
             ' Closes the reader before the method continues. Leaving it open would tie up the
             ' shared connection for later commands.
             mijnDBReader.Close()
+            End Try
 
             '```````````````````````````````````````````````````````````````````````
             'MySql
@@ -468,6 +471,7 @@ Partial Public Class Frm_804
             ' Same columns and same order as the Access query, so both backends fill the tab
             ' identically.
             mijnDBReader = mijnCmd.ExecuteReader(CommandBehavior.Default)
+            Try
 
             If mijnDBReader.HasRows Then
 
@@ -673,9 +677,11 @@ Partial Public Class Frm_804
                 ''Fout lozen
                 foutLezenTBL_012 = True
             End If
+            Finally
             ' A MySQL connection allows only one open reader at a time, so this reader must be
             ' closed before any other command runs on pub_MySQL_DatabaseVerbinding.
             mijnDBReader.Close()
+            End Try
 
         End If
 
@@ -697,6 +703,8 @@ Partial Public Class Frm_804
             chkTrack1.Checked = False
             chkTrack2.Checked = False
             chkTrack3.Checked = False
+            chkTrack4.Checked = False
+            chkTrack5.Checked = False
 
             LabelArtiest1.Enabled = False
             LabelArtiest2.Enabled = False
@@ -707,6 +715,8 @@ Partial Public Class Frm_804
             labelTrack1.Enabled = False
             labelTrack2.Enabled = False
             labelTrack3.Enabled = False
+            labelTrack4.Enabled = False
+            labelTrack5.Enabled = False
 
             'TabPage lijnen
             txtLabelArtiest1.Text = ""
