@@ -246,6 +246,18 @@ Module ModDatabaseActions
                 ' Code 3 means the TBL_101 row is still present. This flag therefore skips the
                 ' TBL_101 insert, and only TBL_501 and TBL_025 rows are added.
                 _bl_ArtistExistsAndIsAlias = True
+                ' The TBL_501 row must use the ARTIEST_ID of the existing TBL_101 row.
+                Dim dsExisting As qryOutputDataSet = qryGetDataSet("SELECT TBL_101.ARTIEST_ID FROM TBL_101 WHERE TBL_101.ARTIEST = " & Chr(34) & funcSqlString(_ArtistData.strArtist, pub_DB_Server_Type) & Chr(34), blConnectStatus, pub_DB_Server_Type, "_Mod_Artist.funcArtistCreate")
+                _SqlOK = 1
+                If dsExisting.intReturnvalue = 0 Then
+                    If dsExisting.dsResults.Tables(0).Rows.Count > 0 Then
+                        _ArtistData.intArtistID = CInt(dsExisting.dsResults.Tables(0).Rows(0).Item("ARTIEST_ID"))
+                        _SqlOK = 0
+                    End If
+                    dsExisting.dsResults.Dispose()
+                ElseIf dsExisting.intReturnvalue = 1 Then
+                    blDatabaseConnectionLost = True
+                End If
         End Select
 
         If _bl_ArtistDoesntExist Then
@@ -496,7 +508,7 @@ Module ModDatabaseActions
 
         WriteToLog("", "_Mod_Artist.funcArtistCreate", CInt(sw.ElapsedMilliseconds), str_LogMessage, False)
 
-        Return Nothing
+        Return _SqlOK
 
     End Function
 
@@ -629,6 +641,11 @@ Module ModDatabaseActions
 
         ' Delete the artist and all related data from the collection. 
         For Each ArtistID In _List
+
+            _intROL_ID = 0
+            _intBAND_LID_ID = 0
+            _intBAND_ID = 0
+            _blIsAlias = False
 
 
             ' Fetch 
