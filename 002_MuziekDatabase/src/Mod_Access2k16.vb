@@ -81,6 +81,7 @@ Partial Module _Mod_Access2k16
 
         _Connection.Open()
 
+        Try
         ret_val = funcMigrateAccessDatabaseTable("TBL_009", _Connection)
         If ret_val Then ret_val = funcMigrateAccessDatabaseTable("TBL_011", _Connection)
         If ret_val Then ret_val = funcMigrateAccessDatabaseTable("TBL_012", _Connection)
@@ -116,7 +117,9 @@ Partial Module _Mod_Access2k16
         If ret_val Then ret_val = funcMigrateAccessDatabaseTable("TBL_502", _Connection)
         If ret_val Then ret_val = funcMigrateAccessDatabaseTable("TBL_503", _Connection)
 
-        _Connection.Close()
+        Finally
+            _Connection.Close()
+        End Try
 
         Return ret_val
 
@@ -250,6 +253,13 @@ Partial Module _Mod_Access2k16
                     ' Shown once for every row that holds a column of an unmatched type.
                     Case Else
                         MessageBox.Show("Datatype not matched: " & _DataColumn.ColumnName)
+                        If IsDBNull(_Datarow(_DataColumn)) Then
+                            _ValueList &= "NULL"
+                        ElseIf IsNothing(_Datarow(_DataColumn)) Then
+                            _ValueList &= "NULL"
+                        Else
+                            _ValueList &= """" & _Datarow(_DataColumn).ToString() & """"
+                        End If
                 End Select
 
                 _ValueList &= ", "
