@@ -592,11 +592,9 @@ Partial Public Class Frm_411
                     ' gives 5.
                     FILE_SIZE = CSng(Math.Round(fiLocal.Length / 1024 / 1024, 4))
                     strFileSize = FILE_SIZE.ToString
-                    ' Keeps at most two digits after the decimal comma, e.g. "3,4567" becomes
-                    ' "3,45". This relies on the current culture writing a comma as the decimal
-                    ' separator. Without a comma, InStr gives 0, so only the first two characters
-                    ' are kept.
-                    strFileSize = Mid(strFileSize, 1, InStr(strFileSize, ",") + 2)
+                    ' Keeps two decimals, cut off rather than rounded, with the current culture's
+                    ' decimal separator, e.g. "3,4567" becomes "3,45".
+                    strFileSize = (Math.Truncate(CDec(FILE_SIZE) * 100) / 100).ToString("0.00")
                     strLastmodified = fiLocal.LastWriteTime.ToString("HH:mm:ss dd-MM-yyyy")
 
                     'Add fileicon of new file

@@ -237,13 +237,12 @@ Partial Public Class Frm_411
 
             If CheckFileExistence(e.FullPath) = True Then
 
-                ' Size in MB is rounded to four decimals, then cut to two digits after the comma:
-                ' 3.456789 MB becomes "3,4568" and then "3,45". With no comma in the text InStr
-                ' gives 0, and only the first two characters are kept.
+                ' Size in MB is rounded to four decimals, then cut to two decimals with the
+                ' current culture's separator: 3.456789 MB becomes "3,4568" and then "3,45".
                 size = Math.Round((_file.Length / 1024 / 1024), 4)
                 strFileSize = size.ToString
 
-                strFileSize = Strings.Mid(strFileSize, 1, InStr(strFileSize, ",") + 2)
+                strFileSize = (Math.Truncate(CDec(size) * 100) / 100).ToString("0.00")
 
                 TimeAndDateLastChanged = _file.LastWriteTime.ToString("HH:mm:ss dd-MM-yyyy")
 

@@ -523,10 +523,9 @@ Partial Public Class Frm_411
                     ' 4.7684.
                     _FileSizeString = Math.Round(_fileinfo.Length / 1024 / 1024, 4)
                     _FileSizeStringMultiplied = _FileSizeString.ToString
-                    ' This keeps two digits after the decimal comma, so "4,7684" shows as "4,76".
-                    ' It relies on a comma as separator in the current culture. A whole number
-                    ' such as "1" has no comma and stays "1".
-                    _FileSizeStringMultiplied = Mid(_FileSizeStringMultiplied, 1, InStr(_FileSizeStringMultiplied, ",") + 2)
+                    ' This keeps two decimals, cut off rather than rounded, with the current
+                    ' culture's decimal separator, so "4,7684" shows as "4,76".
+                    _FileSizeStringMultiplied = (Math.Truncate(CDec(_FileSizeString) * 100) / 100).ToString("0.00")
 
                     Dim _SubFileItem As New CustomListviewItem_A
                     _SubFileItem.Tag = _fileinfo.FullName

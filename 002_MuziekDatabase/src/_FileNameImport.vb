@@ -476,9 +476,9 @@ Module _FileNameImport
                 ' 3,624,960 bytes gives 3.4570.
                 Dim fltGetal As Single = Math.Round((fiFileinfo.Length / 1024) / 1024, 4)
                 strFileSize = fltGetal.ToString
-                ' This keeps two decimals after a comma separator from the current culture's
-                ' ToString, so 3,457 becomes "3,45 MB".
-                strFileSize = Mid(strFileSize, 1, InStr(strFileSize, ",") + 2) & " MB"
+                ' This keeps two decimals, cut off rather than rounded, with the current culture's
+                ' decimal separator, so 3,457 becomes "3,45 MB".
+                strFileSize = (Math.Truncate(CDec(fltGetal) * 100) / 100).ToString("0.00") & " MB"
                 clsSingleFile.strFileSize = strFileSize
                 ' The time is written in a fixed day-first format regardless of culture.
                 clsSingleFile.strLastWriteTime = IO.File.GetLastWriteTime(strTempPath & strTempFile).ToString("HH:mm:ss dd-MM-yyyy")
