@@ -602,7 +602,7 @@ Partial Module _Mod_Access2k16
                 .Columns.Append("FILM_JAAR", ADOX.DataTypeEnum.adVarWChar, 4)
                 .Columns("FILM_JAAR").Attributes = ADOX.ColumnAttributesEnum.adColNullable
                 .Columns.Append("FILMTYPE", ADOX.DataTypeEnum.adVarWChar, 15)
-                .Columns("FILM_JAAR").Attributes = ADOX.ColumnAttributesEnum.adColNullable
+                .Columns("FILMTYPE").Attributes = ADOX.ColumnAttributesEnum.adColNullable
             End With
             Cat.Tables.Append(Tbl)
 
