@@ -30,13 +30,15 @@ Partial Module _Mod_Access2k16
             bln_OpenNewTBLConnect = True
         Catch ex As Exception
             ' Any failure to open or bind leaves the flag False. The file is then left as it is,
-            ' and nothing is reported to the caller.
+            ' and the error is passed on to the caller.
             bln_OpenNewTBLConnect = False
+            Throw
         End Try
 
         ' Without an open connection, every index step is skipped. No partial set of keys is
         ' written.
         If bln_OpenNewTBLConnect Then
+          Try
             '//////////////////////////////INDEXEN AANMAKEN NA INVOER VAN DATA/////////////////////////////////////
 
             'ID Keys en Indexen aanmaken
@@ -1302,13 +1304,15 @@ Partial Module _Mod_Access2k16
 
             'release de com objecten/////////////////////////////////////////////////////////////////////////////////
             '///////////////////////////////////////////////////////////////////////////////////////////////////////
+          Finally
             catNewTBL.ActiveConnection = Nothing
             ' The catalog is detached from the connection first, so it no longer refers to it when
             ' the connection is closed on the next line.
             catNewTBL = Nothing
-            ' The connection is only closed on the success path. When the flag is False, this
-            ' block is never reached.
+            ' The connection is closed whether or not the index steps succeed. When the flag is
+            ' False, this block is never reached.
             cnnNewTBL.Close()
+          End Try
         End If
     End Sub
 End Module
