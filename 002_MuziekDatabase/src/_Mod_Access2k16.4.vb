@@ -32,11 +32,13 @@ Partial Module _Mod_Access2k16
         Catch ex As Exception
             'foutmelding
             bolDBopen = False
+            Throw
         End Try
 
-        ' Runs only when the open succeeded. If the open failed, the method returns without
-        ' touching the file.
+        ' Runs only when the open succeeded. If the open failed, the error is passed on to the
+        ' caller without touching the file.
         If bolDBopen = True Then
+            Try
             'toevoegen keys en index
             Dim tbl05 As New ADOX.Table
 
@@ -811,9 +813,11 @@ Partial Module _Mod_Access2k16
 
             ' The catalog releases the connection before it is closed, so no ADOX object still
             ' refers to a closed connection.
+            Finally
             catDB5.ActiveConnection = Nothing
             catDB5 = Nothing
             cn5.Close()
+            End Try
 
         End If
 
