@@ -33,6 +33,7 @@ Partial Module _Mod_Access2k16
             bolDBExists = True
         Catch ex As Exception
             bolDBExists = False
+            Throw
         End Try
 
         If bolDBExists = True Then
@@ -44,6 +45,7 @@ Partial Module _Mod_Access2k16
             Dim key As New Key
             Dim strSQL As String
 
+            Try
             ' Create keys in table TBL_501 for the field ARTIEST_ID.
             With key
                 ' Relation names must be unique in the file. Gaps in the numbering are harmless,
@@ -686,6 +688,10 @@ Partial Module _Mod_Access2k16
             cat = Nothing
 
             con.Close()
+
+            Finally
+                If con.State <> ADODB.ObjectStateEnum.adStateClosed Then con.Close()
+            End Try
 
         End If
 
