@@ -534,8 +534,14 @@ Partial Public Class Frm_002
                 newDBFilenameAndPath = txtCreateNewMDB_Location.Text & txtCreateNewMDB_Name.Text & ".accdb"
                 MyList = funcCreateDatabaseAndTablesNewAccess2k16(newDBFilenameAndPath)
 
-                subCreateKeysAndIndexesNewAccess2k16(newDBFilenameAndPath)
-                subCreateForeignKeysNewAccess2k16(newDBFilenameAndPath)
+                Try
+                    subCreateKeysAndIndexesNewAccess2k16(newDBFilenameAndPath)
+                    subCreateForeignKeysNewAccess2k16(newDBFilenameAndPath)
+                Catch ex As Exception
+                    Me.Cursor = Cursors.Arrow
+                    ErrorHandling(30237, Me.Text, Me, "")
+                    Exit Sub
+                End Try
 
                 'Connect with database
                 If funcOpenConnectionWithDatabase("MDB", txtCreateNewMDB_Location.Text & txtCreateNewMDB_Name.Text & ".accdb", "", "", "", "", "", "", Me) = True Then

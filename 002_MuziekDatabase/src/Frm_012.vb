@@ -80,8 +80,13 @@ Public Class Frm_012
             ErrorHandling(30237, Me.Text, Me, "")
             Return False
         End If
-        subCreateKeysAndIndexesNewAccess2k16(_Path)
-        subCreateForeignKeysNewAccess2k16(_Path)
+        Try
+            subCreateKeysAndIndexesNewAccess2k16(_Path)
+            subCreateForeignKeysNewAccess2k16(_Path)
+        Catch ex As Exception
+            ErrorHandling(30237, Me.Text, Me, "")
+            Return False
+        End Try
 
         subLocalCloseDatabase()
         If funcOpenConnectionWithDatabase("MDB", _Path, "", "", "", "", "", "", Me) = False Then

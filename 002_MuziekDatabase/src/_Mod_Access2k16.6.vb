@@ -28,11 +28,13 @@ Partial Module _Mod_Access2k16
             boolConected = True
         Catch ex As Exception
             boolConected = False
+            Throw
         End Try
 
-        ' Without a connection the routine returns quietly, adds no relationship, and gives the
-        ' caller no sign of it.
+        ' Without a connection the error is passed on to the caller and no relationship is added.
         If Not boolConected = True Then Exit Sub
+
+        Try
 
         ' Every key follows one pattern. Columns.Append names the column in the table the key is
         ' appended to, and RelatedColumn names the column in RelatedTable. Rows with Null in the
@@ -625,10 +627,12 @@ Partial Module _Mod_Access2k16
         sql = "ALTER TABLE TBL_503 ADD CONSTRAINT R067 FOREIGN KEY (UITVOERING_ID) REFERENCES TBL_113(UITVOERING_ID)"
         myCat.ActiveConnection.Execute(sql)
 
+        Finally
         ' The catalog drops its reference to the connection before the connection is closed.
         myCat.ActiveConnection = Nothing
         myCat = Nothing
         objCN.Close()
+        End Try
 
     End Sub
 
