@@ -671,8 +671,8 @@ Partial Module _Mod_Access2k16
                 .Columns.Append("FILM_JAAR", 202, 4)
                 .Columns("FILM_JAAR").Attributes = 2
                 .Columns.Append("FILMTYPE", 202, 15)
-                ' FILMTYPE gets no nullable attribute, so it is required on insert.
-                .Columns("FILM_JAAR").Attributes = 2
+                ' FILMTYPE gets the nullable attribute, so it may be left out on insert.
+                .Columns("FILMTYPE").Attributes = 2
             End With
 
             objADOXCatalog.Tables.Append(objADOXTable)
