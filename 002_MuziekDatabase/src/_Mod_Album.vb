@@ -132,7 +132,7 @@ Module _Mod_Album
 
             ' Any name containing the album cover folder is cut to its file name, so a stored full
             ' path becomes just the file name.
-            If objAlbumImage.ImageName.Contains(strGlobalFolderAlbumCover) Then
+            If strGlobalFolderAlbumCover.Length > 0 AndAlso objAlbumImage.ImageName.Contains(strGlobalFolderAlbumCover) Then
                 objAlbumImage.ImageName = System.IO.Path.GetFileName(objAlbumImage.ImageName)
                 ' Only NotModified is raised to Updated. Created must stay Created to be inserted,
                 ' and Deleted must stay Deleted to be removed.
@@ -186,9 +186,9 @@ Module _Mod_Album
             ' additional images already exist in collection and/or
             ' first image stored in collection IsResourceImage = false
 
-            If _AlbumImageCollection.lstAlbumImages.FindAll(Function(x) Not x.DatabaseAction = enumDatabaseAction.Deleted).Count > 1 Or _
-               _AlbumImageCollection.lstAlbumImages.FindAll(Function(x) Not x.DatabaseAction = enumDatabaseAction.Deleted).Count = 1 And _
-               Not _AlbumImageCollection.lstAlbumImages(0).IsResourceImage Then
+            If _AlbumImageCollection.lstAlbumImages.FindAll(Function(x) Not x.DatabaseAction = enumDatabaseAction.Deleted).Count > 1 OrElse _
+               _AlbumImageCollection.lstAlbumImages.FindAll(Function(x) Not x.DatabaseAction = enumDatabaseAction.Deleted).Count = 1 AndAlso _
+               Not _AlbumImageCollection.lstAlbumImages.Find(Function(x) Not x.DatabaseAction = enumDatabaseAction.Deleted).IsResourceImage Then
 
                 'Get unique number
                 intImageCollectionID = GetMax("IMAGE_COLLECTION_ID", "TBL_041", "") + 1
@@ -388,7 +388,10 @@ Module _Mod_Album
                     'AlbumCover occurs in HDA-dir
                     Dim strImage As New System.IO.FileStream _
                     (str_FileLocation & _AlbumImage.ImageName, FileMode.Open, FileAccess.Read)
-                    _Picturebox.Image = System.Drawing.Image.FromStream(strImage)
+                    Try
+                    Using imgTemp As Image = System.Drawing.Image.FromStream(strImage)
+                        _Picturebox.Image = New Bitmap(imgTemp)
+                    End Using
 
                     'Remove borderline
                     _Picturebox.BorderStyle = BorderStyle.None
@@ -404,7 +407,9 @@ Module _Mod_Album
                         _Picturebox.SizeMode = PictureBoxSizeMode.CenterImage
                     End If
 
+                    Finally
                     strImage.Close()
+                    End Try
 
                 Else
                     ' A missing file falls back to the placeholder without a cross below.
