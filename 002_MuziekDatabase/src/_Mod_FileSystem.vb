@@ -4,6 +4,7 @@ Imports MuziekDatabase.MuziekDatabase.Functions
 Module _Mod_FileSystem
 
     Private Declare Ansi Function SHGetFileInfo Lib "shell32.dll" (ByVal pszPath As String, ByVal dwFileAttributes As UInt32, ByRef psfi As SHFILEINFO, ByVal cbFileInfo As UInt32, ByVal uFlags As UInt32) As IntPtr
+    Private Declare Function DestroyIcon Lib "user32.dll" (ByVal hIcon As IntPtr) As Boolean
 
     Private Function funcSqlText(ByVal strValue As String, ByVal strServerType As String) As String
         If IsNothing(strValue) Then Return ""
@@ -146,11 +147,15 @@ Module _Mod_FileSystem
                                 My.Computer.FileSystem.MoveFile(_FilePathAndNameSource, _MovedFileNameAndPath)
                                 _NameExists = True
                             Catch ex1 As Exception
+                                If ex1.HResult <> -2147024816 AndAlso ex1.HResult <> -2147024713 Then
+                                    _MovedFileNameAndPath = _FilePathAndNameSource
+                                    Exit Do
+                                End If
                                 _FileName = _FileName & " - kopie"
                                 _NameExists = False
                             End Try
                         Loop Until _NameExists = True
-                        _ReturnCode = 0
+                        If _NameExists Then _ReturnCode = 0 Else _ReturnCode = 1
                     Case Else
                         _ReturnCode = 1
                 End Select
@@ -192,11 +197,15 @@ Module _Mod_FileSystem
                                 My.Computer.FileSystem.CopyFile(_FilePathAndNameSource, _CopiedFileNameAndPath)
                                 _NameExists = True
                             Catch ex1 As Exception
+                                If ex1.HResult <> -2147024816 Then
+                                    _CopiedFileNameAndPath = _FilePathAndNameSource
+                                    Exit Do
+                                End If
                                 _FileName = _FileName & " - kopie"
                                 _NameExists = False
                             End Try
                         Loop Until _NameExists = True
-                        _ReturnCode = 0
+                        If _NameExists Then _ReturnCode = 0 Else _ReturnCode = 9
                     Case Else
                         _ReturnCode = 9
                 End Select
@@ -307,13 +316,16 @@ Module _Mod_FileSystem
 
         Try
             hImgSmall = SHGetFileInfo(filename, 0, fi, System.Runtime.InteropServices.Marshal.SizeOf(fi), SHGetFileInfo_UFLAGS.SHGFI_ICON Or SHGetFileInfo_UFLAGS.SHGFI_SMALLICON)
-            fileBaseIcons(0) = Icon.FromHandle(fi.hIcon)
+            fileBaseIcons(0) = CType(Icon.FromHandle(fi.hIcon).Clone(), Icon)
+            DestroyIcon(fi.hIcon)
 
             hImgLarge = SHGetFileInfo(filename, 0, fi, System.Runtime.InteropServices.Marshal.SizeOf(fi), SHGetFileInfo_UFLAGS.SHGFI_ICON Or SHGetFileInfo_UFLAGS.SHGFI_LARGEICON)
-            fileBaseIcons(1) = Icon.FromHandle(fi.hIcon)
+            fileBaseIcons(1) = CType(Icon.FromHandle(fi.hIcon).Clone(), Icon)
+            DestroyIcon(fi.hIcon)
 
-            hImgLargeOpenIcon = SHGetFileInfo(filename, 0, fi, System.Runtime.InteropServices.Marshal.SizeOf(fi), SHGetFileInfo_UFLAGS.SHGFI_ICON Or SHGetFileInfo_UFLAGS.SHGFI_LARGEICON)
-            fileBaseIcons(2) = Icon.FromHandle(fi.hIcon)
+            hImgLargeOpenIcon = SHGetFileInfo(filename, 0, fi, System.Runtime.InteropServices.Marshal.SizeOf(fi), SHGetFileInfo_UFLAGS.SHGFI_ICON Or SHGetFileInfo_UFLAGS.SHGFI_LARGEICON Or SHGetFileInfo_UFLAGS.SHGFI_OPENICON)
+            fileBaseIcons(2) = CType(Icon.FromHandle(fi.hIcon).Clone(), Icon)
+            DestroyIcon(fi.hIcon)
 
         Catch ex As Exception
         End Try
