@@ -111,7 +111,7 @@ Module _Mod_Film
                     ' Record bestaat niet
             End Select
 
-            If _ReturnValue = 0 Then
+            If _ReturnValue = 0 AndAlso _qryResult.intReturnvalue <> 1 Then
                 intMaxID = GetMax("FILM_ID", "TBL_111", "") + 1
                 _ReturnValue = intMaxID
 
