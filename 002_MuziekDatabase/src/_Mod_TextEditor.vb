@@ -5,7 +5,7 @@ Module _Mod_TextEditor
     ''' least one image.
     ''' </summary>
     Function funcRTFCheckImage(_RichTextBox As RichTextBox) As Boolean
-        If _RichTextBox.Rtf.Contains("{\pict\") Then
+        If _RichTextBox.Rtf.Contains("{\pict") Then
             Return True
         Else
             Return False
@@ -38,9 +38,9 @@ Module _Mod_TextEditor
 
                     rtb.Rtf = _RichTextBox.Rtf
 
-                    ' Indices run from SelectionStart to SelectionStart + SelectionLength
-                    ' inclusive. For example, start 5 and length 3 visits indices 5 to 8.
-                    For i As Integer = selStart To selEnd
+                    ' Indices run from SelectionStart to SelectionStart + SelectionLength - 1.
+                    ' For example, start 5 and length 3 visits indices 5 to 7.
+                    For i As Integer = selStart To selEnd - 1
 
                         ' Each character is handled on its own, so every character keeps its own
                         ' bold, italic or underline style.
@@ -51,6 +51,7 @@ Module _Mod_TextEditor
                         ' SelectionFont is Nothing, the font from the previous character, or the
                         ' box font at first, is reused.
                         If Not IsNothing(rtb.SelectionFont) Then
+                            Dim oldFont As Font = selectedFont
                             If family.IsStyleAvailable(rtb.SelectionFont.Style) Then
                                 selectedFont = New Font(_FontName, _FontSize, rtb.SelectionFont.Style)
                             ElseIf family.IsStyleAvailable(FontStyle.Regular) Then
@@ -62,9 +63,12 @@ Module _Mod_TextEditor
                             ElseIf family.IsStyleAvailable(FontStyle.Underline) Then
                                 selectedFont = New Font(_FontName, _FontSize, FontStyle.Underline)
                             End If
+                            If oldFont IsNot selectedFont AndAlso oldFont IsNot _RichTextBox.Font Then oldFont.Dispose()
                         End If
                         rtb.SelectionFont = selectedFont
                     Next
+                    If selectedFont IsNot _RichTextBox.Font Then selectedFont.Dispose()
+                    selectedFont = _RichTextBox.Font
                     strFormattedText = rtb.Rtf
                 End Using
             End If
