@@ -289,7 +289,9 @@ Public Class AlbumTests
             f.rbHDAAlbumTags.Checked = True
             f.btnNext.PerformClick()
             Assert.True(f.gbSelectAudioFiles.Visible)
-            Assert.Equal(0, f.funcLocalExecuteDragAndDropTags(New List(Of String) From {Path.Combine(strFolder, "a.wav"), Path.Combine(strFolder, "b.wav")}))
+            ' Two drops: each file is added once, numbered by its place in the list.
+            Assert.Equal(0, f.funcLocalExecuteDragAndDropTags(New List(Of String) From {Path.Combine(strFolder, "a.wav")}))
+            Assert.Equal(0, f.funcLocalExecuteDragAndDropTags(New List(Of String) From {Path.Combine(strFolder, "b.wav")}))
             f.subLocalGetAlbumArtistAndTitleFromFolderName()
             Assert.Equal("Tagged Album", f.txtSelectAudioFilesAlbumTitle.Text)
             f.btnNext.PerformClick()
@@ -301,6 +303,7 @@ Public Class AlbumTests
             Assert.Equal("Tag Song A", dtTracks.Rows(0).Item("TITEL"))
             Assert.Equal("a.wav", dtTracks.Rows(0).Item("HDA_BESTAND_NAAM"))
             Assert.Equal("Tag Song B", dtTracks.Rows(1).Item("TITEL"))
+            Assert.Equal(2, CInt(dtTracks.Rows(1).Item("TRACKNUMMER")))
             Assert.True(CBool(db.Rows("SELECT TBL_502.IS_HDA FROM TBL_502 INNER JOIN TBL_102 ON TBL_502.TITEL_ID = TBL_102.TITEL_ID WHERE TBL_102.TITEL = @p0", "Tagged Album").Rows(0).Item(0)))
         Finally
             f.Dispose()

@@ -209,6 +209,11 @@ Public Class MaintenanceTests
             frm.rbHDATrackBNI.Checked = True
             frm.btnCancelOrNext.PerformClick()
             Assert.True(frm.pnlFileNameImportSummary.Visible)
+            ' Back and Next again: the two files are listed once, not twice.
+            frm.btnBack.PerformClick()
+            frm.btnCancelOrNext.PerformClick()
+            Assert.True(frm.pnlFileNameImportSummary.Visible)
+            Assert.Equal(2, frm.lstvSelectedFiles.Items.Count)
             Assert.True(frm.btnCancelOrNext.Enabled)
             frm.btnCancelOrNext.PerformClick()
             Assert.True(frm.pnlSummaryTracks.Visible)
