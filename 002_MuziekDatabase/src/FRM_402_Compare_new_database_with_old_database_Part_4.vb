@@ -174,7 +174,7 @@ Partial Public Class Frm_402
         Dim strActionQueryValues As String
         Dim strDatumInWijzig As String
         Dim intTrackID As Integer
-        Dim intDurationInMilliSeconds As Integer
+        Dim intDurationInSeconds As Integer
         Dim intReturnValue As Short = 0
         Dim intLastAddedTrackID As Integer = 0
 
@@ -197,10 +197,10 @@ Partial Public Class Frm_402
         intTrackID = GetMax("TRACK_ID", "TBL_503", "") + 1
         If pub_DB_Server_Type = "MDB" Then
             For Each _Track In _ListOfTracks
-                intDurationInMilliSeconds = ConvertTrackDurationFromStringToInteger(_Track.TIJD)
+                intDurationInSeconds = ConvertTrackDurationFromStringToInteger(_Track.TIJD)
                 _Track.TRACK_ID = intTrackID
                 strActionQuery = "INSERT INTO TBL_503 ( TRACK_ID, TITEL_ID, ARTIEST_ID, ALBUM_ID, GENRE_ID, GEREMASTERD, NUMMER1, COVER, REMSCHIJF, INVERZAMELING, SINGLEVERSIE, ORIGINELE_UITVOERING, ONGEMASTERD, CHECK_1, CHECK_2, CHECK_3, CHECK_4, CHECK_5, MEDIUMTYPE_ID, IS_HDA, HDA_BESTAND_LOCATIE, HDA_BESTAND_NAAM, TRACKNUMMER, TRACKTIJD, TRACKJAAR, TRACKINFO, DATUM_IN, DATUM_WIJZIG, UITVOERING_ID, TAAL_ID, KWALITEIT_ID ) " &
-                                "SELECT " & _Track.TRACK_ID & " AS TRACK_ID, " & _Track.TITEL_ID & " AS TITEL_ID, " & _Track.ARTIEST_ID & " AS ARTIEST_ID, " & NZ_str(ReturnNullWaarde(_Track.ALBUM_ID), "null") & " AS ALBUM_ID, " & _Track.GENRE_ID & " AS GENRE_ID, FALSE AS GEREMASTERD, FALSE AS NUMMER1, FALSE AS COVER, FALSE AS REMSCHIJF, TRUE AS INVERZAMELING, FALSE AS SINGLEVERSIE, FALSE AS ORIGINELE_UITVOERING, FALSE AS ONGEMASTERD, FALSE AS CHECK_1, FALSE AS CHECK_2, FALSE AS CHECK_3, FALSE AS CHECK_4, FALSE AS CHECK_5, " & intHarddiskMediumtypeID & " AS MEDIUMTYPE_ID, TRUE AS IS_HDA, """ & Replace(_Track.HDA_BESTAND_LOCATIE, """", """""") & """ AS HDA_BESTAND_LOCATIE, """ & Replace(_Track.HDA_BESTAND_NAAM, """", """""") & """ AS HDA_BESTAND_NAAM, " & NZ_str(ReturnNullWaarde(_Track.TRACKNUMMER), "null") & " AS TRACKNUMMER, " & WriteIntegerToDatabase(intDurationInMilliSeconds) & " AS TRACKTIJD, """ & Replace(NZ_str(_Track.TRACKJAAR, ""), """", """""") & """ AS TRACKJAAR, """ & Replace(_Track.TRACKINFO, """", """""") & """ AS TRACKINFO, " & """" & strDatumInWijzig & """ AS DATUM_IN, " & """" & strDatumInWijzig & """ AS DATUM_WIJZIG, " & NZ_str(ReturnNullWaarde(_Track.UITVOERING_ID), "null") & " AS UITVOERING_ID, " & NZ_str(ReturnNullWaarde(_Track.TAAL_ID), "null") & " AS TAAL_ID, " & NZ_str(ReturnNullWaarde(_Track.KWALITEIT_ID), "null") & " AS KWALITEIT_ID"
+                                "SELECT " & _Track.TRACK_ID & " AS TRACK_ID, " & _Track.TITEL_ID & " AS TITEL_ID, " & _Track.ARTIEST_ID & " AS ARTIEST_ID, " & NZ_str(ReturnNullWaarde(_Track.ALBUM_ID), "null") & " AS ALBUM_ID, " & _Track.GENRE_ID & " AS GENRE_ID, FALSE AS GEREMASTERD, FALSE AS NUMMER1, FALSE AS COVER, FALSE AS REMSCHIJF, TRUE AS INVERZAMELING, FALSE AS SINGLEVERSIE, FALSE AS ORIGINELE_UITVOERING, FALSE AS ONGEMASTERD, FALSE AS CHECK_1, FALSE AS CHECK_2, FALSE AS CHECK_3, FALSE AS CHECK_4, FALSE AS CHECK_5, " & intHarddiskMediumtypeID & " AS MEDIUMTYPE_ID, TRUE AS IS_HDA, """ & Replace(_Track.HDA_BESTAND_LOCATIE, """", """""") & """ AS HDA_BESTAND_LOCATIE, """ & Replace(_Track.HDA_BESTAND_NAAM, """", """""") & """ AS HDA_BESTAND_NAAM, " & NZ_str(ReturnNullWaarde(_Track.TRACKNUMMER), "null") & " AS TRACKNUMMER, " & WriteIntegerToDatabase(intDurationInSeconds) & " AS TRACKTIJD, """ & Replace(NZ_str(_Track.TRACKJAAR, ""), """", """""") & """ AS TRACKJAAR, """ & Replace(_Track.TRACKINFO, """", """""") & """ AS TRACKINFO, " & """" & strDatumInWijzig & """ AS DATUM_IN, " & """" & strDatumInWijzig & """ AS DATUM_WIJZIG, " & NZ_str(ReturnNullWaarde(_Track.UITVOERING_ID), "null") & " AS UITVOERING_ID, " & NZ_str(ReturnNullWaarde(_Track.TAAL_ID), "null") & " AS TAAL_ID, " & NZ_str(ReturnNullWaarde(_Track.KWALITEIT_ID), "null") & " AS KWALITEIT_ID"
                 DoRunSQL(strActionQuery, pub_DB_Server_Type)
                 intTrackID += 1
                 _Progressbar.Value += 1
