@@ -136,16 +136,7 @@ Partial Public Class Frm_204
                                         intTrackNumber = CInt(txtTrackNummer.Text)
                                     End If
 
-                                    ' Analog media number their sides by letter: Asc("A") - 64 =
-                                    ' 1, "B" or "b" gives 2. Other media take the text as a number,
-                                    ' so "2" gives 2. An empty or non-numeric field gives 1.
-                                    If txtTrackDiscKant.Text.Length = 0 Then
-                                        intDiscOrSideNumber = 1
-                                    ElseIf comMediumtype.Type = enumMediumType.Analoog Then
-                                        intDiscOrSideNumber = Asc(txtTrackDiscKant.Text.ToUpper) - 64
-                                    ElseIf Not Short.TryParse(txtTrackDiscKant.Text, intDiscOrSideNumber) Then
-                                        intDiscOrSideNumber = 1
-                                    End If
+                                    intDiscOrSideNumber = funcLocalDiscOrSideNumber()
 
 
                                     ' The returned ID goes into intTrackID, and the credits and

@@ -250,15 +250,8 @@ Partial Public Class Frm_204
         Dim strSQL As String
         Dim intTrackNummer As Integer
         Dim strNow As String
-        Dim shtDiscOrSide As Short
+        Dim shtDiscOrSide As Short = funcLocalDiscOrSideNumber()
 
-        If txtTrackDiscKant.Text.Length = 0 Then
-            shtDiscOrSide = 1
-        ElseIf comMediumtype.Type = enumMediumType.Analoog Then
-            shtDiscOrSide = Asc(txtTrackDiscKant.Text.ToUpper) - 64
-        ElseIf Not Short.TryParse(txtTrackDiscKant.Text, shtDiscOrSide) Then
-            shtDiscOrSide = 1
-        End If
         If Len(txtTrackNummer.Text) = 0 Then
             intTrackNummer = 0
         Else
@@ -333,4 +326,22 @@ Partial Public Class Frm_204
         End If
         Return strWaarde.Replace("""", """""")
     End Function
+
+    ''' <summary>
+    ''' The disc or side number in the track's disc box. Analog media number their sides by letter:
+    ''' Asc("A") - 64 = 1, "B" or "b" gives 2. Other media take the text as a number, so "2" gives
+    ''' 2. An empty or non-numeric box gives 1.
+    ''' </summary>
+    Private Function funcLocalDiscOrSideNumber() As Short
+        Dim shtDiscOrSide As Short
+        If txtTrackDiscKant.Text.Length = 0 Then
+            shtDiscOrSide = 1
+        ElseIf comMediumtype.Type = enumMediumType.Analoog Then
+            shtDiscOrSide = Asc(txtTrackDiscKant.Text.ToUpper) - 64
+        ElseIf Not Short.TryParse(txtTrackDiscKant.Text, shtDiscOrSide) Then
+            shtDiscOrSide = 1
+        End If
+        Return shtDiscOrSide
+    End Function
+
 End Class

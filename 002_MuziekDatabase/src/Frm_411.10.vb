@@ -45,17 +45,7 @@ Partial Public Class Frm_411
             ' tree selection is left unchanged.
             If tvnTreenode.Length = 0 Then
 
-                Dim diParentFolder As IO.DirectoryInfo = IO.Directory.GetParent(strPath)
-
-                If IsNothing(diParentFolder) = False Then
-                    tvnTreenode = trvwFolders.Nodes.Find(diParentFolder.FullName, True)
-
-                    If tvnTreenode.Length > 0 Then
-                        tvnTreenode(0).Expand()
-
-                        tvnTreenode = trvwFolders.Nodes.Find(strPath, True)
-                    End If
-                End If
+                tvnTreenode = funcLocalFindNodeThroughParent(strPath)
 
                 If tvnTreenode.Length = 0 Then
                 Else
@@ -179,17 +169,7 @@ Partial Public Class Frm_411
 
                 ' In this fallback the parent folder of the history path is expanded and the
                 ' search is repeated.
-                Dim diParentFolder As IO.DirectoryInfo = IO.Directory.GetParent(strPath)
-
-                If IsNothing(diParentFolder) = False Then
-                    tvnTreenode = trvwFolders.Nodes.Find(diParentFolder.FullName, True)
-
-                    If tvnTreenode.Length > 0 Then
-                        tvnTreenode(0).Expand()
-
-                        tvnTreenode = trvwFolders.Nodes.Find(strPath, True)
-                    End If
-                End If
+                tvnTreenode = funcLocalFindNodeThroughParent(strPath)
 
                 If tvnTreenode.Length = 0 Then
                 Else
@@ -929,5 +909,26 @@ Partial Public Class Frm_411
         Implements IComparer
 
     End Class
+
+    ''' <summary>
+    ''' Fallback when a folder's node is not in the tree: the parent folder's node is expanded and
+    ''' the folder is searched again. Gives no nodes when the folder has no parent or the parent's
+    ''' node is not in the tree either.
+    ''' </summary>
+    Private Function funcLocalFindNodeThroughParent(ByVal strPath As String) As TreeNode()
+        Dim tvnTreenode As TreeNode() = New TreeNode() {}
+        Dim diParentFolder As IO.DirectoryInfo = IO.Directory.GetParent(strPath)
+
+        If IsNothing(diParentFolder) = False Then
+            tvnTreenode = trvwFolders.Nodes.Find(diParentFolder.FullName, True)
+
+            If tvnTreenode.Length > 0 Then
+                tvnTreenode(0).Expand()
+
+                tvnTreenode = trvwFolders.Nodes.Find(strPath, True)
+            End If
+        End If
+        Return tvnTreenode
+    End Function
 
 End Class

@@ -725,14 +725,7 @@ Partial Public Class Frm_411
             'if opening folder - check sync status
             '---------------------
             'INSERT NEW FOLDER
-            Dim splitPath As DirectoryInfo = Directory.GetParent(CType(tsbtnNavParent.Tag, String))
-            If IsNothing(splitPath) = False Then
-                treeNodes = trvwFolders.Nodes.Find(splitPath.FullName, True)
-                If treeNodes.Length > 0 Then
-                    treeNodes(0).Expand()
-                    treeNodes = trvwFolders.Nodes.Find(CType(tsbtnNavParent.Tag, String), True)
-                End If
-            End If
+            treeNodes = funcLocalFindNodeThroughParent(CType(tsbtnNavParent.Tag, String))
 
             '---------------------
 
