@@ -14,6 +14,7 @@ Public Class cstmListviewRule_108
     End Enum
 
     Public Property Query As String = ""
+    Public Property Values As New List(Of Object)
     Public Property logicalOperator As enumOperator = enumOperator.LogicFirst
 End Class
 
@@ -60,6 +61,7 @@ Partial Public Class Frm_108
     ''' The WHERE condition built from the rules, with {ID} standing for the ID column searched.
     ''' </summary>
     Private strIncludeQuery As String = ""
+    Private lstIncludeValues As New List(Of Object)
 
 #End Region
 
@@ -226,7 +228,7 @@ Partial Public Class Frm_108
     End Sub
 
     ''' <summary>
-    ''' A text value as an SQL literal between double quotes, as the track rules write it.
+    ''' A text value as an SQL literal between double quotes.
     ''' </summary>
     Private Function funcLocalSqlValue(ByVal strValue As String) As String
         strValue = NZ_str(strValue, "")
@@ -462,12 +464,14 @@ Partial Public Class Frm_108
 
     ''' <summary>
     ''' Combines the rules from first to last into one condition on {ID}: each "En" or "Of" joins
-    ''' the next rule to everything before it.
+    ''' the next rule to everything before it. The rules' parameter values follow in the same order.
     ''' </summary>
     Public Sub subLocalBuildIncludeList(ByVal lstvRules As ListView)
         strIncludeQuery = ""
+        lstIncludeValues.Clear()
         For Each objRule As cstmListviewRule_108 In lstvRules.Items
             If String.IsNullOrEmpty(objRule.Query) Then Continue For
+            lstIncludeValues.AddRange(objRule.Values)
             Dim strPart As String = "{ID} IN (" & objRule.Query & ")"
             If strIncludeQuery.Length = 0 Then
                 strIncludeQuery = strPart
@@ -500,7 +504,7 @@ Partial Public Class Frm_108
         lvResults.Items.Clear()
         If strIncludeQuery.Length = 0 Then Exit Sub
         Me.Cursor = Cursors.WaitCursor
-        Dim dtResult As DataTable = funcParameterSelect(strSQL, strSource)
+        Dim dtResult As DataTable = funcParameterSelect(strSQL, strSource, lstIncludeValues.ToArray)
         If Not IsNothing(dtResult) Then
             lvResults.BeginUpdate()
             For Each dr As DataRow In dtResult.Rows

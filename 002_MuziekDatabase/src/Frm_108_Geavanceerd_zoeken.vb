@@ -214,6 +214,13 @@ Partial Public Class Frm_108
                 xmlRuleElementSQL.InnerText = objTag.Query
                 xmlRuleElement.AppendChild(xmlRuleElementSQL)
 
+                ' The values of the fragment's parameters, in their order.
+                For Each objValue As Object In objTag.Values
+                    Dim xmlRuleElementValue As XmlElement = xmlSource.CreateElement("rule-element-value")
+                    xmlRuleElementValue.InnerText = CStr(objValue)
+                    xmlRuleElement.AppendChild(xmlRuleElementValue)
+                Next
+
                 Dim xmlRuleElementLogicalOperator As XmlElement = xmlSource.CreateElement("rule-element-logical-operator")
                 ' ToString writes the enum member name, for example "LogicAnd". StoredSearchOpen
                 ' matches these exact names, so renaming the enum members breaks reading saved
@@ -358,6 +365,8 @@ Partial Public Class Frm_108
                             objTag.SubItems.Add(child.InnerText)
                         Case "rule-element-sql"
                             objTag.Query = child.InnerText
+                        Case "rule-element-value"
+                            objTag.Values.Add(child.InnerText)
                         Case "rule-element-logical-operator"
                             ' An unrecognised value leaves logicalOperator at whatever a new
                             ' cstmListviewRule_108 starts with.
