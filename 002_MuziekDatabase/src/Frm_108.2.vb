@@ -378,7 +378,7 @@ Partial Public Class Frm_108
 	End Sub
 
 	Private Sub cbValueTrack_SelectedValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cbValueTrack.SelectedValueChanged
-		If cbFieldTrack.Text = "" Then
+		If cbFieldTrack.Text = "Film / TV-serie / Musical / (Rock)opera - type" Then
 			Select Case cbValueTrack.Text
 				Case "Film"
 					strValueTrack = "FILM"
