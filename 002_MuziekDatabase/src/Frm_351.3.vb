@@ -251,10 +251,13 @@ Partial Public Class Frm_351
             strExeName = "mysqldump.exe"
             ' The command runs through cmd.exe, which makes the ">" redirect write mysqldump's
             ' output to the .sql file in the temp folder. Double quotes are removed from the host
-            ' and database name so each value stays inside its own quotes.
-            strExeArguments = "-h """ & Replace(pub_DB_Host, """", "") & """ -P " & pub_DB_Port & " -u usr_bu -p""BACKUP_PASSWORD"" """ & Replace(pub_DB_DatabaseName, """", "") & """ > """ & Path.GetTempPath & strBackUpNameDB & """"
+            ' and database name so each value stays inside its own quotes. The password reaches
+            ' mysqldump through its environment (MYSQL_PWD), not through the command line.
+            strExeArguments = "-h """ & Replace(pub_DB_Host, """", "") & """ -P " & pub_DB_Port & " -u usr_bu """ & Replace(pub_DB_DatabaseName, """", "") & """ > """ & Path.GetTempPath & strBackUpNameDB & """"
             'Commando uitvoeren in DOS
+            Environment.SetEnvironmentVariable("MYSQL_PWD", "BACKUP_PASSWORD")
             RunDosCommand(strExeName, strExeArguments, False)
+            Environment.SetEnvironmentVariable("MYSQL_PWD", Nothing)
             If intLastDosExitCode <> 0 Then
                 File.Delete(Path.GetTempPath & "\" & strBackUpNameDB)
                 Me.Cursor = Cursors.Arrow

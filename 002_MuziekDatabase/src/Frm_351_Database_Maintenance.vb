@@ -389,11 +389,13 @@ Partial Public Class Frm_351
                 MySQLConnection.Dispose()
 
                 Dim Exe As String = "mysql.exe"
-                ' The mysql client expects the password directly after -p with no space. The dump
-                ' is fed to it through input redirection.
-                Dim Arg As String = "-h " & pub_DB_Host & " -P " & pub_DB_Port & " -u " & strGlobalHostedMySQLSysAdminUserName & " -p" & Chr(34) & strGlobalHostedMySQLSysAdminPassword & Chr(34) & " " & pub_DB_DatabaseName & " < " & Chr(34) & DatabaseName & Chr(34)
+                ' The mysql client gets the password through its environment (MYSQL_PWD), not
+                ' through the command line. The dump is fed to it through input redirection.
+                Dim Arg As String = "-h " & pub_DB_Host & " -P " & pub_DB_Port & " -u " & strGlobalHostedMySQLSysAdminUserName & " " & pub_DB_DatabaseName & " < " & Chr(34) & DatabaseName & Chr(34)
 
+                Environment.SetEnvironmentVariable("MYSQL_PWD", strGlobalHostedMySQLSysAdminPassword)
                 RunDosCommand(Exe, Arg, False)
+                Environment.SetEnvironmentVariable("MYSQL_PWD", Nothing)
                 ' The extracted dump is removed from the temp folder after the import.
                 File.Delete(DatabaseName)
 
