@@ -23,69 +23,69 @@ Partial Public Class Frm_804
         If blOK Then
             'The only record is present - update
             strSQL = "UPDATE TBL_012 " &
-            "SET TBL_012.ARTIEST_CHECK_1_LABEL = """ & txtLabelArtiest1.Text & """, TBL_012.ARTIEST_CHECK_1_TOON = " & chkArtiest1.Checked & ", " &
-            "TBL_012.ARTIEST_CHECK_2_LABEL = """ & txtLabelArtiest2.Text & """, TBL_012.ARTIEST_CHECK_2_TOON = " & chkArtiest2.Checked & ", " &
-            "TBL_012.ARTIEST_CHECK_3_LABEL = """ & txtLabelArtiest3.Text & """, TBL_012.ARTIEST_CHECK_3_TOON = " & chkArtiest3.Checked & ", " &
-            "TBL_012.ALBUM_CHECK_1_LABEL = """ & txtLabelAlbum1.Text & """, TBL_012.ALBUM_CHECK_1_TOON = " & chkAlbum1.Checked & ", " &
-            "TBL_012.ALBUM_CHECK_2_LABEL = """ & txtLabelAlbum2.Text & """, TBL_012.ALBUM_CHECK_2_TOON = " & chkAlbum2.Checked & ", " &
-            "TBL_012.ALBUM_CHECK_3_LABEL = """ & txtLabelAlbum3.Text & """, TBL_012.ALBUM_CHECK_3_TOON = " & chkAlbum3.Checked & ", " &
-            "TBL_012.TRACK_CHECK_1_LABEL = """ & txtLabelTrack1.Text & """, TBL_012.TRACK_CHECK_1_TOON = " & chkTrack1.Checked & ", " &
-            "TBL_012.TRACK_CHECK_2_LABEL = """ & txtLabelTrack2.Text & """, TBL_012.TRACK_CHECK_2_TOON = " & chkTrack2.Checked & ", " &
-            "TBL_012.TRACK_CHECK_3_LABEL = """ & txtLabelTrack3.Text & """, TBL_012.TRACK_CHECK_3_TOON = " & chkTrack3.Checked & ", " &
-            "TBL_012.TRACK_CHECK_4_LABEL = """ & txtLabelTrack4.Text & """, TBL_012.TRACK_CHECK_4_TOON = " & chkTrack4.Checked & ", " &
-            "TBL_012.TRACK_CHECK_5_LABEL = """ & txtLabelTrack5.Text & """, TBL_012.TRACK_CHECK_5_TOON = " & chkTrack5.Checked
+            "SET TBL_012.ARTIEST_CHECK_1_LABEL = ?, TBL_012.ARTIEST_CHECK_1_TOON = " & chkArtiest1.Checked & ", " &
+            "TBL_012.ARTIEST_CHECK_2_LABEL = ?, TBL_012.ARTIEST_CHECK_2_TOON = " & chkArtiest2.Checked & ", " &
+            "TBL_012.ARTIEST_CHECK_3_LABEL = ?, TBL_012.ARTIEST_CHECK_3_TOON = " & chkArtiest3.Checked & ", " &
+            "TBL_012.ALBUM_CHECK_1_LABEL = ?, TBL_012.ALBUM_CHECK_1_TOON = " & chkAlbum1.Checked & ", " &
+            "TBL_012.ALBUM_CHECK_2_LABEL = ?, TBL_012.ALBUM_CHECK_2_TOON = " & chkAlbum2.Checked & ", " &
+            "TBL_012.ALBUM_CHECK_3_LABEL = ?, TBL_012.ALBUM_CHECK_3_TOON = " & chkAlbum3.Checked & ", " &
+            "TBL_012.TRACK_CHECK_1_LABEL = ?, TBL_012.TRACK_CHECK_1_TOON = " & chkTrack1.Checked & ", " &
+            "TBL_012.TRACK_CHECK_2_LABEL = ?, TBL_012.TRACK_CHECK_2_TOON = " & chkTrack2.Checked & ", " &
+            "TBL_012.TRACK_CHECK_3_LABEL = ?, TBL_012.TRACK_CHECK_3_TOON = " & chkTrack3.Checked & ", " &
+            "TBL_012.TRACK_CHECK_4_LABEL = ?, TBL_012.TRACK_CHECK_4_TOON = " & chkTrack4.Checked & ", " &
+            "TBL_012.TRACK_CHECK_5_LABEL = ?, TBL_012.TRACK_CHECK_5_TOON = " & chkTrack5.Checked
         Else
             'No records exist
             strSQL = "INSERT INTO TBL_012 ( ARTIEST_CHECK_1_LABEL, ARTIEST_CHECK_1_TOON, ARTIEST_CHECK_2_LABEL, ARTIEST_CHECK_2_TOON, ARTIEST_CHECK_3_LABEL, ARTIEST_CHECK_3_TOON, ALBUM_CHECK_1_LABEL, ALBUM_CHECK_1_TOON, ALBUM_CHECK_2_LABEL, ALBUM_CHECK_2_TOON, ALBUM_CHECK_3_LABEL, ALBUM_CHECK_3_TOON, TRACK_CHECK_1_LABEL, TRACK_CHECK_1_TOON, TRACK_CHECK_2_LABEL, TRACK_CHECK_2_TOON, TRACK_CHECK_3_LABEL, TRACK_CHECK_3_TOON, TRACK_CHECK_4_LABEL, TRACK_CHECK_4_TOON, TRACK_CHECK_5_LABEL, TRACK_CHECK_5_TOON ) " &
-            "SELECT """ & txtLabelArtiest1.Text & """ AS ARTIEST_CHECK_1_LABEL, " & chkArtiest1.Checked & " AS ARTIEST_CHECK_1_TOON, """ & txtLabelArtiest2.Text & """ AS ARTIEST_CHECK_2_LABEL, " & chkArtiest2.Checked & " AS ARTIEST_CHECK_2_TOON, """ & txtLabelArtiest3.Text & """ AS ARTIEST_CHECK_3_LABEL, " & chkArtiest3.Checked & " AS ARTIEST_CHECK_3_TOON, """ & txtLabelAlbum1.Text & """ AS ALBUM_CHECK_1_LABEL, " & chkAlbum1.Checked & " AS ALBUM_CHECK_1_TOON, """ & txtLabelAlbum2.Text & """ AS ALBUM_CHECK_2_LABEL, " & chkAlbum2.Checked & " AS ALBUM_CHECK_2_TOON, """ & txtLabelAlbum3.Text & """ AS ALBUM_CHECK_3_LABEL, " & chkAlbum3.Checked & " AS ALBUM_CHECK_3_TOON, """ & txtLabelTrack1.Text & """ AS TRACK_CHECK_1_LABEL, " & chkTrack1.Checked & " AS TRACK_CHECK_1_TOON, """ & txtLabelTrack2.Text & """ AS TRACK_CHECK_2_LABEL, " & chkTrack2.Checked & " AS TRACK_CHECK_2_TOON, """ & txtLabelTrack3.Text & """ AS TRACK_CHECK_3_LABEL, " & chkTrack3.Checked & " AS TRACK_CHECK_3_TOON, """ & txtLabelTrack4.Text & """ AS TRACK_CHECK_4_LABEL, " & chkTrack4.Checked & " AS TRACK_CHECK_4_TOON, """ & txtLabelTrack5.Text & """ AS TRACK_CHECK_5_LABEL, " & chkTrack5.Checked & " AS TRACK_CHECK_5_TOON"
+            "SELECT ? AS ARTIEST_CHECK_1_LABEL, " & chkArtiest1.Checked & " AS ARTIEST_CHECK_1_TOON, ? AS ARTIEST_CHECK_2_LABEL, " & chkArtiest2.Checked & " AS ARTIEST_CHECK_2_TOON, ? AS ARTIEST_CHECK_3_LABEL, " & chkArtiest3.Checked & " AS ARTIEST_CHECK_3_TOON, ? AS ALBUM_CHECK_1_LABEL, " & chkAlbum1.Checked & " AS ALBUM_CHECK_1_TOON, ? AS ALBUM_CHECK_2_LABEL, " & chkAlbum2.Checked & " AS ALBUM_CHECK_2_TOON, ? AS ALBUM_CHECK_3_LABEL, " & chkAlbum3.Checked & " AS ALBUM_CHECK_3_TOON, ? AS TRACK_CHECK_1_LABEL, " & chkTrack1.Checked & " AS TRACK_CHECK_1_TOON, ? AS TRACK_CHECK_2_LABEL, " & chkTrack2.Checked & " AS TRACK_CHECK_2_TOON, ? AS TRACK_CHECK_3_LABEL, " & chkTrack3.Checked & " AS TRACK_CHECK_3_TOON, ? AS TRACK_CHECK_4_LABEL, " & chkTrack4.Checked & " AS TRACK_CHECK_4_TOON, ? AS TRACK_CHECK_5_LABEL, " & chkTrack5.Checked & " AS TRACK_CHECK_5_TOON"
         End If
         Dim intCount As Integer
-        intCount = Global.MuziekDatabase.MuziekDatabase.Functions.ns_Functions.DoRunSQL(strSQL, pub_DB_Server_Type)
+        intCount = Global.MuziekDatabase.MuziekDatabase.Functions.ns_Functions.funcParameterExecute(strSQL, "Frm_804.SaveSettings2", txtLabelArtiest1.Text, txtLabelArtiest2.Text, txtLabelArtiest3.Text, txtLabelAlbum1.Text, txtLabelAlbum2.Text, txtLabelAlbum3.Text, txtLabelTrack1.Text, txtLabelTrack2.Text, txtLabelTrack3.Text, txtLabelTrack4.Text, txtLabelTrack5.Text)
 
         strSQL = "UPDATE TBL_017 " &
-        "SET TBL_017.COLUMN_FRIENDLY_NAME = """ & txtLabelTrack1.Text & """ " &
+        "SET TBL_017.COLUMN_FRIENDLY_NAME = ? " &
         "WHERE TBL_017.FORM_NAME = 'Frm_101' AND " &
-        "TBL_017.HOSTNAME = """ & strHostnameCurrentSystem & """ AND " &
-        "TBL_017.WIN_USER = """ & strWindowsUser & """ AND " &
+        "TBL_017.HOSTNAME = ? AND " &
+        "TBL_017.WIN_USER = ? AND " &
         "TBL_017.COLUMN_NAME = 'CHECK_1';"
 
-        qryRunSQL(strSQL, pub_DB_Server_Type, "Not specified")
+        Global.MuziekDatabase.MuziekDatabase.Functions.ns_Functions.funcParameterExecute(strSQL, "Frm_804.SaveSettings2", txtLabelTrack1.Text, strHostnameCurrentSystem, strWindowsUser)
 
         strSQL = "UPDATE TBL_017 " &
-        "SET TBL_017.COLUMN_FRIENDLY_NAME = """ & txtLabelTrack2.Text & """ " &
+        "SET TBL_017.COLUMN_FRIENDLY_NAME = ? " &
         "WHERE TBL_017.FORM_NAME = 'Frm_101' AND " &
-        "TBL_017.HOSTNAME = """ & strHostnameCurrentSystem & """ AND " &
-        "TBL_017.WIN_USER = """ & strWindowsUser & """ AND " &
+        "TBL_017.HOSTNAME = ? AND " &
+        "TBL_017.WIN_USER = ? AND " &
         "TBL_017.COLUMN_NAME = 'CHECK_2';"
 
-        qryRunSQL(strSQL, pub_DB_Server_Type, "Not specified")
+        Global.MuziekDatabase.MuziekDatabase.Functions.ns_Functions.funcParameterExecute(strSQL, "Frm_804.SaveSettings2", txtLabelTrack2.Text, strHostnameCurrentSystem, strWindowsUser)
 
         strSQL = "UPDATE TBL_017 " &
-        "SET TBL_017.COLUMN_FRIENDLY_NAME = """ & txtLabelTrack3.Text & """ " &
+        "SET TBL_017.COLUMN_FRIENDLY_NAME = ? " &
         "WHERE TBL_017.FORM_NAME = 'Frm_101' AND " &
-        "TBL_017.HOSTNAME = """ & strHostnameCurrentSystem & """ AND " &
-        "TBL_017.WIN_USER = """ & strWindowsUser & """ AND " &
+        "TBL_017.HOSTNAME = ? AND " &
+        "TBL_017.WIN_USER = ? AND " &
         "TBL_017.COLUMN_NAME = 'CHECK_3';"
 
-        qryRunSQL(strSQL, pub_DB_Server_Type, "Not specified")
+        Global.MuziekDatabase.MuziekDatabase.Functions.ns_Functions.funcParameterExecute(strSQL, "Frm_804.SaveSettings2", txtLabelTrack3.Text, strHostnameCurrentSystem, strWindowsUser)
 
         strSQL = "UPDATE TBL_017 " &
-        "SET TBL_017.COLUMN_FRIENDLY_NAME = """ & txtLabelTrack4.Text & """ " &
+        "SET TBL_017.COLUMN_FRIENDLY_NAME = ? " &
         "WHERE TBL_017.FORM_NAME = 'Frm_101' AND " &
-        "TBL_017.HOSTNAME = """ & strHostnameCurrentSystem & """ AND " &
-        "TBL_017.WIN_USER = """ & strWindowsUser & """ AND " &
+        "TBL_017.HOSTNAME = ? AND " &
+        "TBL_017.WIN_USER = ? AND " &
         "TBL_017.COLUMN_NAME = 'CHECK_4';"
 
-        qryRunSQL(strSQL, pub_DB_Server_Type, "Not specified")
+        Global.MuziekDatabase.MuziekDatabase.Functions.ns_Functions.funcParameterExecute(strSQL, "Frm_804.SaveSettings2", txtLabelTrack4.Text, strHostnameCurrentSystem, strWindowsUser)
 
         strSQL = "UPDATE TBL_017 " &
-        "SET TBL_017.COLUMN_FRIENDLY_NAME = """ & txtLabelTrack5.Text & """ " &
+        "SET TBL_017.COLUMN_FRIENDLY_NAME = ? " &
         "WHERE TBL_017.FORM_NAME = 'Frm_101' AND " &
-        "TBL_017.HOSTNAME = """ & strHostnameCurrentSystem & """ AND " &
-        "TBL_017.WIN_USER = """ & strWindowsUser & """ AND " &
+        "TBL_017.HOSTNAME = ? AND " &
+        "TBL_017.WIN_USER = ? AND " &
         "TBL_017.COLUMN_NAME = 'CHECK_5';"
 
-        qryRunSQL(strSQL, pub_DB_Server_Type, "Not specified")
+        Global.MuziekDatabase.MuziekDatabase.Functions.ns_Functions.funcParameterExecute(strSQL, "Frm_804.SaveSettings2", txtLabelTrack5.Text, strHostnameCurrentSystem, strWindowsUser)
 
     End Sub
 
