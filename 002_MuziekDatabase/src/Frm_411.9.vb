@@ -209,7 +209,7 @@ Partial Public Class Frm_411
 
                     Dim intCurrentIndex As Integer = 0
 
-                    intCurrentIndex = funcLocalGetInsertIndexOfListviewItem(lstitmListviewItem.Text, lstitmListviewItem.FolderContentType, lstitmListviewItem.Index, Nothing, lstMatchedOrUnmatchedListviewItems)
+                    intCurrentIndex = funcLocalGetInsertIndexOfListviewItem(lstitmListviewItem.Text, lstitmListviewItem.FolderContentType, lstitmListviewItem.Index, lstvwFolderContents, Nothing)
 
                     If lstvwFolderContents.Items.Count > 0 Then
                         If intCurrentIndex = lstvwFolderContents.Items.Count Then
@@ -633,8 +633,9 @@ Partial Public Class Frm_411
         Next
 
         ' Removes what the previous pass hid. Those items stay in the cache with IsShown False,
-        ' which is what the restore loop looks for on the next call.
-        For Each itm As CustomListviewItem_A In lstvwFolderContents.Items
+        ' which is what the restore loop looks for on the next call. The loop runs over a copy,
+        ' so no item is skipped when the one before it is removed.
+        For Each itm As CustomListviewItem_A In lstvwFolderContents.Items.Cast(Of CustomListviewItem_A).ToList()
             If itm.SyncStatus = CustomListviewItem_A.enumSyncStatus.CHECKED_ALBUMCOVER Or itm.SyncStatus = CustomListviewItem_A.enumSyncStatus.CHECKED_AUDIO_MATCH Then
                 If _SelectType = "matched" Then
                     '---DO NOTHING
