@@ -36,15 +36,15 @@ Module mod_Query
 			If strDatabaseServerType = "MDB" Then
 				Dim dbCommand1 As New OleDbCommand(strSQL, pub_MDB_DatabaseVerbinding)
 				Try
-					Dim dBReader2 As OleDbDataReader = dbCommand1.ExecuteReader(CommandBehavior.Default)
-					dsResults.Tables.Add("Temp")
-					dsResults.EnforceConstraints = False
-					dsResults.Tables(0).Load(dBReader2)
+					Using dBReader2 As OleDbDataReader = dbCommand1.ExecuteReader(CommandBehavior.Default)
+						dsResults.Tables.Add("Temp")
+						dsResults.EnforceConstraints = False
+						dsResults.Tables(0).Load(dBReader2)
 
-					qryOutput.dsResults = dsResults
-					qryOutput.intReturnvalue = 0
+						qryOutput.dsResults = dsResults
+						qryOutput.intReturnvalue = 0
 
-					dBReader2.Close()
+					End Using
 
 					_LogMessage = "Count of records = " & dsResults.Tables(0).Rows.Count & "; SQL = " & strSQL
 
@@ -68,16 +68,16 @@ Module mod_Query
 				Dim dbCommand1 As New MySqlCommand(strSQL, pub_MySQL_DatabaseVerbinding)
 
 				Try
-					Dim dBReader2 As MySqlDataReader = dbCommand1.ExecuteReader(CommandBehavior.Default)
-					dsResults.Tables.Add("Temp")
-					dsResults.EnforceConstraints = False
-					dsResults.Tables(0).Load(dBReader2)
+					Using dBReader2 As MySqlDataReader = dbCommand1.ExecuteReader(CommandBehavior.Default)
+						dsResults.Tables.Add("Temp")
+						dsResults.EnforceConstraints = False
+						dsResults.Tables(0).Load(dBReader2)
 
-					'Copy the dataset to the output-dataset
-					qryOutput.dsResults = dsResults
-					qryOutput.intReturnvalue = 0
+						'Copy the dataset to the output-dataset
+						qryOutput.dsResults = dsResults
+						qryOutput.intReturnvalue = 0
 
-					dBReader2.Close()
+					End Using
 
 					theStopwatch.Stop()
 					_LogMessage = "Func/Sub name: " & _FuncOrSubname & "; Count of records = " & dsResults.Tables(0).Rows.Count & "; SQL = " & strSQL
@@ -135,17 +135,17 @@ Module mod_Query
 		ElseIf pub_DB_Server_Type = "MDB" Then 'Microsoft Access database
 			Dim dbCommand1 As New OleDbCommand(strSQL, pub_MDB_DatabaseVerbinding)
 			Try
-			Dim dBReader1 As OleDbDataReader = dbCommand1.ExecuteReader(CommandBehavior.Default)
-			If dBReader1.HasRows Then
-				Do While dBReader1.Read
-					qryResult.intReturnvalue = 0
-					qryResult.strResult = NZ_str(dBReader1(strReturnField), "") 'Manier voor Access
-				Loop
-			Else
-				qryResult.intReturnvalue = 2
-				qryResult.strResult = Nothing
-			End If
-			dBReader1.Close()
+			Using dBReader1 As OleDbDataReader = dbCommand1.ExecuteReader(CommandBehavior.Default)
+				If dBReader1.HasRows Then
+					Do While dBReader1.Read
+						qryResult.intReturnvalue = 0
+						qryResult.strResult = NZ_str(dBReader1(strReturnField), "") 'Manier voor Access
+					Loop
+				Else
+					qryResult.intReturnvalue = 2
+					qryResult.strResult = Nothing
+				End If
+			End Using
 			Catch exExcept As Exception
 				qryResult.strResult = ""
 				qryResult.intReturnvalue = 1
@@ -155,17 +155,17 @@ Module mod_Query
 			Dim dbCommand1 As New MySqlCommand(strSQL, pub_MySQL_DatabaseVerbinding)
 
 			Try
-				Dim dBReader1 As MySqlDataReader = dbCommand1.ExecuteReader(CommandBehavior.Default)
-				If dBReader1.HasRows Then
-					Do While dBReader1.Read
-						qryResult.intReturnvalue = 0
-						qryResult.strResult = NZ_str(dBReader1(strReturnField), "")
-					Loop
-				Else
-					qryResult.intReturnvalue = 2
-					qryResult.strResult = Nothing
-				End If
-				dBReader1.Close()
+				Using dBReader1 As MySqlDataReader = dbCommand1.ExecuteReader(CommandBehavior.Default)
+					If dBReader1.HasRows Then
+						Do While dBReader1.Read
+							qryResult.intReturnvalue = 0
+							qryResult.strResult = NZ_str(dBReader1(strReturnField), "")
+						Loop
+					Else
+						qryResult.intReturnvalue = 2
+						qryResult.strResult = Nothing
+					End If
+				End Using
 			Catch exExcept As Exception
 				qryResult.strResult = ""
 				qryResult.intReturnvalue = 1
