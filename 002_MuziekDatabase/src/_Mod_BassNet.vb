@@ -256,6 +256,8 @@ Module _Mod_BassNet
         ' CInt rounds, so a bitrate of 320.4 is stored as 320.
         iFormatType = CInt(fBitrate)
         bnapAudioProperties.intBitRate = iFormatType
+        ' An add-on stream opened above is freed here; _BassID stays with the caller.
+        If bNID <> _BassID Then Bass.BASS_StreamFree(bNID)
 
         sw5.Stop()
         WriteToLog("", "_Mod_BassNet.funcBassNetGetAudioProperties", CInt(sw5.ElapsedMilliseconds), "BassID = " & _BassID & "; File = " & _AudioFile, False)
