@@ -65,8 +65,8 @@ Partial Public Class Frm_002
                 intCurrentVersion = MuziekDatabase.Functions.ns_Functions.Get_DB_Version(pub_DB_Server_Type)
 
                 ' Because 45 is matched here first, the migration branch below only gets versions
-                ' 9 through 44. In this handler the connection settings are stored only on this
-                ' branch, so a migrated database keeps the settings that were saved before.
+                ' 9 through 44. The connection settings are stored on this branch and, once the
+                ' rights are checked, on the migration branch.
                 If intCurrentVersion = 45 Then
                     pub_DB_Server_Type = "MySQL"
 
@@ -147,6 +147,11 @@ Partial Public Class Frm_002
                     '*** Controleer rechten
                     '***************************
                     If mod_Database.DoCheckMySQLUserPrivileges(txtExistingDBMySQLDatabaseName.Text) = True Then
+
+                        '** The connection settings, as for a current database
+                        pub_DB_Host = strMySQLHostPara : pub_DB_Port = strMySQLPortPara : pub_DB_DatabaseName = strMySQLDatabaseNamePara
+                        pub_DB_User = strMySQLUserNamePara : pub_DB_Password = strMySQLPasswordPara
+                        MuziekDatabase.Functions.ns_Functions.subRememberOpenedDatabase("MySQL", strMySQLHostPara, strMySQLPortPara, strMySQLDatabaseNamePara, strMySQLUserNamePara, strMySQLPasswordPara)
 
                         ' Reached only when the privilege check passes. Frm_011 gets the schema
                         ' version read above for the migration.
