@@ -622,7 +622,7 @@ Partial Public Class Frm_243
 
             Dim lbl As New cstmAlbumImageLabel
             lbl.ID = intX
-            lbl.Name = "lbl" & intX
+            lbl.Name = "txt" & intX
             lbl.Size = New Size(constSize, 20)
             lbl.Location = New Point(pb.Left, pb.Bottom + 3)
             lbl.MaxLength = 17

@@ -109,12 +109,12 @@ Partial Public Class Frm_243
             shntCounterFilled = shntCounter
         End If
 
-        ' Box n shows list entry n-1, and the box number is 1-based.
+        ' Box n shows the n-th entry not marked Deleted, and the box number is 1-based.
         For intX = 1 To shntCounterFilled
             pb = funcGetImageCollectionPicturebox(intX, tpgImages)
             lbl = funcGetImageCollectionLabel(intX, tpgImages)
 
-            ami = caicX.lstAlbumImages(intX - 1)
+            ami = caicX.lstAlbumImages.FindAll(Function(x) x.DatabaseAction <> enumDatabaseAction.Deleted)(intX - 1)
 
             subPopulatePicturebox(pb, ami, strCurrentHDALocation)
             pb.Tag = ami
@@ -172,7 +172,7 @@ Partial Public Class Frm_243
         Dim lbl As cstmAlbumImageLabel
         Dim ami As class_AlbumImage
 
-        lbl = CType(Me.tpgImages.Controls.Item(sender.name), cstmAlbumImageLabel)
+        lbl = CType(sender, cstmAlbumImageLabel)
 
         ' The label is only written back when the text differs from TextOld. Resetting TextOld
         ' afterwards makes a repeated validation without an edit do nothing.
