@@ -122,6 +122,11 @@ Public Class DatabaseTests
         Assert.True(DoesFieldExist("TBL_502", "EXTRA_VELD", pub_DB_Server_Type))
         Assert.Equal(-1, DoRunSQL("ALTER TABLE TBL_502 ADD COLUMN EXTRA_VELD INTEGER;", pub_DB_Server_Type))
         Assert.Equal(0, DoCount("GEEN_VELD", "TBL_502", "", pub_DB_Server_Type))
+
+        ' A date the reader cannot convert fails that query only; the next one on the connection runs.
+        Assert.Equal(1, DoRunSQL("INSERT INTO TBL_502 ( ALBUM_ID, DATUM_IN ) VALUES ( 9, '0000-00-00 00:00:00' )", pub_DB_Server_Type))
+        Assert.Equal(1, qryGetDataSet("SELECT DATUM_IN FROM TBL_502", True, pub_DB_Server_Type).intReturnvalue)
+        Assert.Equal(1, DoRunSQL("DELETE TBL_502.* FROM TBL_502 WHERE ALBUM_ID = 9", pub_DB_Server_Type))
     End Sub
 
     <Fact>

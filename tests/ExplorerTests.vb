@@ -144,6 +144,12 @@ Public Class ExplorerTests
                         Assert.Equal(CustomListviewItem_A.enumSyncStatus.CHECKED_NO_MATCH, Row(frm, "b_twee.wav").SyncStatus)
                         Assert.Equal(Color.Red, Row(frm, "c_drie.wav").ForeColor)
                         Assert.Equal(CustomListviewItem_A.enumSyncStatus.AUDIO_MISSING, Row(frm, "weg.wav").SyncStatus)
+
+                        ' Only the matched file while the filter is on, all four again when it is off.
+                        frm.tsbtnShowMatchedFiles.PerformClick()
+                        Assert.Equal("a_een.wav", Assert.Single(frm.lstvwFolderContents.Items.Cast(Of ListViewItem)).Text)
+                        frm.tsbtnShowMatchedFiles.PerformClick()
+                        Assert.Equal(4, frm.lstvwFolderContents.Items.Count)
                     Finally
                         frm.Close()
                     End Try

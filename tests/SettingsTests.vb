@@ -115,6 +115,8 @@ Public Class SettingsTests
                     frm.cbModifyMultipleTracks_ARTIEST.Text = "Vervangen"
                     frm.chkConfirmOnClosingApp.Checked = True
                     frm.chkConcatArtistTitleVersionAlbum.Checked = True
+                    frm.chkTrack4.Checked = True
+                    frm.txtLabelTrack4.Text = "12"" versie"
                     frm.btnOpslaan.PerformClick()
                     Assert.True(frm.IsDisposed)
                 End Using
@@ -133,6 +135,7 @@ Public Class SettingsTests
                     Assert.Equal("Vervangen", frm.cbModifyMultipleTracks_ARTIEST.Text)
                     Assert.True(frm.chkConfirmOnClosingApp.Checked)
                     Assert.True(frm.chkConcatArtistTitleVersionAlbum.Checked)
+                    Assert.Equal("12"" versie", frm.txtLabelTrack4.Text)
                     frm.Close()
                 End Using
             End Sub)

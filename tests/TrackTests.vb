@@ -154,6 +154,18 @@ Public Class TrackTests
                 frmAgain.Show()
                 Assert.Equal("05-03-2021", frmAgain.txtAanschafDatum.Text)
                 frmAgain.Close()
+
+                ' Of two images the first is deleted: the first box shows the second, with its label.
+                DoRunSQL("DELETE FROM TBL_041", pub_DB_Server_Type)
+                DoRunSQL("INSERT INTO TBL_041 (IMAGE_ID, IMAGE_COLLECTION_ID, IMAGE_NAME, LABEL) VALUES (1, 1, 'a.jpg', 'Rood'), (2, 1, 'b.jpg', 'Blauw')", pub_DB_Server_Type)
+                DoRunSQL("UPDATE TBL_502 SET IMAGE_COLLECTION_ID = 1 WHERE ALBUM_ID = 1", pub_DB_Server_Type)
+                Dim frmImages As New Frm_243 With {.interface_intAlbumID = 1}
+                frmImages.Show()
+                frmImages.cmsImageCollection.Tag = funcGetImageCollectionPicturebox(1, frmImages.tpgImages)
+                frmImages.tsmiImageCollectionDelete.PerformClick()
+                Assert.Equal(2, DirectCast(funcGetImageCollectionPicturebox(1, frmImages.tpgImages).Tag, class_AlbumImage).ImageID)
+                Assert.Equal("Blauw", funcGetImageCollectionLabel(1, frmImages.tpgImages).Text)
+                frmImages.Close()
             End Sub)
     End Sub
 
@@ -223,6 +235,19 @@ Public Class TrackTests
                 frmYear.btnSearchTrack.PerformClick()
                 Assert.Equal(2, frmYear.lstvSearchResultsTrack.Items.Count)
                 frmYear.Close()
+
+                ' A value with double quotes is searched as typed: no title is so named.
+                Dim tmrDialogs As New Timer With {.Interval = 200}
+                AddHandler tmrDialogs.Tick, Sub() Application.OpenForms.Cast(Of Form).Where(Function(f) f.Modal).ToList().ForEach(Sub(f) f.Close())
+                tmrDialogs.Start()
+                Dim frmQuote As New Frm_108
+                frmQuote.Show()
+                frmQuote.tbcMain.SelectedTab = frmQuote.tbpTrack
+                AddTrackRule(frmQuote, "Titel", "Is niet gelijk aan", "Radio ""Ga Ga""")
+                frmQuote.btnSearchTrack.PerformClick()
+                tmrDialogs.Dispose()
+                Assert.Equal(5, frmQuote.lstvSearchResultsTrack.Items.Count)
+                frmQuote.Close()
             End Sub)
     End Sub
 
