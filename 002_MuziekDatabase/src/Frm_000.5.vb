@@ -40,7 +40,7 @@ Partial Public Class Frm_000
 			subformDiscogs.Show()
 			Return
 		Else
-			My.Forms.Frm_501.Focus()
+			Application.OpenForms("Frm_501").Activate()
 		End If
 	End Sub
 
@@ -59,7 +59,7 @@ Partial Public Class Frm_000
 			subformDiscogs.Show()
 			Return
 		Else
-			My.Forms.Frm_501.Focus()
+			Application.OpenForms("Frm_501").Activate()
 		End If
 	End Sub
 
@@ -80,7 +80,7 @@ Partial Public Class Frm_000
 				subformDiscogs.Show()
 				Return
 			Else
-				My.Forms.Frm_502.Focus()
+				Application.OpenForms("Frm_502").Activate()
 			End If
 		Else
 			ErrorHandling(30034, Me.Text, Me, "")
@@ -102,7 +102,7 @@ Partial Public Class Frm_000
 			subformExportDatabase.Show()
 			Return
 		Else
-			My.Forms.Frm_410.Focus()
+			Application.OpenForms("Frm_410").Activate()
 		End If
 	End Sub
 
