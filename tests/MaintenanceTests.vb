@@ -65,6 +65,9 @@ Public Class MaintenanceTests
         pub_DB_Password = DatabaseTestServer.AdminPassword
         blGlobalHostedMySQLIsUsed = False
         strGlobalBackUp_Location = db.Folder
+        ' A restore connects through blConnectStatus, which starts the main window's connection
+        ' timer; here it would tick on, unseen, into later tests and their closed connections.
+        blGlobalDisableTimerConnection = True
     End Sub
 
     Private Shared Sub Run(strSQL As String)
