@@ -110,11 +110,12 @@ Partial Public Class Frm_243
         End If
 
         ' Box n shows the n-th entry not marked Deleted, and the box number is 1-based.
+        Dim lstShown As List(Of class_AlbumImage) = caicX.lstAlbumImages.FindAll(Function(x) x.DatabaseAction <> enumDatabaseAction.Deleted)
         For intX = 1 To shntCounterFilled
             pb = funcGetImageCollectionPicturebox(intX, tpgImages)
             lbl = funcGetImageCollectionLabel(intX, tpgImages)
 
-            ami = caicX.lstAlbumImages.FindAll(Function(x) x.DatabaseAction <> enumDatabaseAction.Deleted)(intX - 1)
+            ami = lstShown(intX - 1)
 
             subPopulatePicturebox(pb, ami, strCurrentHDALocation)
             pb.Tag = ami
