@@ -137,6 +137,18 @@ Public Class MaintenanceTests
             frm.txtBestand.Text = strAlbums
             frm.btnExporteren.PerformClick()
             Assert.StartsWith("1 albums", frm.lblResultaat.Text)
+
+            ' With the connection lost the export reports an error, not "0 artiesten".
+            pub_MySQL_DatabaseVerbinding.Close()
+            Using answers As New MessageBoxAnswerer
+                frm.rbArtiesten.Checked = True
+                frm.txtBestand.Text = db.Folder & "Leeg.csv"
+                frm.btnExporteren.PerformClick()
+                Assert.Equal("", frm.lblResultaat.Text)
+                Assert.Single(answers.Texts)
+            End Using
+            pub_MySQL_DatabaseVerbinding.Open()
+            blDatabaseConnectionLost = False
         End Using
 
         Dim artistRows() As String = File.ReadAllLines(strArtists, System.Text.Encoding.Unicode)

@@ -2,7 +2,8 @@ Imports MuziekDatabase.MuziekDatabase.Functions.ns_Functions
 
 Module _Mod_Export
     ''' <summary>
-    ''' Holds the outcome of one export. ErrorNumber stays 0 unless the Catch sets it.
+    ''' Holds the outcome of one export. ErrorNumber stays 0 unless the Catch or a failed main query
+    ''' sets it.
     ''' RecordsExported counts data lines only, not the header.
     ''' </summary>
     Public Class classExportDataResult
@@ -304,7 +305,7 @@ Module _Mod_Export
             qryResult = qryGetDataSet(SQLstatement, blConnectStatus, pub_DB_Server_Type, "Not specified")
             Dim MyForm As Frm_410 = Nothing
             ' If the main query returns anything but 0, the file keeps only its header line. The
-            ' result then has ErrorNumber 0 and RecordsExported 0.
+            ' result then has ErrorNumber 30098 and RecordsExported 0.
             If qryResult.intReturnvalue = 0 Then 'OK
                 If qryResult.dsResults.Tables(0).Rows.Count > 0 Then
                     ' The progress bar is used only when the form's Name is "Frm_410". The test is
@@ -455,6 +456,8 @@ Module _Mod_Export
                         result.RecordsExported += 1
                     Next
                 End If
+            Else
+                result.ErrorNumber = 30098
             End If
 
             OutPutFile.Close()
@@ -731,6 +734,8 @@ Module _Mod_Export
                         result.RecordsExported += 1
                     Next
                 End If
+            Else
+                result.ErrorNumber = 30098
             End If
 
             OutPutFile.Close()
@@ -1067,6 +1072,8 @@ Module _Mod_Export
                         result.RecordsExported += 1
                     Next
                 End If
+            Else
+                result.ErrorNumber = 30098
             End If
 
             OutPutFile.Close()
