@@ -4,8 +4,8 @@ Partial Module _Mod_Access2k16
 
     ''' <summary>
     ''' Builds a new password-protected database at _FileName with every table of the collection and
-    ''' writes DB_Version into TBL_018. The returned list is never filled in this code, so it is
-    ''' empty whether or not creation succeeded.
+    ''' writes DB_Version into TBL_018. The returned list holds the error when the file could not be
+    ''' created, and is empty otherwise.
     ''' </summary>
     Public Function funcCreateDatabaseAndTablesNewAccess2k16(ByVal _FileName As String) As List(Of String)
 
@@ -27,6 +27,7 @@ Partial Module _Mod_Access2k16
             result = True
         Catch ex As Exception
             result = False
+            lstModules.Add("ERROR with function: funcCreateDatabaseAndTablesNewAccess2k16: " & ex.Message)
         End Try
 
         ' Nothing from here on is inside a Try. An exception while building a table propagates to

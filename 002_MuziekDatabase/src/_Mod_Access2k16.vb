@@ -3,8 +3,8 @@ Imports System.Windows
 Partial Module _Mod_Access2k16
     ''' <summary>
     ''' Builds a new password-protected ACE database at _FileName and appends every table the music
-    ''' database needs. If the file cannot be created, no table is built and the method returns
-    ''' normally. Errors raised after creation are not caught here and reach the caller.
+    ''' database needs. If the file cannot be created, no table is built and the returned list holds
+    ''' the error. Errors raised after creation are not caught here and reach the caller.
     ''' </summary>
     Public Function funcCreateDatabaseAndTablesMigrateToAccess2k16(_FileName As String) As List(Of String)
         ' create database and tables as needed for music database 9. migration from Access 2k3 format
@@ -15,7 +15,7 @@ Partial Module _Mod_Access2k16
         Dim objADOXCatalog As New ADOX.Catalog
         Dim objADOXTable As ADOX.Table
 
-        ' Nothing in this method adds to this list, so it is returned empty on every path.
+        ' Only a failed creation of the file adds to this list.
         Dim lStr As List(Of String) = New List(Of String)
 
         '20151121 dataformat changed to Access 2k16
@@ -29,8 +29,9 @@ Partial Module _Mod_Access2k16
             blnDatabaseCreated = True
         Catch ex As Exception
             ' Any exception lands here, for example a missing provider or a path that cannot be
-            ' written. The flag then skips the whole schema block and no error details are kept.
+            ' written. The flag then skips the whole schema block and the error goes into the list.
             blnDatabaseCreated = False
+            lStr.Add("ERROR with function: funcCreateDatabaseAndTablesMigrateToAccess2k16: " & ex.Message)
         End Try
 
 
