@@ -240,9 +240,9 @@ Partial Public Class Frm_204
                         lstvTracks.Items.AddRange(New ListViewItem() {TempItem})
                         TempItem = Nothing
 
-                        ' Disc and track numbers are joined without separator or padding: disc 2,
-                        ' track 5 gives "25".
-                        TempClassImport.intSortDiscAndTrackNumber = CStr(intCurrentDisc) & CStr(varLoopTracks)
+                        ' Disc times 100 plus track: disc 2, track 5 gives 205, and disc 1,
+                        ' track 12 gives 112.
+                        TempClassImport.intSortDiscAndTrackNumber = intCurrentDisc * 100 + varLoopTracks
 
                         ' lstOfTracks is appended to and never cleared here, so reading a second
                         ' disc adds its tracks after those of the first.

@@ -158,12 +158,11 @@ Partial Public Class Frm_204
                     classTemp.intDiscNumber = Asc(frmPopupInputbox.strReturnItem.ToUpper) - 64
                 End If
 
-                ' The sort key joins the digits of disc and track number: disc 2, track 5 gives
-                ' 25.
+                ' The sort key is disc times 100 plus track number: disc 2, track 5 gives 205.
                 If CheckOpNumeriekeInput(frmPopupInputbox.strReturnItem, False) = True Then
-                    classTemp.intSortDiscAndTrackNumber = CInt(CStr(CInt(frmPopupInputbox.strReturnItem)) & CStr(classTemp.intTrackNumber))
+                    classTemp.intSortDiscAndTrackNumber = CInt(frmPopupInputbox.strReturnItem) * 100 + classTemp.intTrackNumber
                 Else
-                    classTemp.intSortDiscAndTrackNumber = CInt(CStr(Asc(frmPopupInputbox.strReturnItem.ToUpper) - 64) & CStr(classTemp.intTrackNumber))
+                    classTemp.intSortDiscAndTrackNumber = (Asc(frmPopupInputbox.strReturnItem.ToUpper) - 64) * 100 + classTemp.intTrackNumber
                 End If
                 ' The edited entry is put back at the index where the original was found, so the
                 ' list order is kept.
@@ -191,7 +190,7 @@ Partial Public Class Frm_204
                 classTemp = oldclassTemp
                 classTemp.intTrackNumber = frmPopupInputbox.strReturnItem
                 ' The sort key is rebuilt from the new track number: disc 1, track 12 gives 112.
-                classTemp.intSortDiscAndTrackNumber = CInt(CStr(classTemp.intDiscNumber) & CStr(classTemp.intTrackNumber))
+                classTemp.intSortDiscAndTrackNumber = classTemp.intDiscNumber * 100 + classTemp.intTrackNumber
                 Dim intClassIndex As Integer = lstOfTracks.IndexOf(oldclassTemp)
                 lstOfTracks.RemoveAt(intClassIndex)
                 lstOfTracks.Insert(intClassIndex, classTemp)
@@ -374,7 +373,7 @@ Partial Public Class Frm_204
                     End If
 
                     classTemp2.intTrackNumber = shtTracknummer
-                    classTemp2.intSortDiscAndTrackNumber = CInt(CStr(oldclassTemp2.intDiscNumber) & CStr(shtTracknummer))
+                    classTemp2.intSortDiscAndTrackNumber = oldclassTemp2.intDiscNumber * 100 + shtTracknummer
 
                     Dim intClassIndex2 As Integer = lstOfTracks.IndexOf(oldclassTemp2)
                     lstOfTracks.RemoveAt(intClassIndex2)

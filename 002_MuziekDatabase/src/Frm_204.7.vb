@@ -717,9 +717,9 @@ Partial Public Class Frm_204
                             rciNew.strTrackInfo = bntcTags.strTagComment
                             rciNew.intTrackID = 0
                             rciNew.intDiscNumber = 1
-                            ' The text "1" followed by the zero-based row index, so index 4 gives
-                            ' 14 and index 12 gives 112. The disc number is always 1 on this path.
-                            rciNew.intSortDiscAndTrackNumber = 1 & lviFile.Index
+                            ' Disc 1 times 100 plus the zero-based row index, so index 4 gives 104
+                            ' and index 12 gives 112. The disc number is always 1 on this path.
+                            rciNew.intSortDiscAndTrackNumber = 100 + lviFile.Index
                             rciNew.blIsHDA = True
                             rciNew.strAudioFilePath = strDirectoryOfFile
                             rciNew.strAudioFileName = strFileName

@@ -639,12 +639,12 @@ Partial Public Class Frm_204
 
                         If blSelectedDiscogsAlbumIsCD = True Then
                             ClassFileNameImport.intDiscNumber = itm.intDiscNumber
-                            ' The sort key joins the digits of disc and track, for example disc 2
-                            ' track 5 gives 25.
-                            ClassFileNameImport.intSortDiscAndTrackNumber = CInt(CStr(itm.intDiscNumber) & CStr(itm.intTrackNumber))
+                            ' The sort key is disc times 100 plus track, for example disc 2
+                            ' track 5 gives 205.
+                            ClassFileNameImport.intSortDiscAndTrackNumber = itm.intDiscNumber * 100 + itm.intTrackNumber
                         Else
                             ClassFileNameImport.intDiscNumber = itm.intDiscNumber
-                            ClassFileNameImport.intSortDiscAndTrackNumber = CInt(CStr(itm.intDiscNumber) & CStr(itm.intTrackNumber))
+                            ClassFileNameImport.intSortDiscAndTrackNumber = itm.intDiscNumber * 100 + itm.intTrackNumber
                         End If
 
                         ClassFileNameImport.intTrackNumber = itm.intTrackNumber

@@ -336,7 +336,7 @@ Partial Public Class Frm_204
                 x1.intTrackNumber = 1
                 x1.strArtiest = "Artiest"
                 x1.strTitel = "Titel"
-                x1.intSortDiscAndTrackNumber = CShort(i2) & "1"
+                x1.intSortDiscAndTrackNumber = i2 * 100 + 1
                 x1.blIsHDA = False
                 x1.strAudioFilePath = ""
                 x1.strAudioFileName = ""
@@ -369,7 +369,7 @@ Partial Public Class Frm_204
                 x1.intTrackNumber = 1
                 x1.strArtiest = "Artiest"
                 x1.strTitel = "Titel"
-                x1.intSortDiscAndTrackNumber = CStr(i + 1) & "1"
+                x1.intSortDiscAndTrackNumber = (i + 1) * 100 + 1
                 x1.blIsHDA = False
                 x1.strAudioFilePath = ""
                 x1.strAudioFileName = ""
@@ -390,7 +390,7 @@ Partial Public Class Frm_204
                 x1.intTrackNumber = 1
                 x1.strArtiest = "Artiest"
                 x1.strTitel = "Titel"
-                x1.intSortDiscAndTrackNumber = CStr(i + 1) & "1"
+                x1.intSortDiscAndTrackNumber = (i + 1) * 100 + 1
                 x1.blIsHDA = False
                 x1.strAudioFilePath = ""
                 x1.strAudioFileName = ""
@@ -408,9 +408,8 @@ Partial Public Class Frm_204
             x1.intTrackNumber = 1
             x1.strArtiest = "Artiest"
             x1.strTitel = "Titel"
-            ' 11 is disc 1 followed by track 1, the same key the loops build with CStr(i + 1) &
-            ' "1".
-            x1.intSortDiscAndTrackNumber = 11
+            ' 101 is disc 1, track 1, the same key the loops build with (i + 1) * 100 + 1.
+            x1.intSortDiscAndTrackNumber = 101
             x1.blIsHDA = False
             x1.strAudioFilePath = ""
             x1.strAudioFileName = ""

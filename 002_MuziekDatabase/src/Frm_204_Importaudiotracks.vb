@@ -359,8 +359,8 @@ Partial Public Class Frm_204
             objTrack.intTrackNumber = intCurrentTrackNumber
             objTrack.strArtiest = "Artiest"
             objTrack.strTitel = "Titel"
-            ' The sort key joins the disc and track numbers as text, so disc 1 track 12 gives 112.
-            objTrack.intSortDiscAndTrackNumber = CStr(intDiscOrSideNumber) & CStr(intCurrentTrackNumber)
+            ' The sort key is disc times 100 plus track, so disc 1 track 12 gives 112.
+            objTrack.intSortDiscAndTrackNumber = intDiscOrSideNumber * 100 + intCurrentTrackNumber
             objTrack.blIsHDA = False
             objTrack.strAudioFilePath = ""
             objTrack.strAudioFileName = ""
