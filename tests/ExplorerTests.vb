@@ -150,6 +150,18 @@ Public Class ExplorerTests
                         Assert.Equal("a_een.wav", Assert.Single(frm.lstvwFolderContents.Items.Cast(Of ListViewItem)).Text)
                         frm.tsbtnShowMatchedFiles.PerformClick()
                         Assert.Equal(4, frm.lstvwFolderContents.Items.Count)
+
+                        ' A selected file is added to the hard-disk audio wizard that is already open.
+                        Dim blConfigComplete As Boolean = blGlobalHDA_ConfigComplete
+                        blGlobalHDA_ConfigComplete = True
+                        Using frmWizard As New Frm_402
+                            frmWizard.Show()
+                            frm.lstvwFolderContents.SelectedItems.Clear()
+                            Row(frm, "b_twee.wav").Selected = True
+                            frm.tsmiAddHarddiskaudioTrack.PerformClick()
+                            Assert.Equal(CStr(Row(frm, "b_twee.wav").Tag), Assert.Single(frmWizard.interface_lstNewHarddiskaudioTracks))
+                        End Using
+                        blGlobalHDA_ConfigComplete = blConfigComplete
                     Finally
                         frm.Close()
                     End Try
@@ -244,6 +256,17 @@ Public Class ExplorerTests
                         Dim ctnBronmap As TreeNode = frm.trvwFolders.SelectedNode
                         ctnBronmap.Expand()
                         Assert.Equal({"live"}, ctnBronmap.Nodes.Cast(Of TreeNode).Select(Function(x) x.Text).ToArray())
+
+                        ' The folder menu allows no new folder on the top-level node, and does again on a folder.
+                        Dim openFolderMenu = Sub(node As TreeNode)
+                                                 frm.trvwFolders.SelectedNode = node
+                                                 WaitUntilIdle(frm)
+                                                 GetType(Frm_411).GetMethod("cmsTreeviewItem_Opening", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(frm, {frm.cmsTreeviewItem, New ComponentModel.CancelEventArgs})
+                                             End Sub
+                        openFolderMenu(frm.trvwFolders.Nodes(0))
+                        Assert.False(frm.tsmiTrvwNewFolder.Enabled)
+                        openFolderMenu(ctnBronmap.Nodes(0))
+                        Assert.True(frm.tsmiTrvwNewFolder.Enabled)
     
                         ' A typed folder two levels down is loaded, selected and listed.
                         frm.txtFullPath.Text = strDeep

@@ -448,12 +448,12 @@ Partial Public Class Frm_411
 
             'Add file to media list
             Dim blIsFrm_402Open As Boolean = False
-            ' Frm_402 is detected by its form Name. It is only created and shown when no form with
-            ' that Name is open, as an MDI child of Frm_000, and the track list is handed over
-            ' before Show.
+            ' Frm_402 is detected by its form Name. An open one gets the tracks added to its list and
+            ' is activated; otherwise it is created and shown as an MDI child of Frm_000, and the
+            ' track list is handed over before Show.
             For Each frmOpenForm As Form In Application.OpenForms
                 'Check if forms Frm_402 is still open
-                If frmOpenForm.Name = "Frm_402" Then : blIsFrm_402Open = True : End If
+                If frmOpenForm.Name = "Frm_402" Then : blIsFrm_402Open = True : DirectCast(frmOpenForm, Frm_402).interface_lstNewHarddiskaudioTracks.AddRange(lstHarddiskaudioTracks) : frmOpenForm.Activate() : End If
             Next
 
             If Not blIsFrm_402Open Then

@@ -439,6 +439,7 @@ Partial Public Class Frm_411
             tsmiTrvwPaste.Enabled = True
             tsmiTrvwDelete.Enabled = True
             tsmiTrvwRename.Enabled = True
+            tsmiTrvwNewFolder.Enabled = True
 
             ' Artist and album info need both IDs; playing needs only AlbumID.
             If trnTreeNode.AlbumID <> 0 And trnTreeNode.ArtiestID <> 0 Then
