@@ -216,6 +216,21 @@ Public Class SettingsTests
                     Assert.Contains(frm501.lstvCollection.Items.Cast(Of ListViewItem), Function(i) i.SubItems(1).Text = "Alleen" AndAlso i.SubItems(3).Text = "Uncategorized")
                     frm501.Close()
                 End Using
+
+                ' The album window links its album to the release it adds to the collection.
+                For Each strSQL As String In {"INSERT INTO TBL_101 (ARTIEST_ID, ARTIEST) VALUES (61, 'Anna Jansen')", "INSERT INTO TBL_501 (ARTIEST_ID, PERSOON) VALUES (61, 1)",
+                                              "INSERT INTO TBL_102 (TITEL_ID, TITEL) VALUES (61, 'Alleen')", "INSERT INTO TBL_104 (GENRE_ID, GENRE) VALUES (61, 'Pop')",
+                                              "INSERT INTO TBL_502 (ALBUM_ID, ARTIEST_ID, TITEL_ID, GENRE_ID) VALUES (61, 61, 61, 61)"}
+                    DoRunSQL(strSQL, pub_DB_Server_Type)
+                Next
+                Using frm243 As New Frm_243 With {.interface_intAlbumID = 61}
+                    frm243.Show()
+                    frm243.TabControl1.SelectedTab = frm243.tpgDiscogs
+                    frm243.txtDiscogsReleaseCode.Text = CStr(intRelease)
+                    frm243.rbDiscogsAddToCollection.Checked = True
+                    frm243.btnDiscogsAddToWantedListOrCollection.PerformClick()
+                End Using
+                Assert.Equal(CStr(intRelease), CStr(DoLookUp("RELEASE_CODE", "TBL_035", "DISCOGS_ID = " & CStr(DoLookUp("DISCOGS_ID", "TBL_502", "ALBUM_ID = 61")))))
             End Sub)
     End Sub
 

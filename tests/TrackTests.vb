@@ -165,7 +165,53 @@ Public Class TrackTests
                 frmImages.tsmiImageCollectionDelete.PerformClick()
                 Assert.Equal(2, DirectCast(funcGetImageCollectionPicturebox(1, frmImages.tpgImages).Tag, class_AlbumImage).ImageID)
                 Assert.Equal("Blauw", funcGetImageCollectionLabel(1, frmImages.tpgImages).Text)
+
+                ' An image added in the dialog becomes main; when "Blauw" is set as main instead, saving
+                ' still inserts the new image.
+                strGlobalFolderAlbumCover = IO.Path.GetTempPath() & "covers_" & db.Name & "/"
+                IO.Directory.CreateDirectory(strGlobalFolderAlbumCover)
+                Dim strNewImage As String = IO.Path.GetTempPath() & db.Name & ".png"
+                Using bmp As New Drawing.Bitmap(4, 4)
+                    bmp.Save(strNewImage)
+                End Using
+                Using tmrDialog As New Timer With {.Interval = 100}
+                    AddHandler tmrDialog.Tick, Sub()
+                                                   Dim fdType = GetType(FileDialog), flags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+                                                   If Not DirectCast(fdType.GetField("form", flags).GetValue(frmImages.OpenFileDialog1), Form).Visible Then Exit Sub
+                                                   tmrDialog.Stop()
+                                                   DirectCast(fdType.GetField("fileNameComboBox", flags).GetValue(frmImages.OpenFileDialog1), ComboBox).Text = strNewImage
+                                                   DirectCast(fdType.GetField("openSaveButton", flags).GetValue(frmImages.OpenFileDialog1), Button).PerformClick()
+                                               End Sub
+                    tmrDialog.Start()
+                    frmImages.tsmiImageCollectionAdd.PerformClick()
+                End Using
+                frmImages.cmsImageCollection.Tag = funcGetImageCollectionPicturebox(1, frmImages.tpgImages)
+                frmImages.tsmiImageCollectionSetAsMainImage.PerformClick()
+                Assert.True(frmImages.subLocalSaveAlbumDetails())
+                Assert.Equal(2, DoCount("IMAGE_ID", "TBL_041", "", pub_DB_Server_Type))
                 frmImages.Close()
+                IO.Directory.Delete(strGlobalFolderAlbumCover, True)
+                IO.File.Delete(strNewImage)
+
+                ' A removal from the Discogs collection that fails keeps the album's link and its sync row.
+                DoRunSQL("INSERT INTO TBL_035 (DISCOGS_ID, RELEASE_CODE, FOLDER_ID, INSTANCE_ID, IN_COLLECTION) VALUES (5, 123, 1, 9, 1)", pub_DB_Server_Type)
+                DoRunSQL("UPDATE TBL_502 SET DISCOGS_ID = 5 WHERE ALBUM_ID = 1", pub_DB_Server_Type)
+                Environment.SetEnvironmentVariable("MUZIEKDATABASE_DISCOGS_API_URL", "http://127.0.0.1:9")
+                Dim strDiscogsUser As String = strGlobalDiscogsUserName
+                strGlobalDiscogsUserName = "verzamelaar"
+                Using frmDiscogs As New Frm_243 With {.interface_intAlbumID = 1}, answers As New MessageBoxAnswerer
+                    frmDiscogs.Show()
+                    frmDiscogs.TabControl1.SelectedTab = frmDiscogs.tpgDiscogs
+                    frmDiscogs.chkDiscogsCollectionDelete.Checked = True
+                    frmDiscogs.btnDiscogsCollectionDelete.PerformClick()
+                    Assert.Single(answers.Texts)
+                End Using
+                Environment.SetEnvironmentVariable("MUZIEKDATABASE_DISCOGS_API_URL", Nothing)
+                strGlobalDiscogsUserName = strDiscogsUser
+                Assert.Equal(5, CInt(DoLookUp("DISCOGS_ID", "TBL_502", "ALBUM_ID = 1")))
+                Assert.Equal(1, DoCount("ID", "TBL_035", "DISCOGS_ID = 5", pub_DB_Server_Type))
+                DoRunSQL("UPDATE TBL_502 SET DISCOGS_ID = NULL WHERE ALBUM_ID = 1", pub_DB_Server_Type)
+                DoRunSQL("DELETE FROM TBL_035", pub_DB_Server_Type)
             End Sub)
     End Sub
 

@@ -235,7 +235,7 @@ Partial Public Class Frm_243
         End If
         For Each dcf As class_DiscogsCollectionFolders In lstDiscogsCollectionFolders
             cbDiscogsFolder.Items.Add(dcf.name)
-            If dcf.id = intDiscogsFolderID Then strOldDiscogsFolderName = dcf.name
+            If dcf.id = intDiscogsFolderID Then cbDiscogsFolder.Text = dcf.name : strOldDiscogsFolderName = dcf.name
         Next
     End Sub
 

@@ -411,10 +411,12 @@ Partial Public Class Frm_243
         'Reset
         For Each _classAlbumImage In caicX.lstAlbumImages
             ' At most one image may be main. Only the previous main image is marked Updated, so
-            ' untouched images are not rewritten.
+            ' untouched images are not rewritten; one that is still Created stays Created.
             If _classAlbumImage.IsMainImage = True Then
                 _classAlbumImage.IsMainImage = False
-                _classAlbumImage.DatabaseAction = enumDatabaseAction.Updated
+                If _classAlbumImage.DatabaseAction <> enumDatabaseAction.Created Then
+                    _classAlbumImage.DatabaseAction = enumDatabaseAction.Updated
+                End If
             End If
         Next
 

@@ -341,15 +341,18 @@ Partial Public Class Frm_243
 
         dcd = funcDiscogsCollectionRemoveRelease(intDiscogsReleaseCode, intDiscogsInstanceID, strConsumerKey, strConsumerSecret, strDiscogsUserToken, strDiscogsUserTokenSecret, strGlobalDiscogsUserName)
 
-        'Update main table
-        strQuery = "UPDATE TBL_502 Set TBL_502.DISCOGS_ID = NULL WHERE TBL_502.ALBUM_ID = " & intAlbumID
-        shntRes = qryRunSQL(strQuery, pub_DB_Server_Type, "Not specified")
-        intDiscogsID = Nothing
-        ' The table index is reset to 0 before the DELETE sync.
-        intDiscogsTableIndex = 0
+        ' The local link and sync row are removed only once the remote removal has succeeded.
+        If dcd.intErrorNumber = 0 Then
+            'Update main table
+            strQuery = "UPDATE TBL_502 Set TBL_502.DISCOGS_ID = NULL WHERE TBL_502.ALBUM_ID = " & intAlbumID
+            shntRes = qryRunSQL(strQuery, pub_DB_Server_Type, "Not specified")
+            intDiscogsID = Nothing
+            ' The table index is reset to 0 before the DELETE sync.
+            intDiscogsTableIndex = 0
 
-        'Update synchronized table
-        intDiscogsTableIndex = funcSynchronizeWithDiscogs(intDiscogsTableIndex, intDiscogsID, intDiscogsReleaseCode, intDiscogsFolderID, intDiscogsInstanceID, blInCollection, blWanted, "DELETE", Me)
+            'Update synchronized table
+            intDiscogsTableIndex = funcSynchronizeWithDiscogs(intDiscogsTableIndex, intDiscogsID, intDiscogsReleaseCode, intDiscogsFolderID, intDiscogsInstanceID, blInCollection, blWanted, "DELETE", Me)
+        End If
 
         ' Removal counts as done only if the remote call reports error 0 and the sync returns -1.
         ' Otherwise the state stays InCollection.
@@ -429,6 +432,9 @@ Partial Public Class Frm_243
                 Next
             End If
 
+            ' An album without a link gets the next DISCOGS_ID, as the album wizard gives it.
+            If intDiscogsID = 0 Then intDiscogsID = GetMax("DISCOGS_ID", "TBL_502", "") + 1
+
             ' An id of 0 means no existing instance was picked, so a new one is added remotely.
             If dcgt.id = 0 Then
                 'Not present in the collection of the Discogs-user, so
@@ -476,6 +482,9 @@ Partial Public Class Frm_243
 
                 subLocalProcesTabpageDiscogs(dsCurrentDiscogsState)
             End If
+
+            'Update main table
+            If dsCurrentDiscogsState = enumDiscogsState.InCollection Then funcParameterRun("UPDATE TBL_502 SET TBL_502.DISCOGS_ID = @DISCOGS_ID WHERE TBL_502.ALBUM_ID = @ALBUM_ID", intDiscogsID, intAlbumID)
 
         ElseIf rbDiscogsAddToWantedList.Checked = True Then
             'Add to wanted-list
