@@ -470,8 +470,8 @@ Partial Public Class Frm_243
                     CustomMessagebox(Me.Text, Me, "Het album is vanwege een fout niet aan je Discogs-collectie toegevoegd!", enumButtonType.TypeOK, enumIconType.TypeInformation)
                 End If
             Else
-                ' An existing collection instance is reused without a remote add. Only the
-                ' synchronized table is written.
+                ' An existing collection instance is reused without a remote add; the synchronized
+                ' table is written.
                 intDiscogsReleaseCode = dcgt.id
                 intDiscogsFolderID = dcgt.folder_id
                 intDiscogsInstanceID = dcgt.instance_id
